@@ -1,0 +1,954 @@
+Partial Public NotInheritable Class DeviceConfigForm
+
+#Region "Field"
+    Private appSetting As DeviceGroup
+    Private DeviceListGrid As GridManager
+    Private FromDeviceGrid As GridManager
+    Private ToDeviceGrid As GridManager
+    Private pFailed As Boolean
+    Private DevSetChanged As Boolean
+    ''' <summary>
+    ''' The device shown in the detail panel. Pending form edits are written into it.
+    ''' </summary>
+    Private uVal As DeviceRecord
+    Public Event SaveHandler As SaveRequestHandler
+    Private bin As DeviceInfoLabels
+    Private newGwMode As Boolean
+    Private newGwModeObserv As Boolean
+
+    ''' <summary>
+    ''' container is Nothing when isCancel is True. isNewMode is whatever LoadConfig received.
+    ''' </summary>
+    Public Delegate Sub SaveRequestHandler(ByVal container As DeviceGroup, ByVal isNewMode As Boolean, ByVal isCancel As Boolean)
+#End Region
+
+#Region "Constructor"
+    Public Sub New()
+        pFailed = False
+        DevSetChanged = False
+        newGwModeObserv = False
+        Me.InitializeComponent()
+    End Sub
+#End Region
+
+#Region "Subroutine"
+    ''' <summary>
+    ''' [処理]フォームロード
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub Form_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+
+        ' 初期化に失敗した場合は入力を無効にする
+        If IsInitializeSuccess() = False Then
+            Call enableForm(False)
+        Else
+            ' pFailed becomes True only after initialization succeeded. The selection handler
+            ' ignores every SelectionChanged raised while it is False, including those raised
+            ' while setCurrentItem fills the grid.
+            pFailed = True
+            Call enableForm(True)
+
+            If DeviceListGrid.GetRowCount() < 1 Then
+                Return
+            End If
+
+            ' This must come after pFailed is set, because this selection is the first one the
+            ' handler acts on and it fills the detail panel.
+            Call DeviceListGrid.SelectRow(0)
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' [処理]デバイス一覧のDataGridViewを設定します。
+    ''' </summary>
+    Private Sub initializeDatagrid()
+        ' デバイスグリッド
+        Me.DeviceListGrid = New GridManager(Me.DeviceGrid)
+        With DeviceListGrid
+            .AddColumnDefinition("番号", "番号", 37, "Num", "Default", String.Empty)
+            .AddColumnDefinition("センサ名", "SensorMemo", 154, "Str", "Default", String.Empty)
+            .BuildColumns()
+        End With
+        DeviceListGrid.SetColumnAutoFill(1, True)
+        DeviceListGrid.GetGridControl().SelectionMode = DataGridViewSelectionMode.FullRowSelect
+    End Sub
+    ''' <summary>
+    ''' [処理]基本情報のDataGridViewを設定します。
+    ''' </summary>
+    Private Sub initializeFromDeviceGrid()
+        ' デバイスリスト（基本情報）
+        Me.FromDeviceGrid = New GridManager(Me.BasicInfoGrid)
+        With FromDeviceGrid
+            .AddColumnDefinition("センサ名", "Memo", 170, "Str", "Default", String.Empty)
+            .AddColumnDefinition("レジスタアドレス", "Address", 130, "Str", "Default", String.Empty)
+            .BuildColumns()
+        End With
+        FromDeviceGrid.SetColumnAutoFill(0, True)
+        FromDeviceGrid.GetGridControl().SelectionMode = DataGridViewSelectionMode.FullRowSelect
+    End Sub
+    ''' <summary>
+    ''' [処理]メッセージ値のDataGridViewを設定します。
+    ''' </summary>
+    Private Sub initializeToDeviceGrid()
+        ' デバイスリスト（メッセージ値）
+        Me.ToDeviceGrid = New GridManager(Me.MessageValueGrid)
+        With ToDeviceGrid
+            .AddColumnDefinition("センサ名", "Memo", 170, "Str", "Default", String.Empty)
+            .AddColumnDefinition("レジスタアドレス", "Address", 130, "Str", "Default", String.Empty)
+            .BuildColumns()
+        End With
+        ToDeviceGrid.SetColumnAutoFill(0, True)
+        ToDeviceGrid.GetGridControl().SelectionMode = DataGridViewSelectionMode.FullRowSelect
+    End Sub
+    ''' <summary>
+    ''' 初期描画動作
+    ''' </summary>
+    ''' <param name="container"></param>
+    ''' <param name="isNewMode"></param>
+    ''' <param name="observe"></param>
+    Public Sub LoadConfig(ByRef container As DeviceGroup, ByVal isNewMode As Boolean, ByVal observe As Boolean)
+        ' The dialog edits this DeviceGroup, built from container, and this is what SaveHandler
+        ' hands back. Call this before the form loads, because setCurrentItem reads appSetting.
+        appSetting = New DeviceGroup(container)
+        newGwMode = isNewMode
+        newGwModeObserv = observe
+    End Sub
+
+    ''' <summary>
+    ''' [処理]初期化、エラーの場合Falseを返します。
+    ''' </summary>
+    Private Function IsInitializeSuccess() As Boolean
+        Try
+
+            initializeDatagrid()
+            initializeFromDeviceGrid()
+            initializeToDeviceGrid()
+
+            Me.bin = New DeviceInfoLabels(Me.SummaryLabel1, Me.SummaryLabel4, Me.SummaryLabel3, Me.SummaryLabel2)
+
+            For Each Item As String In IntervalOptions.GetIntervalLabels()
+                Me.UpdateIntervalComboBox.Items.Add(Item & "秒")
+            Next
+            ' Setting SelectedIndex to 0 on an empty list throws. That exception is caught below
+            ' and leaves the form disabled.
+            Me.UpdateIntervalComboBox.SelectedIndex = 0
+
+            For Each Item As String In IntervalTable.GetPresetIntervals()
+                Me.ValueValidComboBox.Items.Add(Item & "秒")
+            Next
+            Me.ValueValidComboBox.SelectedIndex = 0
+
+            setCurrentItem()
+        Catch exception As Exception
+            ' Any failure during setup is logged, and Form_Load then disables all input.
+            Call commonOutputMessage(LogLevel.[ERROR], exception.Message)
+            Return False
+        End Try
+        Return True
+    End Function
+    ''' <summary>
+    ''' [処理]appSettingの値をフォームに描画
+    ''' </summary>
+    Private Sub setCurrentItem()
+
+        Me.NameTextBox.Text = appSetting.Name
+        Me.LoginTextBox.Text = appSetting.Login
+        Me.PasswordTextBox.Text = appSetting.Password
+        Me.UpdateIntervalComboBox.Text = appSetting.UpdateIntervalSec.ToString() & "秒"
+
+        DeviceListGrid.ResetRows()
+
+        Dim row As DataGridViewRow
+        For Each device As DeviceRecord In appSetting.DeviceList
+            With DeviceListGrid
+                row = .CreateRow()
+
+                ' カラム毎にデータをセット
+                row.Cells(1).Value = device.DeviceId
+                ' Column 0 is left blank here and is filled by rearrangeSeq on the first
+                ' selection.
+                .AddRow(row)
+            End With
+        Next
+        ' Nothing is selected until Form_Load picks row 0.
+        DeviceListGrid.GetGridControl().ClearSelection()
+    End Sub
+    ''' <summary>
+    ''' [処理]シーケンス番号を再割り当て
+    ''' </summary>
+    Private Sub rearrangeSeq()
+        Dim body As Integer = 0
+        Dim DeviceSeqNumber As Integer = 0
+        For Each row As DataGridViewRow In DeviceListGrid.GetGridControl().Rows
+            DeviceSeqNumber = body + 1
+            row.Cells(0).Value = DeviceSeqNumber
+            ' Grid row i and DeviceList item i must stay paired. The number is 1-based, so rows 0,
+            ' 1, 2 get 1, 2, 3 in both the grid and the device. A grid row with no matching list
+            ' item throws here.
+            appSetting.DeviceList.Item(body).SetAttemptCount(DeviceSeqNumber)
+            body = body + 1
+        Next
+    End Sub
+    ''' <summary>
+    ''' [制御]項目の使用可否を設定
+    ''' </summary>
+    ''' <param name="f"></param>
+    Private Sub enableForm(ByVal f As Boolean)
+
+        Dim x As Boolean = f
+        ' In observe mode every input is disabled whatever f says. The name, login and password
+        ' boxes are only touched in this mode, so otherwise they keep their designer state.
+        If newGwModeObserv = True Then
+            x = False
+            Me.NameTextBox.Enabled = x
+            Me.LoginTextBox.Enabled = x
+            Me.PasswordTextBox.Enabled = x
+        End If
+        Me.UpdateIntervalComboBox.Enabled = x
+        Me.AddDeviceButton.Enabled = x
+        Me.RemoveDeviceButton.Enabled = x
+        Me.InfoButton67.Enabled = x
+        Me.MoveUpButton.Enabled = x
+        Me.MoveDownButton.Enabled = x
+        Me.SaveButton.Enabled = x
+
+    End Sub
+    ''' <summary>
+    ''' [制御]デバイス詳細項目の使用可否を設定
+    ''' </summary>
+    ''' <param name="f"></param>
+    Private Sub enableIcon(ByVal f As Boolean)
+
+        ' The edit button follows f even in observe mode, so details can still be opened
+        ' read-only.
+        Me.EditDeviceButton.Enabled = f
+        Dim x As Boolean = f
+        If newGwModeObserv = True Then
+            x = False
+            Me.DescriptionTextBox.Enabled = x
+        End If
+        Me.ValueValidComboBox.Enabled = x
+        Me.InfoButton66.Enabled = x
+        Me.InfoButton65.Enabled = x
+        Me.InfoButton64.Enabled = x
+        Me.InfoButton63.Enabled = x
+    End Sub
+    ''' <summary>
+    ''' [処理]デバイス一覧選択時に、デバイスの情報をフォームに描画する。
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub DeviceControl_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles DeviceGrid.SelectionChanged
+
+        clearMsg()
+
+        If pFailed = False Then
+            Return
+        End If
+
+        ' インデックスつけ直し
+        rearrangeSeq()
+
+        ' 更新があった場合、対象デバイスを更新する
+        If DevSetChanged = True Then
+            ' Flush pending edits into uVal while it still refers to the previously selected
+            ' device. IsUptate below replaces uVal, so moving this call after it would write the
+            ' old form values into the newly selected device.
+            updateSelectedDevice()
+        End If
+
+        Dim rowExists As Boolean
+        rowExists = IsUptate()
+
+        ' データセット
+        enableIcon(rowExists)
+
+        setValToForm()
+
+    End Sub
+    ''' <summary>
+    ''' [処理]選択されたデバイスを取得し、更新する
+    ''' </summary>
+    Private Sub updateSelectedDevice()
+
+        If IsNothing(uVal) Then
+            Return
+        End If
+
+        setUidDevice()
+        DevSetChanged = False
+
+    End Sub
+    ''' <summary>
+    ''' updateSelectedDeviceのサブルーチン
+    ''' selectedDeviceにデータを入れ込む
+    ''' </summary>
+    Private Sub setUidDevice()
+        ' デバイス
+        Me.uVal.DeviceId = Me.InfoLabel43.Text
+        Me.uVal.Description = Me.DescriptionTextBox.Text
+        ' The combo text ends in 秒, so "30秒" is stored as 30.
+        Me.uVal.ValueValidSec = SafeConverter.ToUShort(Me.ValueValidComboBox.Text.Replace("秒", String.Empty))
+        refreshDeviceNames()
+    End Sub
+    ''' <summary>
+    ''' [処理]デバイス一覧のセンサ名を更新する
+    ''' </summary>
+    Private Sub refreshDeviceNames()
+        ' Assumes the grid has no more rows than DeviceList has items.
+        For i As Integer = 0 To Me.DeviceListGrid.GetRowCount() - 1 Step 1
+            Me.DeviceListGrid.GetGridControl().Rows(i).Cells(1).Value = appSetting.DeviceList.Item(i).DeviceId
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' [処理]デバイスマッピングを取得し設定する
+    ''' </summary>
+    Private Sub parseBasicInfoMapping()
+        Dim mapping As SigfoxModbusGW.BasicInfoMapping = New SigfoxModbusGW.BasicInfoMapping()
+        ' Row indexes must follow the order setDeviceMapping writes them in, which comes from
+        ' BasicInfoGridRowIndex.
+        mapping.SeqNo = getValueFromGrid(0)
+        mapping.ReceiveYear = getValueFromGrid(1)
+        mapping.ReceiveMonth = getValueFromGrid(2)
+        mapping.ReceiveDay = getValueFromGrid(3)
+        mapping.ReceiveHour = getValueFromGrid(4)
+        mapping.ReceiveMin = getValueFromGrid(5)
+        mapping.ReceiveSec = getValueFromGrid(6)
+        mapping.CommStatus = getValueFromGrid(7)
+        uVal.BasicInfoMapping = mapping
+    End Sub
+    ''' <summary>
+    ''' [処理]メッセージ値グリッドの内容を変換パラメータに設定する
+    ''' </summary>
+    Private Sub parseGridToDevice()
+
+        Dim parm As List(Of CnvParamEntry) = New List(Of CnvParamEntry)
+
+        Dim ToDevice As CnvParamEntry
+        For Each row As DataGridViewRow In ToDeviceGrid.GetGridControl().Rows
+            ToDevice = New CnvParamEntry()
+            ToDevice.Address = SafeConverter.ToNonNegativeInt(row.Cells(1).Value)
+            ToDevice.Memo = SafeConverter.ToTrimmedString(row.Cells(0).Value)
+            parm.Add(ToDevice)
+        Next
+
+        ' Replaces the whole list with the grid contents in grid order. Column 1 is the address
+        ' and column 0 the memo.
+        uVal.MessageValueMapping.CnvParamList = parm
+
+    End Sub
+    ''' <summary>
+    ''' [処理]選択されているデバイスを取得する。
+    ''' </summary>
+    Private Function IsUptate() As Boolean
+
+        ' Start from an empty record, so that on every failure path below setValToForm clears the
+        ' detail panel instead of showing the last device.
+        uVal = New DeviceRecord()
+
+        If DeviceListGrid.GetRowCount() < 1 Then
+            setMsg(True, "デバイスの設定が行われていません。")
+            Return False
+        End If
+
+        If DeviceListGrid.GetSelectedRowIndex() < 0 Then
+            setMsg(True, "デバイスを選択してください")
+            Return False
+        End If
+
+        Dim search As DeviceRecord
+        Dim tgtDevice As String = String.Empty
+        Call DeviceListGrid.TryGetCellText(DeviceListGrid.GetSelectedRowIndex(), 0, tgtDevice)
+        ' The lookup uses the sequence number, not the row index, so it still works if the grid
+        ' and list orders differ. An empty or unknown number yields Nothing.
+        search = appSetting.DeviceList.Find(
+            Function(ByVal element As DeviceRecord) element.GetAttemptCount().ToString() = tgtDevice)
+
+        If IsNothing(search) Then
+            setMsg(True, "デバイスの設定にエラーがあります")
+            Return False
+        End If
+
+        uVal = search
+
+        Return True
+
+    End Function
+    ''' <summary>
+    ''' [処理]デバイスの情報をフォームに描画する
+    ''' </summary>
+    Private Sub setValToForm()
+
+        Me.InfoLabel43.Text = uVal.DeviceId
+        Me.DescriptionTextBox.Text = uVal.Description
+
+        ' デバイス
+        bin.ShowInfo(uVal.GetActualDevice())
+
+        Dim comboVal As String = uVal.ValueValidSec.ToString() & "秒"
+        If Me.ValueValidComboBox.FindString(comboVal) < 0 Then
+
+            ' The stored value is not one of the presets. The combo falls back to the first
+            ' preset, and the flag makes that fallback get written back on the next switch or
+            ' save. For example, a stored 7 with presets starting at 10 is saved as 10.
+            DevSetChanged = True
+            Me.ValueValidComboBox.SelectedIndex = 0
+
+        Else
+
+            Me.ValueValidComboBox.Text = comboVal
+
+        End If
+
+        ' 基本情報マッピング
+        setDeviceMapping(uVal)
+
+        ' ToDeviceGrid
+        ToDeviceGrid.ResetRows()
+
+        Dim row As DataGridViewRow
+        For Each conv As CnvParamEntry In uVal.MessageValueMapping.CnvParamList
+            row = ToDeviceGrid.CreateRow()
+            ' カラム毎にデータをセット
+            row.Cells(0).Value = conv.Memo
+            ' A negative address is shown as a blank cell.
+            If conv.Address < 0 Then
+                row.Cells(1).Value = String.Empty
+            Else
+                row.Cells(1).Value = conv.Address
+            End If
+            ToDeviceGrid.AddRow(row)
+        Next
+
+    End Sub
+    ''' <summary>
+    ''' [処理]基本情報のDataGridViewにアドレスをセットする
+    ''' </summary>
+    Private Sub setDeviceMapping(ByVal device As DeviceRecord)
+
+        FromDeviceGrid.ResetRows()
+
+        Dim row As DataGridViewRow
+        Dim value As Integer
+        ' The grid was already cleared, so a device without device info shows an empty mapping.
+        If IsNothing(device.ActualDeviceInfo) Then
+            ' デバイス設定がない場合、終了
+            Return
+        End If
+
+        ' 基本情報ブロック
+        Dim len As Integer = [Enum].GetNames(GetType(SigfoxModbusGW.BasicInfoGridRowIndex)).Length - 1
+        For idx As Integer = 0 To len Step 1
+
+            row = FromDeviceGrid.CreateRow()
+            ' カラム毎にデータをセット
+            row.Cells(0).Value = StatusTextHelper.GetStatusDetail(idx)
+
+            value = CInt(StatusTextHelper.GetFieldValue(device.BasicInfoMapping, CStr(idx)))
+
+            If value < 0 Then
+                row.Cells(1).Value = String.Empty
+            Else
+                row.Cells(1).Value = value
+            End If
+
+            FromDeviceGrid.AddRow(row)
+        Next
+
+    End Sub
+
+
+    ''' <summary>
+    ''' [処理]デバイスの追加ダイアログを開く
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub AddDeviceButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddDeviceButton.Click
+
+        clearMsg()
+
+        Dim a As ReadRequest = New ReadRequest()
+        a.Reset()
+        Dim b As SelectionDialog = New SelectionDialog(a)
+        ' The result arrives through setDeviceFromDetailDialog while the modal dialog is open.
+        AddHandler b.SelectionConfirmed, AddressOf setDeviceFromDetailDialog
+        b.ShowDialog()
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]選択されたデバイスを削除する
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub RemoveDeviceButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RemoveDeviceButton.Click
+
+        clearMsg()
+
+        Dim tgt As Integer = DeviceListGrid.GetSelectedRowIndex()
+
+        ' Change the model first and touch the grid only if that succeeded, so the grid rows and
+        ' DeviceList stay aligned.
+        If appSetting.RemoveDevice(tgt) = False Then
+            Return
+        End If
+
+        DeviceListGrid.TryRemoveRow(tgt)
+
+        Dim nextSel As Integer = tgt
+        If DeviceListGrid.GetRowCount() < 1 Then
+            Return
+        End If
+
+        ' 選択行が存在しない場合、最後の行を選択する
+        If DeviceListGrid.GetRowCount() <= nextSel Then
+            ' Keep the same index, which now holds the following device. If the last row was
+            ' removed, select the new last row, so removing index 2 of 3 selects index 1.
+            nextSel = DeviceListGrid.GetRowCount() - 1
+        End If
+        DeviceListGrid.SelectRow(nextSel)
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]選択されたデバイスを複製して末尾に追加する
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub InfoButton67_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InfoButton67.Click
+
+        clearMsg()
+
+        Dim tgt As Integer = DeviceListGrid.GetSelectedRowIndex()
+        If appSetting.DuplicateDevice(tgt) = False Then
+            Return
+        End If
+
+        ' DuplicateDevice appends the copy, so the new grid row takes its name from the last list
+        ' item.
+        Dim uDevice As String = appSetting.DeviceList(appSetting.DeviceList.Count - 1).DeviceId
+        Dim r As DataGridViewRow = DeviceListGrid.CreateRow()
+        r.Cells(1).Value = uDevice
+        DeviceListGrid.AddRow(r)
+
+        rearrangeSeq()
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]行を上へ
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub MoveUpButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MoveUpButton.Click
+
+        clearMsg()
+
+        Dim tgt As Integer = DeviceListGrid.GetSelectedRowIndex()
+        ' Move the model before the grid, so row i and DeviceList item i keep matching.
+        If appSetting.MoveDeviceUp(tgt) = False Then
+            Return
+        End If
+
+        DeviceListGrid.MoveSelectedRowUp()
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]行を下へ
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub MoveDownButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MoveDownButton.Click
+
+        clearMsg()
+
+        Dim tgt As Integer = DeviceListGrid.GetSelectedRowIndex()
+        If appSetting.MoveDeviceDown(tgt) = False Then
+            Return
+        End If
+
+        DeviceListGrid.MoveSelectedRowDown()
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]説明更新フラグを立てる
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub DescriptionTextBox_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles DescriptionTextBox.GotFocus
+        ' The flag is set on focus, not on change, so merely entering the field causes a
+        ' write-back on the next switch or save.
+        DevSetChanged = True
+    End Sub
+    ''' <summary>
+    ''' [処理]有効時間更新フラグを立てる
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub ValueValidComboBox_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles ValueValidComboBox.GotFocus
+        DevSetChanged = True
+    End Sub
+
+    ''' <summary>
+    ''' [処理]基本情報グリッドからアドレスを取得する
+    ''' </summary>
+    ''' <param name="rid">グリッドの行ID</param>
+    ''' <returns></returns>
+    Private Function getValueFromGrid(ByVal rid As Integer) As Integer
+
+        Dim rtn As Integer
+        Dim address As String = String.Empty
+
+        FromDeviceGrid.TryGetCellText(rid, 1, address)
+        rtn = SafeConverter.ToNonNegativeInt(address)
+
+        Return rtn
+
+    End Function
+
+    ''' <summary>
+    ''' [処理]メッセージ値の行を追加する
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub InfoButton66_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InfoButton66.Click
+
+        DevSetChanged = True
+        clearMsg()
+        Dim row As DataGridViewRow = ToDeviceGrid.CreateRow()
+        ToDeviceGrid.AddRow(row)
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]メッセージ値の行を削除する
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub InfoButton65_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InfoButton65.Click
+
+        DevSetChanged = True
+        clearMsg()
+
+        Dim selected As Integer = ToDeviceGrid.GetSelectedRowIndex()
+        ToDeviceGrid.TryRemoveRow(selected)
+
+        Dim nextSel As Integer = selected
+        If ToDeviceGrid.GetRowCount() < 1 Then
+            Return
+        End If
+
+        ' Same reselect rule as for devices: keep the index, or take the last row if it ran past
+        ' the end.
+        If ToDeviceGrid.GetRowCount() <= nextSel Then
+            nextSel = ToDeviceGrid.GetRowCount() - 1
+        End If
+        ToDeviceGrid.SelectRow(nextSel)
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]メッセージ値の行を上へ
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub InfoButton64_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InfoButton64.Click
+
+        DevSetChanged = True
+        clearMsg()
+
+        ToDeviceGrid.MoveSelectedRowUp()
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]メッセージ値の行を下へ
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub InfoButton63_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InfoButton63.Click
+
+        DevSetChanged = True
+        clearMsg()
+
+        ToDeviceGrid.MoveSelectedRowDown()
+
+    End Sub
+
+    Private Sub grid_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles BasicInfoGrid.CellEndEdit
+        DevSetChanged = True
+    End Sub
+    Private Sub grid_CellEndEdit2(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles MessageValueGrid.CellEndEdit
+        DevSetChanged = True
+    End Sub
+
+    ''' <summary>
+    ''' [処理]設定を保存してダイアログを閉じる
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub SaveButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click
+
+        ' The gateway fields are stored before validation. If validation fails the dialog stays
+        ' open, and these values stay in appSetting.
+        Me.appSetting.Name = Me.NameTextBox.Text
+        Me.appSetting.Login = Me.LoginTextBox.Text
+        Me.appSetting.Password = Me.PasswordTextBox.Text
+
+        appSetting.UpdateIntervalSec = SafeConverter.ToUShort(UpdateIntervalComboBox.Text.Replace("秒", String.Empty))
+
+        ' Write the shown device's edits into appSetting before validating, so the check sees what
+        ' is on screen. This runs whether or not DevSetChanged is set.
+        updateSelectedDevice()
+
+        ' 検証に失敗した場合、画面を閉じない
+        If IsValidationSuccess() = False Then
+            Return
+        End If
+
+        RaiseEvent SaveHandler(appSetting, newGwMode, False)
+        Close()
+    End Sub
+
+    ''' <summary>
+    ''' 入力内容の検証を行います。
+    ''' </summary>
+    ''' <returns></returns>
+    Private Function IsValidationSuccess() As Boolean
+
+        Dim col As Integer
+        Dim target As Integer
+
+        If Me.NameTextBox.Text = String.Empty Then
+            setMsg(True, "名前を設定してください")
+            Return False
+        End If
+
+        Dim s As List(Of String) = New List(Of String)
+        For Each device As DeviceRecord In appSetting.DeviceList
+            If s.Contains(device.DeviceId) Then
+                setMsg(True, "機器識別名が重複しています:" & device.DeviceId)
+                Return False
+            End If
+            s.Add(device.DeviceId)
+        Next
+
+        Dim c As List(Of String()) = New List(Of String())
+        Dim items() As System.Reflection.PropertyInfo
+        Dim search() As String
+
+        target = 0
+        col = 1 ' アドレスフィールド
+        For Each dev As DeviceRecord In appSetting.DeviceList
+
+            ' 基本情報
+            items = dev.BasicInfoMapping.GetType().GetProperties()
+            ' Every public property of the mapping takes part, so a property added to
+            ' BasicInfoMapping is checked for clashes too.
+            For Each item As System.Reflection.PropertyInfo In items
+
+                Dim rowValue() As String
+                rowValue = New String(1) {}
+                ' Each entry pairs the device name with an address. Addresses must be unique
+                ' across all devices and across both the basic-info and message-value blocks.
+                ' Values are compared as text, so device A's status at 5 and device B's message
+                ' value at 5 clash.
+                rowValue(target) = dev.DeviceId
+                rowValue(col) = CStr(item.GetValue(dev.BasicInfoMapping))
+                search = c.Find(Function(ByVal element As String()) element(col) = rowValue(col))
+
+                ' あった場合
+                If IsNothing(search) = False Then
+                    setMsg(True, "重複があります:" & search(target) & "番目 " & rowValue(target) & "の " & rowValue(col))
+                    Return False
+                End If
+                c.Add(rowValue)
+
+            Next
+
+            ' アドレス可変->固定
+            For Each conv As CnvParamEntry In dev.MessageValueMapping.CnvParamList
+                Dim constRowValue() As String
+                constRowValue = New String(1) {}
+                constRowValue(target) = dev.DeviceId
+                constRowValue(col) = CStr(conv.Address)
+                search = c.Find(Function(ByVal element As String()) element(col) = constRowValue(col))
+
+                ' あった場合
+                If IsNothing(search) = False Then
+                    setMsg(True, "重複があります:" & search(target) & "番目 " & constRowValue(target) & "の " & constRowValue(col))
+                    Return False
+                End If
+                c.Add(constRowValue)
+
+            Next
+
+        Next
+
+        Return True
+
+    End Function
+#End Region
+
+
+#Region "リンク処理"
+    ''' <summary>
+    ''' [キャンセル]ダイアログを閉じる
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub CancelButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
+        ' On cancel the container is Nothing and isCancel is True. Handlers must not read the
+        ' container in that case.
+        RaiseEvent SaveHandler(Nothing, False, True)
+        Close()
+    End Sub
+
+    ''' <summary>
+    ''' [メッセージ]メッセージ制御
+    ''' </summary>
+    ''' <param name="tf"></param>
+    ''' <param name="msg"></param>
+    Private Sub setMsg(ByVal tf As Boolean, ByVal msg As String)
+        Me.ErrorLabel.Text = msg
+        Me.ErrorLabel.Visible = tf
+    End Sub
+
+    ''' <summary>
+    ''' [メッセージ]クリア
+    ''' </summary>
+    Private Sub clearMsg()
+        setMsg(False, String.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' [処理]ログにメッセージ出力する
+    ''' </summary>
+    ''' <param name="level">LevelEnum</param>
+    ''' <param name="msg"></param>
+    Private Sub commonOutputMessage(ByVal level As LogLevel, ByVal msg As String)
+
+        Dim print As String = msg
+        LogService.Write(level.ToString(), print)
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]編集ボタン押下時、デバイス設定を更新する
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub EditDeviceButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles EditDeviceButton.Click
+        updateSelectedSlave()
+    End Sub
+
+    ''' <summary>
+    ''' [処理]グリッドの中身がダブルクリックされたとき、デバイス設定を更新する
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    Private Sub dgvDevice_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DeviceGrid.CellDoubleClick
+        updateSelectedSlave()
+    End Sub
+
+    ''' <summary>
+    ''' [処理]選択されているデバイスの詳細ダイアログを開く
+    ''' </summary>
+    Private Sub updateSelectedSlave()
+
+        clearMsg()
+
+        Dim rowIndex As Integer = Me.DeviceListGrid.GetSelectedRowIndex()
+        If rowIndex < 0 Then
+            setMsg(True, "デバイスを選択してください")
+            Return
+        End If
+
+        If DevSetChanged = True Then
+            ' Flush edits into uVal first, because the request below is built from uVal.
+            updateSelectedDevice()
+        End If
+
+        Dim detailContainer As ReadRequest = New ReadRequest()
+        detailContainer.SetName(uVal.DeviceId)
+        detailContainer.SetSlotIndex(uVal.GetLowestAddress())
+
+        ' クローン
+        Dim cloneStatusMapping As IDevice = uVal.GetActualDevice()
+        If IsNothing(cloneStatusMapping) Then
+            detailContainer.SetDevice(Nothing)
+        Else
+            ' The dialog gets the result of Clone() rather than uVal's own device, so it only
+            ' changes uVal through setDeviceFromDetailDialog.
+            detailContainer.SetDevice(cloneStatusMapping.Clone())
+        End If
+
+        Dim a As SelectionDialog = New SelectionDialog(detailContainer)
+        AddHandler a.SelectionConfirmed, AddressOf setDeviceFromDetailDialog
+        ' In observe mode the dialog can be opened for viewing but its confirmation is locked.
+        a.SetConfirmLocked(newGwModeObserv)
+        a.ShowDialog()
+
+    End Sub
+
+    ''' <summary>
+    ''' [処理]詳細ダイアログの結果を反映する
+    ''' </summary>
+    ''' <param name="container"></param>
+    Private Sub setDeviceFromDetailDialog(ByVal container As ReadRequest)
+
+        ' A pending request means a new device to add. Otherwise the dialog edited the device
+        ' currently held in uVal.
+        If container.IsPending() = True Then
+            updateFoundDevice(container)
+        Else
+            updateNotDelFoundDevice(container)
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' [処理]デバイスの追加。
+    ''' </summary>
+    ''' <param name="container"></param>
+    Private Sub updateFoundDevice(ByVal container As ReadRequest)
+
+        ' The dialog was closed without choosing a device, so nothing is added.
+        If container.HasDevice() = False Then
+            Return
+        End If
+
+        ' Add to the model before adding the grid row, so the renumbering and lookup triggered by
+        ' SelectLastRow find the new device at the same index.
+        appSetting.AddDevice(container)
+
+        ' Tableを更新
+        Dim updateRow As DataGridViewRow = DeviceListGrid.CreateRow()
+        updateRow.Cells(1).Value = container.GetName()
+        DeviceListGrid.AddRow(updateRow)
+        DeviceListGrid.SelectLastRow()
+
+        rearrangeSeq()
+
+    End Sub
+    ''' <summary>
+    ''' [処理]デバイスの編集（自身）。
+    ''' </summary>
+    ''' <param name="container"></param>
+    Private Sub updateNotDelFoundDevice(ByVal container As ReadRequest)
+
+        ' 編集
+        uVal.Initialize(container)
+
+        refreshDeviceNames()
+        ' デバイス詳細をリセット
+        setValToForm()
+        ' ステータス表示を更新
+        bin.ShowInfo(uVal.GetActualDevice())
+
+    End Sub
+#End Region
+End Class

@@ -1,0 +1,559 @@
+''' <summary>
+''' Ties the maker and model combo boxes and the two text boxes to one device panel on the owner
+''' form. It keeps one cached panel per device ID string.
+''' </summary>
+Public NotInheritable Class DeviceEditor
+    Private OwnerForm As Form
+    Private MakerComboBox As ComboBox
+    Private NameComboBox As ComboBox
+    Private IdTextbox As TextBox
+    Private Sub2Box As TextBox
+    Private GetValueButton As Button
+
+    Private FocusToLabel As StatusDisplay
+
+    ''' <summary>
+    ''' Panel cache keyed by the device's GetIdString. Panels are reused, so values entered in a
+    ''' panel survive switching to another model and back.
+    ''' </summary>
+    Private NameList As Dictionary(Of String, ILocatable)
+
+    ''' <summary>
+    ''' 現在表示されている機器パネル
+    ''' </summary>
+    Private CurrentController As ILocatable
+
+    Private CurrentRequest As ReadRequest
+
+    ''' <summary>
+    ''' 読み取り専用の場合 True
+    ''' </summary>
+    Private IsLockedByOther As Boolean
+
+    ''' <summary>
+    ''' Stays False until the saved selection has been restored. Until then, combo box change events
+    ''' do not build panels.
+    ''' </summary>
+    Private IsFormStart As Boolean
+
+
+    ''' <summary>
+    ''' コンストラクタ
+    ''' </summary>
+    ''' <param name="aForm"></param>
+    ''' <param name="aMakerComboBox"></param>
+    ''' <param name="aNameComboBox"></param>
+    ''' <param name="aIdTextBox"></param>
+    ''' <param name="aDeviceId2TextBox"></param>
+    ''' <param name="aGetValueButton"></param>
+    ''' <param name="aFocusLabel"></param>
+    ''' <param name="aRequest"></param>
+    Public Sub New(ByRef aForm As Form,
+                   ByRef aMakerComboBox As ComboBox,
+                   ByRef aNameComboBox As ComboBox,
+                   ByRef aIdTextBox As TextBox,
+                   ByRef aDeviceId2TextBox As TextBox,
+                   ByRef aGetValueButton As Button,
+                   ByRef aFocusLabel As Label,
+                   aRequest As ReadRequest)
+        IsLockedByOther = False
+        IsFormStart = False
+
+        OwnerForm = aForm
+        MakerComboBox = aMakerComboBox
+        NameComboBox = aNameComboBox
+        IdTextbox = aIdTextBox
+        Sub2Box = aDeviceId2TextBox
+        FocusToLabel = New StatusDisplay(aFocusLabel)
+        NameList = New Dictionary(Of String, ILocatable)
+        GetValueButton = aGetValueButton
+
+        CurrentRequest = aRequest
+
+    End Sub
+
+    ''' <summary>
+    ''' フォームを読み取り専用にする場合 True
+    ''' </summary>
+    ''' <param name="aIsLocked"></param>
+    Public Sub SetReadOnly(aIsLocked As Boolean)
+        IsLockedByOther = aIsLocked
+
+    End Sub
+
+    ''' <summary>
+    ''' フォーム初期化処理
+    ''' </summary>
+    Public Sub Initialize()
+        ' The order matters: text values first, then makers, then the model list for the selected
+        ' maker, then the restored selection. Enabling comes last.
+        SetDisplayValueByLoad()
+
+        LoadMakers()
+
+        'デバイスメーカーコンボボックスを更新
+        UpdateMakerListInNameComboBox()
+
+        SetDisplayNameByBackup()
+
+        ' Passing True still leaves the controls disabled when the form is read-only.
+        SetFormEnabled(True)
+
+    End Sub
+
+    ''' <summary>
+    ''' 現在有効な設定値を画面に反映する
+    ''' </summary>
+    Private Sub SetDisplayValueByLoad()
+        IdTextbox.Text = CurrentRequest.GetNameOrEmpty()
+
+        Sub2Box.Text = CurrentRequest.GetSlotText()
+
+    End Sub
+
+    ''' <summary>
+    ''' Maker リストを作成
+    ''' </summary>
+    Public Sub LoadMakers()
+        ' The model list stays disabled until a maker list is bound. If there are no makers, it is
+        ' left disabled.
+        NameComboBox.Enabled = False
+
+        Dim lMakersList As List(Of DeviceMaker) = DeviceMaker.GetAllMakerList()
+        If lMakersList.Count = 0 Then
+            Return
+
+        End If
+
+        With MakerComboBox
+            .DataSource = New BindingSource(lMakersList, Nothing)
+            .DisplayMember = StringResolver.GetString(-1407427117)
+            .ValueMember = StringResolver.GetString(-1407427288)
+            .Enabled = True
+
+            ' Each call to LoadMakers attaches one more handler. The model list update then runs
+            ' once per call made.
+            AddHandler .SelectedIndexChanged,
+            Sub()
+                UpdateMakerListInNameComboBox()
+
+            End Sub
+
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' メーカーに応じて表示されている操作対象の機器名一覧を変更するときのイベントで実施する処理
+    ''' </summary>
+    Private Sub UpdateMakerListInNameComboBox()
+        Dim lMakerDevice As DeviceMaker = CType(MakerComboBox.SelectedItem, DeviceMaker)
+        If lMakerDevice.TypeValue = DeviceMaker.NameType.Alvaro Then
+            'OPTEXの場合
+
+            Dim lOpModelList As List(Of AlvaroDeviceInfo) = DeviceCatalog.GetAllDevices()
+            With NameComboBox
+                .DataSource = New BindingSource(lOpModelList, Nothing)
+                .DisplayMember = StringResolver.GetString(-1407427272)
+                .ValueMember = StringResolver.GetString(-1407427319)
+                .Enabled = True
+
+                ' This handler is attached on every switch to this maker. It is removed only when
+                ' a maker without a model list is chosen.
+                AddHandler .SelectedIndexChanged, AddressOf OnDeviceModelChanged
+
+            End With
+
+        ElseIf lMakerDevice.TypeValue = DeviceMaker.NameType.Telvato Then
+            'マスプロの場合
+
+            Dim lTelvatoModelList As List(Of TelvatoDeviceInfo) = TelvatoDeviceCatalog.GetTelvatoDevices()
+            With NameComboBox
+                .DataSource = New BindingSource(lTelvatoModelList, Nothing)
+                .DisplayMember = StringResolver.GetString(-1407427272)
+                .ValueMember = StringResolver.GetString(-1407427319)
+                .Enabled = True
+
+                AddHandler .SelectedIndexChanged, AddressOf OnDeviceModelChanged
+
+            End With
+
+        Else
+            '選択できるものがない場合
+            NameComboBox.DataSource = Nothing
+            NameComboBox.Enabled = False
+            RemoveHandler NameComboBox.SelectedIndexChanged, AddressOf OnDeviceModelChanged
+
+        End If
+
+        ' Rebuilds the panel for the newly bound model. This does nothing while IsFormStart is
+        ' False.
+        SetActualModelItem()
+
+    End Sub
+
+    ''' <summary>
+    ''' 操作対象の機器が変更された場合
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="args"></param>
+    Private Sub OnDeviceModelChanged(sender As Object, args As EventArgs)
+        SetActualModelItem()
+
+    End Sub
+
+    ''' <summary>
+    ''' 機種に応じ、操作対象の機器をセットする
+    ''' </summary>
+    Private Sub SetActualModelItem()
+        ' Selection events fired while the combo boxes are first filled are ignored here.
+        ' SetDisplayNameByBackup shows the first panel itself.
+        If Not IsFormStart Then
+            Return
+
+        End If
+
+        ShowDevicePanel(CreateSelectedDevice())
+
+    End Sub
+
+    ''' <summary>
+    ''' 登録済みの機器を画面に復元する
+    ''' </summary>
+    Private Sub SetDisplayNameByBackup()
+        ' The maker must be selected first, because its change event rebinds the model list that
+        ' the next step selects from.
+        SelectMakerByRequest()
+        SelectModelByRequest()
+
+        Dim lDevice As IDevice = Nothing
+        ' A saved device is shown with its stored settings instead of a fresh device of the
+        ' selected model.
+        If CurrentRequest.HasDevice() Then
+            lDevice = CurrentRequest.GetDevice()
+
+        Else
+            lDevice = CreateSelectedDevice()
+
+        End If
+
+        ShowDevicePanel(lDevice)
+
+        ' Set only after the restored panel is shown, so later combo box changes rebuild the
+        ' panel.
+        IsFormStart = True
+
+    End Sub
+
+    ''' <summary>
+    ''' デバイス選択関係要素の有効・無効を切り替える
+    ''' 読み取り専用の場合はかならず無効
+    ''' </summary>
+    Private Sub SetFormEnabled(aIsEnabled As Boolean)
+        Dim lIsEnabled As Boolean = aIsEnabled
+        ' The read-only state always overrides the requested enabled state.
+        If IsLockedByOther Then
+            lIsEnabled = False
+
+        End If
+
+        MakerComboBox.Enabled = lIsEnabled
+
+        NameComboBox.Enabled = lIsEnabled
+
+        IdTextbox.Enabled = lIsEnabled
+
+        Sub2Box.Enabled = lIsEnabled
+
+    End Sub
+
+    ''' <summary>
+    ''' 選択されているメーカー・機種の機器を生成する
+    ''' </summary>
+    ''' <returns></returns>
+    Private Function CreateSelectedDevice() As IDevice
+        Dim lMaker As [Enum] = CType(MakerComboBox.SelectedValue, [Enum])
+        Dim lModel As [Enum] = CType(NameComboBox.SelectedValue, [Enum])
+
+        ' The model is passed as a plain Enum because each maker uses its own model enum type.
+        Return ActualDeviceFactory.CreateActualDevice(CType(CInt(lMaker), DeviceMaker.NameType), lModel)
+    End Function
+
+    ''' <summary>
+    ''' 機器に対応するパネルを表示する
+    ''' </summary>
+    ''' <param name="aDevice"></param>
+    Public Sub ShowDevicePanel(aDevice As IDevice)
+        Dim lKey As String
+        Dim lNewPanel, lPanel As ILocatable
+        If IsNothing(aDevice) Then
+            Return
+
+        End If
+
+        lKey = aDevice.GetIdString()
+        ' A panel is created only for a key not seen before. This also keeps the Add below from
+        ' meeting a duplicate key.
+        If Not NameList.ContainsKey(lKey) Then
+            lNewPanel = CreatePanel()
+            ' If the maker or model has no panel type, the panel already on screen stays as it is.
+            If IsNothing(lNewPanel) Then
+                Return
+
+            End If
+
+            lNewPanel.SetDevice(aDevice)
+            NameList.Add(lKey, lNewPanel)
+
+        End If
+
+        lPanel = NameList(lKey)
+        ' Only one panel is on the form at a time. The removed panel stays in NameList and is not
+        ' disposed here.
+        If Not IsNothing(CurrentController) Then
+            OwnerForm.Controls.Remove(CType(CurrentController, Control))
+
+        End If
+
+        CurrentController = lPanel
+        OwnerForm.Controls.Add(CType(CurrentController, Control))
+
+    End Sub
+
+    ''' <summary>
+    ''' メーカーに応じたパネルを生成する
+    ''' </summary>
+    ''' <returns></returns>
+    Private Function CreatePanel() As ILocatable
+        Dim lMaker As DeviceMaker = CType(MakerComboBox.SelectedItem, DeviceMaker)
+        Select Case lMaker.TypeValue
+            Case DeviceMaker.NameType.Alvaro
+                Return CreateAlvaroPanel()
+
+            Case DeviceMaker.NameType.Telvato
+                Return CreateTelvatoPanel()
+
+            Case DeviceMaker.NameType.Etc
+                Return CreateEtcPanel()
+
+            Case Else
+                Return Nothing
+
+        End Select
+
+    End Function
+
+    ''' <summary>
+    ''' OPTEX機種のパネルを生成する
+    ''' </summary>
+    ''' <returns></returns>
+    Private Function CreateAlvaroPanel() As ILocatable
+        Dim lValue As [Enum] = CType(NameComboBox.SelectedValue, [Enum])
+        Dim lModel As AlvaroModelNumber
+        Dim lPanel As ILocatable
+        If IsNothing(lValue) Then
+            Return Nothing
+
+        End If
+
+        ' The value is boxed with CObj so it can be converted to the specific model enum.
+        lModel = CType(CObj(lValue), AlvaroModelNumber)
+        Select Case lModel
+            Case AlvaroModelNumber.OWU101S
+                lPanel = New DipSwitchControl()
+
+            Case AlvaroModelNumber.OWU102S
+                lPanel = New DipSwitchControl()
+
+            Case AlvaroModelNumber.OWU201S
+                lPanel = New DipSwitchPanel()
+
+            Case Else
+                Return Nothing
+
+        End Select
+
+        ' The read-only state is applied only when the panel is created. SetReadOnly does not
+        ' update panels already cached.
+        lPanel.SetLocked(IsLockedByOther)
+        ' The panel is placed at the location of the value button.
+        lPanel.SetLocation(GetValueButton.Location)
+
+        Return lPanel
+    End Function
+
+    ''' <summary>
+    ''' マスプロ機種のパネルを生成する
+    ''' </summary>
+    ''' <returns></returns>
+    Private Function CreateTelvatoPanel() As ILocatable
+        Dim lValue As [Enum] = CType(NameComboBox.SelectedValue, [Enum])
+        Dim lModel As TelvatoModelNumber
+        Dim lPanel As ILocatable
+        If IsNothing(lValue) Then
+            Return Nothing
+
+        End If
+
+        lModel = CType(CObj(lValue), TelvatoModelNumber)
+        Select Case lModel
+            Case TelvatoModelNumber.SGTHA
+                lPanel = New DipSwitchPanel2()
+
+            Case TelvatoModelNumber.SGTHACO2
+                lPanel = New DipSwitchPanel2()
+
+            Case Else
+                Return Nothing
+
+        End Select
+
+        lPanel.SetLocked(IsLockedByOther)
+        lPanel.SetLocation(GetValueButton.Location)
+
+        Return lPanel
+    End Function
+
+    ''' <summary>
+    ''' その他機器のパネルを生成する
+    ''' </summary>
+    ''' <returns></returns>
+    Private Function CreateEtcPanel() As ILocatable
+        Dim lPanel As New StatusLabelControl()
+        lPanel.Location = GetValueButton.Location
+
+        Return lPanel
+    End Function
+
+    ''' <summary>
+    ''' 登録済みの機器のメーカーを選択
+    ''' </summary>
+    Private Sub SelectMakerByRequest()
+        If CurrentRequest.HasDevice() Then
+            Dim lMaker As DeviceMaker.NameType = CurrentRequest.GetDevice().Maker
+            MakerComboBox.SelectedValue = lMaker
+
+        Else
+            ' With no saved device, the first maker is selected.
+            MakerComboBox.SelectedIndex = 0
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' 登録済みの機器の機種を選択
+    ''' </summary>
+    Private Sub SelectModelByRequest()
+        If CurrentRequest.HasDevice() Then
+            Dim lModel As [Enum] = CurrentRequest.GetDevice().GetModelNumber()
+            NameComboBox.SelectedValue = lModel
+
+        Else
+            NameComboBox.SelectedIndex = 0
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' 入力内容から登録データを作成する
+    ''' </summary>
+    ''' <param name="aRequest"></param>
+    ''' <param name="aErrorMessage"></param>
+    ''' <returns></returns>
+    Public Function TryBuildConfig(ByRef aRequest As ReadRequest, ByRef aErrorMessage As String) As Boolean
+        If Not IsValidInput() Then
+            Return False
+
+        End If
+
+        ' With no panel shown this returns False without setting aErrorMessage.
+        If IsNothing(CurrentController) Then
+            Return False
+
+        End If
+
+        aRequest = New ReadRequest()
+        With aRequest
+            .SetName(IdTextbox.Text)
+            .SetSlotIndex(GetSlotNumber())
+            .SetDevice(CurrentController.GetDevice())
+        End With
+
+        If CurrentRequest.IsPending() Then
+            aRequest.Reset()
+
+        End If
+
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' 入力値の検証
+    ''' </summary>
+    ''' <returns></returns>
+    Private Function IsValidInput() As Boolean
+        Dim lSlotNo As Integer
+        Dim lText As String
+        If IdTextbox.Text = String.Empty Then
+            FocusToLabel.ShowError(StringResolver.GetString(-1407427305))
+            Return False
+
+        End If
+
+        lText = Sub2Box.Text
+        ' An empty text skips parsing and leaves lSlotNo at 0, which fails the range check below.
+        ' The number is therefore required in practice.
+        If Not lText.Equals(String.Empty) Then
+            If Not Integer.TryParse(lText, lSlotNo) Then
+                FocusToLabel.ShowError(StringResolver.GetString(-1407427210))
+                Return False
+
+            End If
+
+        End If
+
+        ' The accepted range is 30001 to 39999 inclusive. For example, 30001 passes and 40000
+        ' fails.
+        If lSlotNo < 30001 Then
+            FocusToLabel.ShowError(GetRangeMessage())
+            Return False
+
+        ElseIf lSlotNo > 39999 Then
+            FocusToLabel.ShowError(GetRangeMessage())
+            Return False
+
+        End If
+
+        Return True
+    End Function
+
+    Private Function GetRangeMessage() As String
+        ' These bounds must match the ones checked in IsValidInput.
+        Return String.Format(StringResolver.GetString(-1407427411), 30001, 39999)
+    End Function
+
+    ''' <summary>
+    ''' 入力されている番号を返す (未入力・不正の場合は -1)
+    ''' </summary>
+    ''' <returns></returns>
+    Private Function GetSlotNumber() As Integer
+        ' Returns -1 for empty or unparsable text. After IsValidInput has passed, it returns the
+        ' validated number.
+        Dim lText As String = Sub2Box.Text
+        If lText.Equals(String.Empty) Then
+            Return -1
+
+        End If
+
+        Dim lValue As Integer
+        If Not Integer.TryParse(lText, lValue) Then
+            Return -1
+
+        End If
+
+        Return lValue
+    End Function
+
+End Class

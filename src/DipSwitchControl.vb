@@ -1,0 +1,119 @@
+Public NotInheritable Class DipSwitchControl
+    Inherits UserControl
+    Implements ILocatable
+
+
+#Region "Memberes"
+    Private AlvaroDIDev As AlvaroDiDevice
+    Private Ctrl As DeviceStatusText
+    Private isIgnoreEvent As Boolean = False
+#End Region
+
+    Private Property LocatableLocation As Point Implements ILocatable.Location
+        Get
+            Return Me.Location
+        End Get
+        Set(value As Point)
+            Me.Location = value
+        End Set
+    End Property
+
+#Region "Events"
+    Public Sub SetLocked(isAllowed As Boolean)
+        isIgnoreEvent = isAllowed
+    End Sub
+
+    ''' <summary>
+    ''' Each call adds another handler to every checkbox; call DetachHandlers before calling this
+    ''' again. SetLocked must come first, because the lock is applied only here.
+    ''' </summary>
+    Public Function SetModbusParam(dev As IDevice) As Boolean
+        If (IsNothing(dev)) Then
+            AlvaroDIDev = ActualDeviceFactory.CreateAlvaroDiDevice()
+        Else
+            ' The device passed in must be an AlvaroDiDevice.
+            AlvaroDIDev = dev
+        End If
+
+        Ctrl = New DeviceStatusText(AlvaroDIDev)
+
+        ' Checkboxes are loaded from the device before the handlers are attached, so this initial
+        ' load does not write the values back.
+        UpdateDisplay()
+        UpdateGuiByCtrl()
+        AddHandler Switch1CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
+        AddHandler Switch2CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
+        AddHandler Switch3CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
+        AddHandler Switch4CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
+        SetCheckEnabled(True)
+
+        Return True
+    End Function
+
+    Public Sub DetachHandlers()
+        ' Disconnect events
+        RemoveHandler Switch1CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
+        RemoveHandler Switch2CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
+        RemoveHandler Switch3CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
+        RemoveHandler Switch4CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
+    End Sub
+
+#End Region
+
+    Private Sub UpdateDisplay()
+        Dim dis As StatusFlags2 = AlvaroDIDev.GetDipSwitchValue
+
+        Switch1CheckBox.Checked = dis.GetEnabled
+        Switch2CheckBox.Checked = dis.GetActive
+        Switch3CheckBox.Checked = dis.GetSuspended
+        Switch4CheckBox.Checked = dis.GetHidden
+
+    End Sub
+
+    ''' <summary>
+    ''' All four boxes are written together, so changing one switch resends the whole set. The CH1
+    ''' to CH4 mapping must match UpdateDisplay.
+    ''' </summary>
+    Private Sub CheckAD_CheckedChanged(sender As Object, e As EventArgs)
+        ' set
+        Dim dis As New StatusFlags2
+        dis.SetEnabled(Switch1CheckBox.Checked)
+        dis.SetActive(Switch2CheckBox.Checked)
+        dis.SetSuspended(Switch3CheckBox.Checked)
+        dis.SetHidden(Switch4CheckBox.Checked)
+        AlvaroDIDev.SetDipSwitchValue(dis)
+
+        ' Update GUI
+        UpdateGuiByCtrl()
+    End Sub
+
+    Private Sub UpdateGuiByCtrl()
+
+        ValueLabel1.Text = Ctrl.GetAlarmModeText
+        ValueLabel2.Text = Ctrl.GetContactsText
+        ValueLabel3.Text = Ctrl.GetModeDetailText
+        ValueLabel4.Text = Ctrl.GetNoticeText
+        ValueLabel5.Text = Ctrl.GetWatchDogText
+
+    End Sub
+
+    Private Sub SetCheckEnabled(enable As Boolean)
+
+        Dim isEnabled As Boolean = enable
+
+        ' A lock overrides the requested state.
+        If isIgnoreEvent Then
+            isEnabled = False
+        End If
+
+        Switch1CheckBox.Enabled = isEnabled
+        Switch2CheckBox.Enabled = isEnabled
+        Switch3CheckBox.Enabled = isEnabled
+        Switch4CheckBox.Enabled = isEnabled
+    End Sub
+
+    Public Function GetDevice() As IDevice
+        Return AlvaroDIDev
+    End Function
+
+End Class

@@ -1,0 +1,150 @@
+''' <summary>
+''' Wraps the log grid. Newest entries go on top, each row is coloured by log level, and one shared
+''' detail window shows the selected row.
+''' </summary>
+Public NotInheritable Class MessageLogGrid
+    Private m_ViewClass As GridManager
+
+    Private m_LogDetailForm As DeviceForm
+
+    Private Delegate Sub AddMessageHandler(ByVal a_LogItem As LogEntry)
+
+    Public Sub New(ByRef a_DataGridView As DataGridView)
+        m_ViewClass = New GridManager(a_DataGridView)
+        m_ViewClass.AddCellDoubleClick(New GridManager.CellDoubleClickHandler(AddressOf ViewClass_CellDoubleClick))
+        m_ViewClass.AddSelectionChanged(New GridManager.SelectionChangedHandler(AddressOf ViewClass_SelectionChanged))
+        With m_ViewClass
+            .AddColumnDefinition(StringResolver.GetString(-1407433422), StringResolver.GetString(-1407433469), 160, StringResolver.GetString(-1407430613), StringResolver.GetString(-1407430606), String.Empty)
+            .AddColumnDefinition(StringResolver.GetString(-1407433448), StringResolver.GetString(-1407433363), 100, StringResolver.GetString(-1407430613), StringResolver.GetString(-1407430606), String.Empty)
+            .AddColumnDefinition(StringResolver.GetString(-1407433376), StringResolver.GetString(-1407433354), 500, StringResolver.GetString(-1407430442), StringResolver.GetString(-1407430606), String.Empty)
+            .BuildColumns()
+            .SetMaxRows(300)
+            .SetFullRowSelection()
+        End With
+        SetGridRowVisible(2, True)
+    End Sub
+
+    Private Sub ViewClass_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+        ' The row index is read through late-bound property lookups on sender. The resolved names
+        ' must exist on the sender at run time, or CallByName throws here.
+        Dim rowIdx As Integer = CInt(CallByName(CallByName(sender, StringResolver.GetString(-1407433403), CallType.Get), StringResolver.GetString(-1407433389), CallType.Get))
+        ' Selection only refreshes a detail window that is already open and never opens one. A
+        ' negative index means there is no current row and is ignored.
+        If rowIdx < 0 OrElse
+            IsNothing(m_LogDetailForm) OrElse
+            Not m_LogDetailForm.Visible Then
+            Return
+        End If
+        UpdateLogDetailForm(rowIdx)
+    End Sub
+
+    Private Sub ViewClass_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+        Dim rowIdx As Integer = e.RowIndex
+        ' A double-click on the column header gives -1 and is ignored.
+        If rowIdx < 0 Then
+            Return
+        End If
+        ' The window is created once and reused. A double-click while it is visible does nothing,
+        ' so the shown row then changes only through selection.
+        If IsNothing(m_LogDetailForm) Then
+            m_LogDetailForm = New DeviceForm()
+        End If
+        If m_LogDetailForm.Visible Then
+            Return
+        End If
+
+        m_LogDetailForm.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        ' Show is modeless, so the grid stays usable and selection changes keep updating the
+        ' window.
+        m_LogDetailForm.Show()
+        m_LogDetailForm.TopMost = True
+        UpdateLogDetailForm(rowIdx)
+    End Sub
+
+    ''' <summary>
+    ''' Columns 0, 1 and 2 follow the order of the column definitions in the constructor.
+    ''' </summary>
+    Private Sub UpdateLogDetailForm(ByVal a_RowIndex As Integer)
+        Dim _DT As String = String.Empty
+        m_ViewClass.TryGetCellText(a_RowIndex, 0, _DT)
+
+        Dim _LT As String = String.Empty
+        m_ViewClass.TryGetCellText(a_RowIndex, 1, _LT)
+
+        Dim _M As String = String.Empty
+        m_ViewClass.TryGetCellText(a_RowIndex, 2, _M)
+
+        m_LogDetailForm.SetBasicInformation(_DT, _LT, _M)
+    End Sub
+
+    Public Sub SetGridRowVisible(ByVal a_rate As Integer, ByVal a_canChange As Boolean)
+        m_ViewClass.SetColumnAutoFill(a_rate, a_canChange)
+    End Sub
+
+    Public Sub AddMessage(ByVal a_LogItem As LogEntry)
+        AddMessageRow(a_LogItem)
+    End Sub
+
+    ''' <summary>
+    ''' Calls from other threads go to the UI thread through a synchronous Invoke, so the caller
+    ''' waits until the row is added.
+    ''' </summary>
+    Public Sub AddMessageRow(ByVal a_LogItem As LogEntry)
+        If m_ViewClass.GetGrid().InvokeRequired Then
+            m_ViewClass.GetGrid().Invoke(New AddMessageHandler(AddressOf AddMessageRow), New Object() {a_LogItem})
+        Else
+            Dim _DataGridViewRow As DataGridViewRow = m_ViewClass.CreateRow()
+            _DataGridViewRow.Cells(0).Value = a_LogItem.GetDateTimeStr()
+            _DataGridViewRow.Cells(1).Value = a_LogItem.GetLogLevelStr()
+            _DataGridViewRow.Cells(2).Value = a_LogItem.GetMessage()
+            Dim lv As String = a_LogItem.GetLogLevelStr()
+            Dim c As Color
+            ' Matched against the level text written to column 1. WARNING and NOTICE share a
+            ' colour, and any other level, INFO included, stays white.
+            Select Case lv
+                Case LogLevel.FATAL.ToString
+                    c = Drawing.Color.MistyRose
+                Case LogLevel.ERROR.ToString
+                    c = Drawing.Color.Bisque
+                Case LogLevel.WARNING.ToString
+                    c = Drawing.Color.LemonChiffon
+                Case LogLevel.NOTICE.ToString
+                    c = Drawing.Color.LemonChiffon
+                Case Else
+                    c = Drawing.Color.White
+            End Select
+            ' Index 0 is the top, so the list runs newest first. The colour is set after the
+            ' insert because it targets index 0.
+            m_ViewClass.InsertRow(0, _DataGridViewRow)
+            m_ViewClass.SetRowBackColor(0, c)
+        End If
+    End Sub
+
+    Public Sub ClearRows()
+        m_ViewClass.ResetRows()
+    End Sub
+
+    Public Sub OpenLogFolder()
+        Dim a_dirPath As String = LogService.GetStatus()
+        ' If the folder cannot be created, nothing opens and no error is raised.
+        If Not IfNotExistsThenCreateDirectroy(a_dirPath) Then
+            Return
+        End If
+        Process.Start(a_dirPath)
+    End Sub
+
+    ''' <summary>
+    ''' Returns False on any exception from the check or the creation. An existing folder returns
+    ''' True.
+    ''' </summary>
+    Private Function IfNotExistsThenCreateDirectroy(ByVal a_dirPath As String) As Boolean
+        Try
+            If Not IO.Directory.Exists(a_dirPath) Then
+                IO.Directory.CreateDirectory(a_dirPath)
+            End If
+        Catch ex As Exception
+            Return False
+        End Try
+        Return True
+    End Function
+End Class
