@@ -9,7 +9,7 @@ Public Class ActualDeviceFactory
     ''' obj is read late-bound by key, and its ToString must give the device JSON. The concrete
     ''' class is chosen from "Maker" and "ModelNumber" before deserializing.
     ''' </summary>
-    Public Shared Function CreateByObject(ByRef obj As Object) As DeviceBase
+    Public Shared Function CreateByObject(ByRef obj As Object) As IDevice
         Dim typeName As String = Nothing
         Try
             typeName = obj("Maker")
@@ -73,7 +73,7 @@ Public Class ActualDeviceFactory
                     End Select
                 ' Etc has no model numbers, so the model text is read but not checked.
                 Case DeviceMaker.NameType.Etc
-                    Dim dev = JsonConvert.DeserializeObject(Of EtcDevice)(obj.ToString)
+                    Dim dev = JsonConvert.DeserializeObject(Of MakerDevice)(obj.ToString)
                     Return dev
             End Select
         Catch
@@ -87,8 +87,8 @@ Public Class ActualDeviceFactory
     ''' <summary>
     ''' modelNumberType must be a value of makerType's model enum. For Etc it is ignored.
     ''' </summary>
-    Public Shared Function CreateActualDevice(makerType As DeviceMaker.NameType, modelNumberType As [Enum]) As DeviceBase
-        Dim retVal As DeviceBase = Nothing
+    Public Shared Function CreateActualDevice(makerType As DeviceMaker.NameType, modelNumberType As [Enum]) As IDevice
+        Dim retVal As IDevice = Nothing
 
         Select Case makerType
             Case DeviceMaker.NameType.Alvaro
@@ -104,12 +104,12 @@ Public Class ActualDeviceFactory
         Return retVal
     End Function
 
-    Public Shared Function CreateEtcDevice() As EtcDevice
-        Dim obj As New EtcDevice
+    Public Shared Function CreateEtcDevice() As MakerDevice
+        Dim obj As New MakerDevice
         Return obj
     End Function
 
-    Public Shared Function CreateAlvaroDeviceByModelNumber(modelNumber As [Enum]) As DeviceBase
+    Public Shared Function CreateAlvaroDeviceByModelNumber(modelNumber As [Enum]) As IDevice
         If IsNothing(modelNumber) Then
             Return Nothing
         End If
@@ -133,7 +133,7 @@ Public Class ActualDeviceFactory
         Return Nothing
     End Function
 
-    Public Shared Function CreateTelvatoDeviceByModelNumber(modelNumber As [Enum]) As DeviceBase
+    Public Shared Function CreateTelvatoDeviceByModelNumber(modelNumber As [Enum]) As IDevice
         If IsNothing(modelNumber) Then
             Return Nothing
         End If

@@ -2,7 +2,7 @@
 ''' Analog-input device. Its DIP switches carry send type, lamp type and send interval.
 ''' </summary>
 Public Class AlvaroAiDevice
-    Implements DeviceBase
+    Implements IDevice
 
     Private _makerName As DeviceMaker.NameType = DeviceMaker.NameType.Alvaro
     Private _modelNumber As AlvaroModelNumber = AlvaroModelNumber.OWU201S
@@ -13,7 +13,7 @@ Public Class AlvaroAiDevice
     ''' <summary>
     ''' Copies each field. A new field must be added here, or clones lose it.
     ''' </summary>
-    Public Function Clone() As DeviceBase Implements DeviceBase.Clone
+    Public Function Clone() As IDevice Implements IDevice.Clone
         Dim newObj As New AlvaroAiDevice
         With newObj
             .Maker = _makerName
@@ -26,7 +26,7 @@ Public Class AlvaroAiDevice
         Return newObj
     End Function
 
-    Public Property Maker() As DeviceMaker.NameType
+    Public Property Maker() As DeviceMaker.NameType Implements IDevice.Maker
         Get
             Return _makerName
         End Get
@@ -75,21 +75,21 @@ Public Class AlvaroAiDevice
     ''' Builds the switch state from the current settings. SetDipSwitchValue reads the same state
     ''' back.
     ''' </summary>
-    Public Function GetDipSwitchValue() As AlvaroAiDipSwitch
-        Dim result As New AlvaroAiDipSwitch()
+    Public Function GetDipSwitchValue() As StatusFlags
+        Dim result As New StatusFlags()
 
         ' ShowBanner is on only for Ack, so any other SendType reads back as Test.
         If _sendType = AlvaroAiDeviceSettings.SendType.Ack Then
-            result.SetShowBanner(True)
+            result.ShowBanner = True
         Else
-            result.SetShowBanner(False)
+            result.ShowBanner = False
         End If
 
         ' EnableLogging is on only for lamp Non, so any other LampType reads back as Blink.
         If _lampType = AlvaroAiDeviceSettings.LampType.Non Then
-            result.SetEnableLogging(True)
+            result.EnableLogging = True
         Else
-            result.SetEnableLogging(False)
+            result.EnableLogging = False
         End If
 
         GetSendIntervalSwState(result)
@@ -101,34 +101,34 @@ Public Class AlvaroAiDevice
     ''' Interval to switch state: Min15 sets both off, Hour1 sets AutoStart only, Hour6 sets Verbose
     ''' only, and Hour12 sets both on. Any other interval gets the Min15 state.
     ''' </summary>
-    Private Sub GetSendIntervalSwState(ByRef dip As AlvaroAiDipSwitch)
+    Private Sub GetSendIntervalSwState(ByRef dip As StatusFlags)
         Select Case _sendIntervalSecType
             Case AlvaroAiDeviceSettings.SendIntervalMinutesType.Min15
-                dip.SetAutoStart(False)
-                dip.SetVerbose(False)
+                dip.AutoStart = False
+                dip.Verbose = False
             Case AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour1
-                dip.SetAutoStart(True)
-                dip.SetVerbose(False)
+                dip.AutoStart = True
+                dip.Verbose = False
             Case AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour6
-                dip.SetAutoStart(False)
-                dip.SetVerbose(True)
+                dip.AutoStart = False
+                dip.Verbose = True
             Case AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour12
-                dip.SetAutoStart(True)
-                dip.SetVerbose(True)
+                dip.AutoStart = True
+                dip.Verbose = True
             Case Else
-                dip.SetAutoStart(False)
-                dip.SetVerbose(False)
+                dip.AutoStart = False
+                dip.Verbose = False
         End Select
     End Sub
 
-    Public Sub SetDipSwitchValue(vals As AlvaroAiDipSwitch)
-        If vals.GetShowBanner() Then
+    Public Sub SetDipSwitchValue(vals As StatusFlags)
+        If vals.ShowBanner Then
             _sendType = AlvaroAiDeviceSettings.SendType.Ack
         Else
             _sendType = AlvaroAiDeviceSettings.SendType.Test
         End If
 
-        If vals.GetEnableLogging() Then
+        If vals.EnableLogging Then
             _lampType = AlvaroAiDeviceSettings.LampType.Non
         Else
             _lampType = AlvaroAiDeviceSettings.LampType.Blink
@@ -141,19 +141,19 @@ Public Class AlvaroAiDevice
     ''' The four branches cover every AutoStart and Verbose combination, so the interval is always
     ''' replaced.
     ''' </summary>
-    Private Sub ChangeSendInterval(vals As AlvaroAiDipSwitch)
-        If vals.GetAutoStart() = False AndAlso vals.GetVerbose() = False Then
+    Private Sub ChangeSendInterval(vals As StatusFlags)
+        If vals.AutoStart = False AndAlso vals.Verbose = False Then
             _sendIntervalSecType = AlvaroAiDeviceSettings.SendIntervalMinutesType.Min15
-        ElseIf vals.GetAutoStart() AndAlso vals.GetVerbose() = False Then
+        ElseIf vals.AutoStart AndAlso vals.Verbose = False Then
             _sendIntervalSecType = AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour1
-        ElseIf vals.GetAutoStart() = False AndAlso vals.GetVerbose() Then
+        ElseIf vals.AutoStart = False AndAlso vals.Verbose Then
             _sendIntervalSecType = AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour6
-        ElseIf vals.GetAutoStart() AndAlso vals.GetVerbose() Then
+        ElseIf vals.AutoStart AndAlso vals.Verbose Then
             _sendIntervalSecType = AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour12
         End If
     End Sub
 
-    Public Function GetModelNumber() As [Enum] Implements DeviceBase.GetModelNumber
+    Public Function GetModelNumber() As [Enum] Implements IDevice.GetModelNumber
         Return _modelNumber
     End Function
 
@@ -176,8 +176,8 @@ Public Class AlvaroAiDevice
     ''' <summary>
     ''' Part three holds the send type text, which the Telvato device leaves unset.
     ''' </summary>
-    Public Function CreateTextInfo() As DeviceTextInfo Implements DeviceBase.CreateTextInfo
-        Dim tInfo As New DeviceTextInfo
+    Public Function CreateTextInfo() As MessageFields Implements IDevice.CreateTextInfo
+        Dim tInfo As New MessageFields
 
         Dim maker = DeviceMaker.CreateDeviceMakerByMakerType(_makerName)
         If IsNothing(maker) Then
@@ -186,26 +186,26 @@ Public Class AlvaroAiDevice
             tInfo.SetPartOne(maker.Name)
         End If
 
-        Dim mInfo = AlvaroDeviceInfoTable.GetDeviceInfo(_modelNumber)
+        Dim mInfo = DeviceCatalog.GetDeviceInfo(_modelNumber)
         If IsNothing(maker) Then
             tInfo.SetPartTwo(String.Empty)
         Else
             tInfo.SetPartTwo(mInfo.DispName)
         End If
 
-        Dim master As New AlvaroAiTextInfoBuilder(Me)
+        Dim master As New DeviceStatusFormatter(Me)
         tInfo.SetPartThree(master.GetSendTypeText())
         tInfo.SetPartFour(master.GetSendIntervalText())
 
         Return tInfo
     End Function
 
-    Public Function GetIdString() As String Implements DeviceBase.GetIdString
+    Public Function GetIdString() As String Implements IDevice.GetIdString
         ' Maker and model member names joined by an underscore, for example "Alvaro_OWU201S".
         Return $"{_makerName.ToString}_{_modelNumber}"
     End Function
 
-    Public Function CreateBaseInfoMapping(startAddress As Integer) As BasicInfoMapping Implements DeviceBase.CreateBaseInfoMapping
+    Public Function CreateBaseInfoMapping(startAddress As Integer) As BasicInfoMapping Implements IDevice.CreateBaseInfoMapping
         Dim info As New BasicInfoMapping(startAddress)
 
         Return info
@@ -215,31 +215,31 @@ Public Class AlvaroAiDevice
     ''' Four values at consecutive addresses after basicMaxAddress: 107 gives Status 108, Type 109,
     ''' AdValue 110 and Temp 111. With -1, all values keep -1.
     ''' </summary>
-    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As MessageValueMapping Implements DeviceBase.CreateMessageValueMapping
-        Dim vals As New List(Of MessageValueItem)
-        vals.Add(New MessageValueItem("Status", "xxxx", "1"))
-        vals.Add(New MessageValueItem("Type", "x.y", "0.1"))
-        vals.Add(New MessageValueItem("AdValue", "x", "1"))
-        vals.Add(New MessageValueItem("Temp", "xxxx", "1"))
+    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As ParamList Implements IDevice.CreateMessageValueMapping
+        Dim vals As New List(Of CnvParamEntry)
+        vals.Add(New CnvParamEntry("Status", "xxxx", "1"))
+        vals.Add(New CnvParamEntry("Type", "x.y", "0.1"))
+        vals.Add(New CnvParamEntry("AdValue", "x", "1"))
+        vals.Add(New CnvParamEntry("Temp", "xxxx", "1"))
 
-        Dim result As New MessageValueMapping()
+        Dim result As New ParamList()
         Dim address As Integer = basicMaxAddress
-        For Each val In vals
+        For Each item In vals
             If Not (address = -1) Then
                 address += 1
             End If
-            val.Address = address
-            result.AddParam(val)
+            item.Address = address
+            result.AddParam(item)
         Next
 
         Return result
     End Function
 
-    Public Function GetClassName() As String Implements DeviceBase.GetClassName
+    Public Function GetClassName() As String Implements IDevice.GetClassName
         Return MyBase.GetType().ToString
     End Function
 
-    Public Function GetSendIntervalInSec() As Integer Implements DeviceBase.GetSendIntervalInSec
+    Public Function GetSendIntervalInSec() As Integer
         ' The interval's numeric value is taken as minutes, so a member worth 60 gives 3600
         ' seconds.
         Return CInt(_sendIntervalSecType * 60)

@@ -17,7 +17,7 @@ Public NotInheritable Class AlvaroAiMessageHandler
             Return False
         End If
 
-        Dim decodedMessage As ReceivedPacket = message.GetPayload().Decode()
+        Dim decodedMessage As ReceivedPacket = message.GetPayload().GetFirstMessage()
         If IsNothing(decodedMessage) Then
             _basicInfoValidator.SetStatus(ConnectionStatus.MessageNothing)
             Return False
@@ -27,11 +27,11 @@ Public NotInheritable Class AlvaroAiMessageHandler
         ' ones in order.
         _basicInfoValidator.SetStatus(ConnectionStatus.OK)
 
-        If Not _basicInfoValidator.IsValid(decodedMessage) Then
+        If Not _basicInfoValidator.MapMessage(decodedMessage) Then
             _basicInfoValidator.SetStatus(ConnectionStatus.BaseConvertError)
         End If
 
-        If Not _messageValueValidator.IsValid(decodedMessage) Then
+        If Not _messageValueValidator.ApplyValues(decodedMessage) Then
             _basicInfoValidator.SetStatus(ConnectionStatus.MsgConvertError)
         End If
 
@@ -49,7 +49,7 @@ Public NotInheritable Class AlvaroAiMessageHandler
     End Function
 
     Private Function IsAdConverterError(ByVal packet As ReceivedPacket) As Boolean
-        Dim parser As ValueParser = AdConverterService.GetParser(StringResolver.GetString(-1407420276))
+        Dim parser As ValueParser = _messageValueValidator.GetParam(StringResolver.GetString(-1407420276))
         ' A missing parser counts as no converter error.
         If IsNothing(parser) Then
             Return False

@@ -19,26 +19,26 @@ Public NotInheritable Class AlvaroDiDeviceVerifier
         Else
             Dim respData As ReceivedPacket = sfResult.GetPayload().GetFirstMessage()
             If IsNothing(respData) Then
-                Me._basicInfoValidator.SetDeviceLog(ConnectionStatus.MessageNothing)
+                Me._basicInfoValidator.SetStatus(ConnectionStatus.MessageNothing)
                 Return False
             Else
                 If Not Me.IsDataContentMatch(respData) Then
-                    Me._basicInfoValidator.SetDeviceLog(ConnectionStatus.UnmatchPayload)
+                    Me._basicInfoValidator.SetStatus(ConnectionStatus.UnmatchPayload)
                     Return False
                 Else
                     ' OK is logged first, and any conversion or expiry status is logged after it.
-                    Me._basicInfoValidator.SetDeviceLog(ConnectionStatus.OK)
+                    Me._basicInfoValidator.SetStatus(ConnectionStatus.OK)
                     ' 判斷Raw資料是否可以轉成 base
-                    If Not Me._basicInfoValidator.ConvertToBaseData(respData) Then
-                        Me._basicInfoValidator.SetDeviceLog(ConnectionStatus.BaseConvertError)
+                    If Not Me._basicInfoValidator.MapMessage(respData) Then
+                        Me._basicInfoValidator.SetStatus(ConnectionStatus.BaseConvertError)
                     End If
                     ' 判斷Raw資料是否可以轉成 Msg
-                    If Not Me._messageValueValidator.ConvertBaseDataToMsg(respData) Then
-                        Me._basicInfoValidator.SetDeviceLog(ConnectionStatus.MsgConvertError)
+                    If Not Me._messageValueValidator.ApplyValues(respData) Then
+                        Me._basicInfoValidator.SetStatus(ConnectionStatus.MsgConvertError)
                     End If
                     ' 判斷資料是否是過期資料
                     If respData.IsExpired(Me.GetSendIntervalInSec()) Then
-                        Me._basicInfoValidator.SetDeviceLog(ConnectionStatus.ExpiredMessage)
+                        Me._basicInfoValidator.SetStatus(ConnectionStatus.ExpiredMessage)
                     End If
                     Return True
                 End If

@@ -82,7 +82,7 @@ Public NotInheritable Class CollectionController
         For Each poller As DevicePollManager In mPollers
             poller.Dispose()
             ' Unhooked so disposed pollers no longer feed the log.
-            RemoveHandler poller.Log, AddressOf WriteLog
+            RemoveHandler poller.LogNotify, AddressOf WriteLog
         Next
         mPollers.Clear()
     End Sub
@@ -125,7 +125,7 @@ Public NotInheritable Class CollectionController
         mPollers.Clear()
         For Each group As DeviceGroup In mConfig.GroupList
             poller = New DevicePollManager(group)
-            AddHandler poller.Log, AddressOf WriteLog
+            AddHandler poller.LogNotify, AddressOf WriteLog
             If poller.Initialize() Then
                 mPollers.Add(poller)
             End If

@@ -10,12 +10,12 @@ Public NotInheritable Class DeviceAdapter
     End Sub
 
     Public Function GetDevice() As StatusResult
-        Dim result As StatusResult = _driver.GetStatus()
+        Dim result As StatusResult = _driver.LoadSettings()
         Return result
     End Function
 
     Public Function CanHandle(status As StatusResult) As Boolean
-        Dim result As Boolean = _driver.CanHandle(status)
+        Dim result As Boolean = _driver.SaveSettings(status)
         Return result
     End Function
 

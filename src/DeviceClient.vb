@@ -45,10 +45,10 @@ Public Class DeviceClient
   ''' Async Sub, so no caller awaits it or sees its exceptions.
   ''' </summary>
   Private Async Sub ProcessRequest(request As HttpExchange)
-    Await _sigfoxServiceController.ParseResponseAsync(request)
+    Await _sigfoxServiceController.ValidateRequestAsync(request)
 
     Dim message As New EntryList()
-    _sigfoxServiceController.FillEntries(message)
+    _sigfoxServiceController.ValidateRecord(message)
 
     ' If the sessions are stopped or the lookup fails, no result entry is raised.
     If Not DeviceSessions.Dispatch(message) Then
@@ -56,7 +56,7 @@ Public Class DeviceClient
     End If
 
     Dim response As LogEntry
-    response = _sigfoxServiceController.CreateResultEntry()
+    response = _sigfoxServiceController.BuildStatusMessage()
     OnMessage(response)
 
   End Sub

@@ -276,7 +276,7 @@ Public NotInheritable Class DeviceEditor
         Dim lModel As [Enum] = CType(NameComboBox.SelectedValue, [Enum])
 
         ' The model is passed as a plain Enum because each maker uses its own model enum type.
-        Return ActualDeviceFactory.CreateActualDevice(CType(CInt(lMaker), DeviceMaker.NameType), lModel)
+        Return ActualDeviceFactory.CreateActualDevice(CType(CInt(CObj(lMaker)), DeviceMaker.NameType), lModel)
     End Function
 
     ''' <summary>

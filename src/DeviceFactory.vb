@@ -15,7 +15,7 @@ Public NotInheritable Class DeviceFactory
                     Return False
                 End If
                 ' handler stays set even when Verify rejects the record.
-                Return handler.Verify(record)
+                Return handler.LoadMappings(record)
 
             Case StringResolver.GetString(-1407419636)
                 Dim aiDevice As AlvaroAiDevice = DirectCast(record.ActualDeviceInfo, AlvaroAiDevice)
@@ -23,7 +23,7 @@ Public NotInheritable Class DeviceFactory
                 If IsNothing(handler) Then
                     Return False
                 End If
-                Return handler.Verify(record)
+                Return handler.LoadMappings(record)
 
             Case StringResolver.GetString(-1407419543)
                 Dim tempHumDevice As TelvatoTempHumDevice = DirectCast(record.ActualDeviceInfo, TelvatoTempHumDevice)
@@ -31,7 +31,7 @@ Public NotInheritable Class DeviceFactory
                 If IsNothing(handler) Then
                     Return False
                 End If
-                Return handler.Verify(record)
+                Return handler.LoadMappings(record)
 
             ' Unknown types return False without assigning handler, so it keeps the caller's
             ' value.

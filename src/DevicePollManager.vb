@@ -56,7 +56,7 @@ Public NotInheritable Class DevicePollManager
             sigfoxDevice = New DeviceClient(Me._sigfoxDevCtrl.Login, Me._sigfoxDevCtrl.Password, appDevice)
             ' The listener is attached before TryConnect, so any messages raised while connecting
             ' are forwarded.
-            sigfoxDevice.AddMessageListener(New DeviceClient.MessageHandler(AddressOf Me.PassthroughSigfoxDeviceLogNotify))
+            AddHandler sigfoxDevice.MessageReceived, New DeviceClient.MessageHandler(AddressOf Me.PassthroughSigfoxDeviceLogNotify)
             ' Devices that fail to connect are dropped. True is still returned even if none
             ' connected, and Start reports that case.
             If (sigfoxDevice.TryConnect() = False) Then

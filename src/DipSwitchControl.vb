@@ -18,8 +18,16 @@ Public NotInheritable Class DipSwitchControl
         End Set
     End Property
 
+    Private Function GetLocation() As Point Implements ILocatable.GetLocation
+        Return Me.Location
+    End Function
+
+    Private Sub SetLocation(pt As Point) Implements ILocatable.SetLocation
+        Me.Location = pt
+    End Sub
+
 #Region "Events"
-    Public Sub SetLocked(isAllowed As Boolean)
+    Public Sub SetLocked(isAllowed As Boolean) Implements ILocatable.SetLocked
         isIgnoreEvent = isAllowed
     End Sub
 
@@ -27,7 +35,7 @@ Public NotInheritable Class DipSwitchControl
     ''' Each call adds another handler to every checkbox; call DetachHandlers before calling this
     ''' again. SetLocked must come first, because the lock is applied only here.
     ''' </summary>
-    Public Function SetModbusParam(dev As IDevice) As Boolean
+    Public Function SetModbusParam(dev As IDevice) As Boolean Implements ILocatable.SetDevice
         If (IsNothing(dev)) Then
             AlvaroDIDev = ActualDeviceFactory.CreateAlvaroDiDevice()
         Else
@@ -112,7 +120,7 @@ Public NotInheritable Class DipSwitchControl
         Switch4CheckBox.Enabled = isEnabled
     End Sub
 
-    Public Function GetDevice() As IDevice
+    Public Function GetDevice() As IDevice Implements ILocatable.GetDevice
         Return AlvaroDIDev
     End Function
 

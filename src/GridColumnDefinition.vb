@@ -75,6 +75,32 @@ Public NotInheritable Class GridColumnDefinition
         Me.SetVisible(visible)
     End Sub
 
+    ''' <summary>
+    ''' Column type of a read-only text column. The log grid passes this same resource string.
+    ''' </summary>
+    Public Shared Function GetIdTextBox() As String
+        Return StringResolver.GetString(-1407430606)
+    End Function
+
+    ''' <summary>
+    ''' Column type of an editable text column.
+    ''' </summary>
+    Public Shared Function GetIdTextBoxRw() As String
+        Return "Default"
+    End Function
+
+    Public Shared Function GetIdButton() As String
+        Return "Button"
+    End Function
+
+    Public Shared Function GetIdComboBox() As String
+        Return "ComboBox"
+    End Function
+
+    Public Shared Function GetIdCheckBox() As String
+        Return "CheckBox"
+    End Function
+
     Public Function GetHeaderText() As String
         Return Me._headerText
     End Function

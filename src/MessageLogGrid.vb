@@ -11,8 +11,8 @@ Public NotInheritable Class MessageLogGrid
 
     Public Sub New(ByRef a_DataGridView As DataGridView)
         m_ViewClass = New GridManager(a_DataGridView)
-        m_ViewClass.AddCellDoubleClick(New GridManager.CellDoubleClickHandler(AddressOf ViewClass_CellDoubleClick))
-        m_ViewClass.AddSelectionChanged(New GridManager.SelectionChangedHandler(AddressOf ViewClass_SelectionChanged))
+        AddHandler m_ViewClass.CellDoubleClick, AddressOf ViewClass_CellDoubleClick
+        AddHandler m_ViewClass.SelectionChanged, AddressOf ViewClass_SelectionChanged
         With m_ViewClass
             .AddColumnDefinition(StringResolver.GetString(-1407433422), StringResolver.GetString(-1407433469), 160, StringResolver.GetString(-1407430613), StringResolver.GetString(-1407430606), String.Empty)
             .AddColumnDefinition(StringResolver.GetString(-1407433448), StringResolver.GetString(-1407433363), 100, StringResolver.GetString(-1407430613), StringResolver.GetString(-1407430606), String.Empty)
@@ -74,7 +74,7 @@ Public NotInheritable Class MessageLogGrid
         Dim _M As String = String.Empty
         m_ViewClass.TryGetCellText(a_RowIndex, 2, _M)
 
-        m_LogDetailForm.SetBasicInformation(_DT, _LT, _M)
+        m_LogDetailForm.SetLogInfo(_DT, _LT, _M)
     End Sub
 
     Public Sub SetGridRowVisible(ByVal a_rate As Integer, ByVal a_canChange As Boolean)
@@ -90,8 +90,8 @@ Public NotInheritable Class MessageLogGrid
     ''' waits until the row is added.
     ''' </summary>
     Public Sub AddMessageRow(ByVal a_LogItem As LogEntry)
-        If m_ViewClass.GetGrid().InvokeRequired Then
-            m_ViewClass.GetGrid().Invoke(New AddMessageHandler(AddressOf AddMessageRow), New Object() {a_LogItem})
+        If m_ViewClass.GetGridControl().InvokeRequired Then
+            m_ViewClass.GetGridControl().Invoke(New AddMessageHandler(AddressOf AddMessageRow), New Object() {a_LogItem})
         Else
             Dim _DataGridViewRow As DataGridViewRow = m_ViewClass.CreateRow()
             _DataGridViewRow.Cells(0).Value = a_LogItem.GetDateTimeStr()

@@ -149,9 +149,9 @@ Partial Public NotInheritable Class ModbusGroupsForm
         With _cDataGridView
             ' Column order fixes the cell indices used in showSigfoxGroupList: 0 name, 1 interval,
             ' 2 device count.
-            Call .AddColumnDefinition("GroupName", "グループ名", 318, "Text", "MiddleLeft", String.Empty)
-            Call .AddColumnDefinition("Interval", "更新周期", 110, "Text", "MiddleLeft", String.Empty)
-            Call .AddColumnDefinition("DeviceCount", "デバイス数", 110, "Text", "MiddleLeft", String.Empty)
+            Call .AddColumnDefinition("GroupName", "グループ名", 318, "Text", GridColumnDefinition.GetIdTextBox(), String.Empty)
+            Call .AddColumnDefinition("Interval", "更新周期", 110, "Text", GridColumnDefinition.GetIdTextBox(), String.Empty)
+            Call .AddColumnDefinition("DeviceCount", "デバイス数", 110, "Text", GridColumnDefinition.GetIdTextBox(), String.Empty)
             Call .BuildColumns()
         End With
 
@@ -436,7 +436,7 @@ Partial Public NotInheritable Class ModbusGroupsForm
     ''' overwrites it in place. An add appends the group and reselects the previously selected row,
     ''' not the new one. A cancel only reruns checkLicense to reset the status and Save.
     ''' </summary>
-    Private Sub _deviceConfigForm_GroupControl(ByVal group As DeviceGroup, ByVal isAdd As Boolean, ByVal cancelled As Boolean) Handles _deviceConfigForm.GroupControl
+    Private Sub _deviceConfigForm_GroupControl(ByVal group As DeviceGroup, ByVal isAdd As Boolean, ByVal cancelled As Boolean) Handles _deviceConfigForm.SaveHandler
 
         If cancelled Then
             ' キャンセル

@@ -10,7 +10,7 @@ Public NotInheritable Class RegistrySettingsStore
     ''' If the key is missing or reading fails, the defaults are False, an empty path and 0. Values
     ''' read before a failure are kept.
     ''' </summary>
-    Public Function LoadSettings() As StatusResult
+    Public Overrides Function LoadSettings() As StatusResult
         Dim reg As RegistryKey = Nothing
         Dim isEnableAuto As Boolean = False
         Dim savedPath As String = String.Empty
@@ -63,7 +63,7 @@ E_EXIT:
         Return New StatusResult(isEnableAuto, savedPath, initId)
     End Function
 
-    Public Function SaveSettings(ByVal data As StatusResult) As Boolean
+    Public Overrides Function SaveSettings(ByVal data As StatusResult) As Boolean
         Dim reg As RegistryKey = Nothing
 
         Try

@@ -3,6 +3,8 @@ Option Explicit On
 
 Imports System
 
+Namespace My.Resources
+
 '''<summary>
 '''  A strongly-typed resource class, for looking up localized strings, etc.
 '''</summary>
@@ -33,4 +35,72 @@ Friend Module Resources2
     Friend Sub SetResourceCulture(ByVal value As Global.System.Globalization.CultureInfo)
         resourceCulture = value
     End Sub
+
+    Friend ReadOnly Property sDecimal() As String
+        Get
+            Return GetResourceManager().GetString("sDecimal", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sHexa() As String
+        Get
+            Return GetResourceManager().GetString("sHexa", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sDefaultFileNameCfg() As String
+        Get
+            Return GetResourceManager().GetString("sDefaultFileNameCfg", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sErrEmptyList() As String
+        Get
+            Return GetResourceManager().GetString("sErrEmptyList", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sFailedToOpenText() As String
+        Get
+            Return GetResourceManager().GetString("sFailedToOpenText", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sModFileTypeJcfg() As String
+        Get
+            Return GetResourceManager().GetString("sModFileTypeJcfg", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sOpenFile() As String
+        Get
+            Return GetResourceManager().GetString("sOpenFile", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sReadFileErrorIntro() As String
+        Get
+            Return GetResourceManager().GetString("sReadFileErrorIntro", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sReadFileIncorrectRegistered() As String
+        Get
+            Return GetResourceManager().GetString("sReadFileIncorrectRegistered", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sRegFileName() As String
+        Get
+            Return GetResourceManager().GetString("sRegFileName", resourceCulture)
+        End Get
+    End Property
+
+    Friend ReadOnly Property sWriteFailedText() As String
+        Get
+            Return GetResourceManager().GetString("sWriteFailedText", resourceCulture)
+        End Get
+    End Property
 End Module
+
+End Namespace

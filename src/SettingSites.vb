@@ -204,8 +204,8 @@ Public NotInheritable Class DeviceConfig
         _GroupList = gl
 
         Dim ml = New List(Of ModbusEndpoint)
-        For Each ms In st.ModbusList
-            ml.Add(New ModbusEndpoint(ms))
+        For Each endpoint In st.ModbusList
+            ml.Add(New ModbusEndpoint(endpoint))
         Next
         _ModbusList = ml
 

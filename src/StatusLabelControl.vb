@@ -20,6 +20,19 @@ Public NotInheritable Class StatusLabelControl
         _isEnabled = enabled
     End Sub
 
+    Private Sub SetLocked(ByVal isLocked As Boolean) Implements ILocatable.SetLocked
+        SetIsEnabled(Not isLocked)
+    End Sub
+
+    Private Property LocatableLocation As System.Drawing.Point Implements ILocatable.Location
+        Get
+            Return Me.Location
+        End Get
+        Set(value As System.Drawing.Point)
+            Me.Location = value
+        End Set
+    End Property
+
     ''' <summary>
     ''' 表示位置を取得するメソッド
     ''' </summary>
@@ -42,7 +55,7 @@ Public NotInheritable Class StatusLabelControl
     ''' Nothing is replaced by the factory device. Any other IDevice must be a MakerDevice, or
     ''' DirectCast throws an uncaught InvalidCastException.
     ''' </summary>
-    Public Function UpdateDeviceInfo(ByVal device As IDevice) As Boolean
+    Public Function UpdateDeviceInfo(ByVal device As IDevice) As Boolean Implements ILocatable.SetDevice
         If IsNothing(device) Then
             _device = SigfoxModbusGW.ActualDeviceFactory.CreateEtcDevice()
         Else
@@ -52,7 +65,7 @@ Public NotInheritable Class StatusLabelControl
         Return True
     End Function
 
-    Public Function GetDevice() As IDevice
+    Public Function GetDevice() As IDevice Implements ILocatable.GetDevice
         Dim info As IDevice = _device
 
         Return info

@@ -2,7 +2,7 @@
 ''' Temperature and humidity device. Its only DIP-controlled setting is the send interval.
 ''' </summary>
 Public Class TelvatoTempHumDevice
-    Implements DeviceBase
+    Implements IDevice
 
     Private _makerName As DeviceMaker.NameType = DeviceMaker.NameType.Telvato
     Private _modelNumber As TelvatoModelNumber = TelvatoModelNumber.SGTHA
@@ -11,7 +11,7 @@ Public Class TelvatoTempHumDevice
     ''' <summary>
     ''' Copies each field. A new field must be added here, or clones lose it.
     ''' </summary>
-    Public Function Clone() As DeviceBase Implements DeviceBase.Clone
+    Public Function Clone() As IDevice Implements IDevice.Clone
         Dim newObj As New TelvatoTempHumDevice
         With newObj
             .Maker = _makerName
@@ -22,7 +22,7 @@ Public Class TelvatoTempHumDevice
         Return newObj
     End Function
 
-    Public Property Maker() As DeviceMaker.NameType
+    Public Property Maker() As DeviceMaker.NameType Implements IDevice.Maker
         Get
             Return _makerName
         End Get
@@ -49,8 +49,8 @@ Public Class TelvatoTempHumDevice
         End Set
     End Property
 
-    Public Function GetDipSwitchValue() As TelvatoDipSwitch
-        Dim result As New TelvatoDipSwitch()
+    Public Function GetDipSwitchValue() As ConnectionFlags
+        Dim result As New ConnectionFlags()
 
         GetSendIntervalSwState(result)
 
@@ -62,7 +62,7 @@ Public Class TelvatoTempHumDevice
     ''' only, Hour1 sets Synchronized only, and Hour2 sets both off. Any other interval gets the
     ''' Min15 state.
     ''' </summary>
-    Private Sub GetSendIntervalSwState(ByRef dip As TelvatoDipSwitch)
+    Private Sub GetSendIntervalSwState(ByRef dip As ConnectionFlags)
         Select Case _sendIntervalSecType
             Case TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Min15
                 dip.SetIsConnected(True)
@@ -82,7 +82,7 @@ Public Class TelvatoTempHumDevice
         End Select
     End Sub
 
-    Public Sub SetDipSwitchValue(vals As TelvatoDipSwitch)
+    Public Sub SetDipSwitchValue(vals As ConnectionFlags)
         ChangeSendInterval(vals)
     End Sub
 
@@ -90,7 +90,7 @@ Public Class TelvatoTempHumDevice
     ''' Inverse of GetSendIntervalSwState. The four branches cover every switch combination, so the
     ''' interval is always replaced.
     ''' </summary>
-    Private Sub ChangeSendInterval(vals As TelvatoDipSwitch)
+    Private Sub ChangeSendInterval(vals As ConnectionFlags)
         If vals.GetIsConnected() AndAlso vals.GetIsSynchronized() Then
             _sendIntervalSecType = TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Min15
         ElseIf vals.GetIsConnected() AndAlso vals.GetIsSynchronized() = False Then
@@ -102,15 +102,15 @@ Public Class TelvatoTempHumDevice
         End If
     End Sub
 
-    Public Function GetModelNumber() As [Enum] Implements DeviceBase.GetModelNumber
+    Public Function GetModelNumber() As [Enum] Implements IDevice.GetModelNumber
         Return _modelNumber
     End Function
 
     ''' <summary>
     ''' Fills parts one, two and four. Part three is left unset for this device.
     ''' </summary>
-    Public Function CreateTextInfo() As DeviceTextInfo Implements DeviceBase.CreateTextInfo
-        Dim tInfo As New DeviceTextInfo
+    Public Function CreateTextInfo() As MessageFields Implements IDevice.CreateTextInfo
+        Dim tInfo As New MessageFields
 
         Dim maker = DeviceMaker.CreateDeviceMakerByMakerType(_makerName)
         If IsNothing(maker) Then
@@ -119,25 +119,25 @@ Public Class TelvatoTempHumDevice
             tInfo.SetPartOne(maker.Name)
         End If
 
-        Dim mInfo = TelvatoDeviceInfoTable.GetTelvatoDeviceInfo(_modelNumber)
+        Dim mInfo = TelvatoDeviceCatalog.GetTelvatoDeviceInfo(_modelNumber)
         If IsNothing(maker) Then
             tInfo.SetPartTwo(String.Empty)
         Else
             tInfo.SetPartTwo(mInfo.DispName)
         End If
 
-        Dim master As New TelvatoTextInfoBuilder(Me)
+        Dim master As New SendIntervalLabel(Me)
         tInfo.SetPartFour(master.GetSendIntervalText())
 
         Return tInfo
     End Function
 
-    Public Function GetIdString() As String Implements DeviceBase.GetIdString
+    Public Function GetIdString() As String Implements IDevice.GetIdString
         ' Maker and model member names joined by an underscore, for example "Telvato_SGTHA".
         Return $"{_makerName.ToString}_{_modelNumber}"
     End Function
 
-    Public Function CreateBaseInfoMapping(startAddress As Integer) As BasicInfoMapping Implements DeviceBase.CreateBaseInfoMapping
+    Public Function CreateBaseInfoMapping(startAddress As Integer) As BasicInfoMapping Implements IDevice.CreateBaseInfoMapping
         Dim info As New BasicInfoMapping(startAddress)
 
         Return info
@@ -147,35 +147,35 @@ Public Class TelvatoTempHumDevice
     ''' Gives each value the next address after basicMaxAddress. For example, 107 yields LowTemp
     ''' 108, Temp 109 and Hum 110, plus Co2 111 on SGTHACO2. With -1, every value keeps -1.
     ''' </summary>
-    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As MessageValueMapping Implements DeviceBase.CreateMessageValueMapping
-        Dim vals As New List(Of MessageValueItem)
-        vals.Add(New MessageValueItem("LowTemp", "xx.y℃", "1"))
-        vals.Add(New MessageValueItem("Temp", "xx.y℃", "1"))
-        vals.Add(New MessageValueItem("Hum", "xx.yyyy", "0.0001"))
+    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As ParamList Implements IDevice.CreateMessageValueMapping
+        Dim vals As New List(Of CnvParamEntry)
+        vals.Add(New CnvParamEntry("LowTemp", "xx.y℃", "1"))
+        vals.Add(New CnvParamEntry("Temp", "xx.y℃", "1"))
+        vals.Add(New CnvParamEntry("Hum", "xx.yyyy", "0.0001"))
         ' Only SGTHACO2 reports Co2, so its mapping is one address longer.
         If _modelNumber = TelvatoModelNumber.SGTHACO2 Then
-            vals.Add(New MessageValueItem("Co2", "xx.y kgCo2/年", "0.1"))
+            vals.Add(New CnvParamEntry("Co2", "xx.y kgCo2/年", "0.1"))
         End If
 
-        Dim result As New MessageValueMapping()
+        Dim result As New ParamList()
         Dim address As Integer = basicMaxAddress
-        For Each val In vals
+        For Each item In vals
             If Not (address = -1) Then
                 address += 1
             End If
-            val.Address = address
-            result.AddParam(val)
+            item.Address = address
+            result.AddParam(item)
         Next
 
         Return result
     End Function
 
-    Public Function GetClassName() As String Implements DeviceBase.GetClassName
+    Public Function GetClassName() As String Implements IDevice.GetClassName
         ' GetType returns the runtime type, so this is the concrete class's full name.
         Return MyBase.GetType().ToString
     End Function
 
-    Public Function GetSendIntervalInSec() As Integer Implements DeviceBase.GetSendIntervalInSec
+    Public Function GetSendIntervalInSec() As Integer
         ' The interval enum's numeric value is taken as minutes, so a member whose value is 15
         ' gives 900 seconds.
         Return CInt(_sendIntervalSecType * 60)

@@ -16,7 +16,7 @@ Public NotInheritable Class TelvatoTempHumMessageHandler
             Return False
         End If
 
-        Dim decodedMessage As ReceivedPacket = message.GetPayload().Decode()
+        Dim decodedMessage As ReceivedPacket = message.GetPayload().GetFirstMessage()
         If IsNothing(decodedMessage) Then
             _basicInfoValidator.SetStatus(ConnectionStatus.MessageNothing)
             Return False
@@ -26,11 +26,11 @@ Public NotInheritable Class TelvatoTempHumMessageHandler
         ' so an expired message reports ExpiredMessage even after a conversion error.
         _basicInfoValidator.SetStatus(ConnectionStatus.OK)
 
-        If Not _basicInfoValidator.IsValid(decodedMessage) Then
+        If Not _basicInfoValidator.MapMessage(decodedMessage) Then
             _basicInfoValidator.SetStatus(ConnectionStatus.BaseConvertError)
         End If
 
-        If Not _messageValueValidator.IsValid(decodedMessage) Then
+        If Not _messageValueValidator.ApplyValues(decodedMessage) Then
             _basicInfoValidator.SetStatus(ConnectionStatus.MsgConvertError)
         End If
 

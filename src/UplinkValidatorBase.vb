@@ -11,7 +11,7 @@ Public MustInherit Class UplinkValidatorBase
     Protected _request As HttpExchange
 
     <DebuggerStepThrough>
-    Public MustOverride Function ValidateRequestAsync(ByVal a_request As HttpExchange) As Task(Of Boolean)
+    Public MustOverride Overrides Function ValidateRequestAsync(ByVal a_request As HttpExchange) As Task(Of Boolean)
 
     Public Sub New()
         _basicInfoValidator = New MessageMapper()
@@ -22,7 +22,7 @@ Public MustInherit Class UplinkValidatorBase
     ''' Both mappings must load, and any exception becomes False. Basic info is mapped first, so if
     ''' it fails the value mapping is never loaded.
     ''' </summary>
-    Public Function LoadMappings(ByVal a_AppDataFileContent As DeviceRecord) As Boolean
+    Public Overrides Function LoadMappings(ByVal a_AppDataFileContent As DeviceRecord) As Boolean
         m_AppDataFileContent = a_AppDataFileContent
         Try
             If Not _basicInfoValidator.MapBasicInfo(m_AppDataFileContent.BasicInfoMapping) Then
@@ -59,7 +59,7 @@ Public MustInherit Class UplinkValidatorBase
     ''' Basic entries are collected before message values are written. A failure in either returns
     ''' False.
     ''' </summary>
-    Public Function ValidateRecord(ByRef a_entries As EntryList) As Boolean
+    Public Overrides Function ValidateRecord(ByRef a_entries As EntryList) As Boolean
         If Not _basicInfoValidator.CollectEntries(a_entries) Then
             Return False
         End If
@@ -74,7 +74,7 @@ Public MustInherit Class UplinkValidatorBase
     ''' The OK, expired and converter-error branches read the stored exchange, so RunValidationAsync
     ''' must have run first.
     ''' </summary>
-    Public Function BuildStatusMessage() As LogEntry
+    Public Overrides Function BuildStatusMessage() As LogEntry
         Dim message As String = String.Empty
         Dim status As ConnectionStatus = _basicInfoValidator.GetStatus()
         ' OK logs as INFO. Expired and converter-error messages still log their values, but as

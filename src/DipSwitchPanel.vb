@@ -1,0 +1,103 @@
+''' <summary>
+''' DIP switch panel of the analog-input model (OWU201S): send type, lamp and send interval
+''' switches, with the texts of the current settings.
+''' </summary>
+Public NotInheritable Class DipSwitchPanel
+    Inherits UserControl
+    Implements ILocatable
+
+    Private AlvaroAIDev As AlvaroAiDevice
+    Private Ctrl As DeviceStatusFormatter
+    Private isIgnoreEvent As Boolean = False
+
+    Private Property LocatableLocation As Point Implements ILocatable.Location
+        Get
+            Return Me.Location
+        End Get
+        Set(value As Point)
+            Me.Location = value
+        End Set
+    End Property
+
+    Private Function GetLocation() As Point Implements ILocatable.GetLocation
+        Return Me.Location
+    End Function
+
+    Private Sub SetLocation(pt As Point) Implements ILocatable.SetLocation
+        Me.Location = pt
+    End Sub
+
+    Public Sub SetLocked(isAllowed As Boolean) Implements ILocatable.SetLocked
+        isIgnoreEvent = isAllowed
+    End Sub
+
+    ''' <summary>
+    ''' Nothing is replaced by a new AI device. The lock set by SetLocked is applied here.
+    ''' </summary>
+    Public Function SetModbusParam(dev As IDevice) As Boolean Implements ILocatable.SetDevice
+        If (IsNothing(dev)) Then
+            AlvaroAIDev = ActualDeviceFactory.CreateAlvaroAiDevice()
+        Else
+            ' The device passed in must be an AlvaroAiDevice.
+            AlvaroAIDev = dev
+        End If
+
+        Ctrl = New DeviceStatusFormatter(AlvaroAIDev)
+
+        ' Loaded before the handlers are attached, so the load does not write the values back.
+        UpdateDisplay()
+        UpdateGuiByCtrl()
+        AddHandler SendTypeCheckBox.CheckedChanged, AddressOf CheckAI_CheckedChanged
+        AddHandler LampCheckBox.CheckedChanged, AddressOf CheckAI_CheckedChanged
+        AddHandler Interval1CheckBox.CheckedChanged, AddressOf CheckAI_CheckedChanged
+        AddHandler Interval2CheckBox.CheckedChanged, AddressOf CheckAI_CheckedChanged
+        SetCheckEnabled(True)
+
+        Return True
+    End Function
+
+    Private Sub UpdateDisplay()
+        Dim dis As StatusFlags = AlvaroAIDev.GetDipSwitchValue
+
+        SendTypeCheckBox.Checked = dis.ShowBanner
+        LampCheckBox.Checked = dis.EnableLogging
+        Interval1CheckBox.Checked = dis.AutoStart
+        Interval2CheckBox.Checked = dis.Verbose
+    End Sub
+
+    Private Sub CheckAI_CheckedChanged(sender As Object, e As EventArgs)
+        Dim dis As New StatusFlags
+        dis.ShowBanner = SendTypeCheckBox.Checked
+        dis.EnableLogging = LampCheckBox.Checked
+        dis.AutoStart = Interval1CheckBox.Checked
+        dis.Verbose = Interval2CheckBox.Checked
+        AlvaroAIDev.SetDipSwitchValue(dis)
+
+        UpdateGuiByCtrl()
+    End Sub
+
+    Private Sub UpdateGuiByCtrl()
+        SendTypeValueLabel.Text = Ctrl.GetSendTypeText
+        LampValueLabel.Text = Ctrl.GetLampText
+        IntervalValueLabel.Text = Ctrl.GetSendIntervalText
+    End Sub
+
+    Private Sub SetCheckEnabled(enable As Boolean)
+        Dim isEnabled As Boolean = enable
+
+        ' A lock overrides the requested state.
+        If isIgnoreEvent Then
+            isEnabled = False
+        End If
+
+        SendTypeCheckBox.Enabled = isEnabled
+        LampCheckBox.Enabled = isEnabled
+        Interval1CheckBox.Enabled = isEnabled
+        Interval2CheckBox.Enabled = isEnabled
+    End Sub
+
+    Public Function GetDevice() As IDevice Implements ILocatable.GetDevice
+        Return AlvaroAIDev
+    End Function
+
+End Class

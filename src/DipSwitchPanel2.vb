@@ -1,0 +1,94 @@
+''' <summary>
+''' DIP switch panel of the temperature and humidity models (SGTHA, SGTHACO2): the two send
+''' interval switches, with the text of the current interval.
+''' </summary>
+Public NotInheritable Class DipSwitchPanel2
+    Inherits UserControl
+    Implements ILocatable
+
+    Private TelvatoDev As TelvatoTempHumDevice
+    Private Ctrl As SendIntervalLabel
+    Private isIgnoreEvent As Boolean = False
+
+    Private Property LocatableLocation As Point Implements ILocatable.Location
+        Get
+            Return Me.Location
+        End Get
+        Set(value As Point)
+            Me.Location = value
+        End Set
+    End Property
+
+    Private Function GetLocation() As Point Implements ILocatable.GetLocation
+        Return Me.Location
+    End Function
+
+    Private Sub SetLocation(pt As Point) Implements ILocatable.SetLocation
+        Me.Location = pt
+    End Sub
+
+    Public Sub SetLocked(isAllowed As Boolean) Implements ILocatable.SetLocked
+        isIgnoreEvent = isAllowed
+    End Sub
+
+    ''' <summary>
+    ''' Nothing is replaced by a new temperature and humidity device. The lock set by SetLocked is
+    ''' applied here.
+    ''' </summary>
+    Public Function SetModbusParam(dev As IDevice) As Boolean Implements ILocatable.SetDevice
+        If (IsNothing(dev)) Then
+            TelvatoDev = ActualDeviceFactory.CreateTelvatoTempHumDevice()
+        Else
+            ' The device passed in must be a TelvatoTempHumDevice.
+            TelvatoDev = dev
+        End If
+
+        Ctrl = New SendIntervalLabel(TelvatoDev)
+
+        ' Loaded before the handlers are attached, so the load does not write the values back.
+        UpdateDisplay()
+        UpdateGuiByCtrl()
+        AddHandler Switch1CheckBox.CheckedChanged, AddressOf CheckTH_CheckedChanged
+        AddHandler Switch2CheckBox.CheckedChanged, AddressOf CheckTH_CheckedChanged
+        SetCheckEnabled(True)
+
+        Return True
+    End Function
+
+    Private Sub UpdateDisplay()
+        Dim dis As ConnectionFlags = TelvatoDev.GetDipSwitchValue
+
+        Switch1CheckBox.Checked = dis.GetIsConnected
+        Switch2CheckBox.Checked = dis.GetIsSynchronized
+    End Sub
+
+    Private Sub CheckTH_CheckedChanged(sender As Object, e As EventArgs)
+        Dim dis As New ConnectionFlags
+        dis.SetIsConnected(Switch1CheckBox.Checked)
+        dis.SetIsSynchronized(Switch2CheckBox.Checked)
+        TelvatoDev.SetDipSwitchValue(dis)
+
+        UpdateGuiByCtrl()
+    End Sub
+
+    Private Sub UpdateGuiByCtrl()
+        IntervalValueLabel.Text = Ctrl.GetSendIntervalText
+    End Sub
+
+    Private Sub SetCheckEnabled(enable As Boolean)
+        Dim isEnabled As Boolean = enable
+
+        ' A lock overrides the requested state.
+        If isIgnoreEvent Then
+            isEnabled = False
+        End If
+
+        Switch1CheckBox.Enabled = isEnabled
+        Switch2CheckBox.Enabled = isEnabled
+    End Sub
+
+    Public Function GetDevice() As IDevice Implements ILocatable.GetDevice
+        Return TelvatoDev
+    End Function
+
+End Class

@@ -1,0 +1,75 @@
+''' <summary>
+''' Main window: starts logging, the log grid and the collection, and hands the buttons and menus
+''' to the classes that do the work.
+''' </summary>
+Public Class MainForm
+
+    Private mLogService As LogService
+    Private mLogGrid As MessageLogGrid
+    Private mController As CollectionController
+    Private mPresenter As MainFormPresenter
+    Private mTray As TrayIconController
+
+    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If Not SingleInstanceGuard.IsSingleInstance() Then
+            Close()
+            Return
+        End If
+
+        mLogService = New LogService()
+        mLogService.Initialize(LogKeepDays)
+        mLogService.ReadValue(IO.Path.Combine(Application.StartupPath, LogFolderName))
+        mLogService.Start2()
+        mLogGrid = New MessageLogGrid(LogGridView)
+        AddHandler LogService.Log, AddressOf mLogGrid.AddMessage
+
+        mPresenter = New MainFormPresenter(Me, StateLabel, StartButton, StopButton, FileMenuItem, SettingsMenuItem)
+        mPresenter.ResetUi()
+        mController = New CollectionController()
+        AddHandler mController.StateChanged, AddressOf mPresenter.OnStateChanged
+        AddHandler mController.Logged, Sub(ByRef entry As LogEntry) LogService.Write(entry)
+
+        mTray = New TrayIconController(Me, components)
+        ClockLabel.StartTenthSecondClock(ClockTextLabel)
+        AddHandler LicenseGuard.StateChanged, AddressOf ShowLicenseState
+        ShowLicenseState()
+    End Sub
+
+    Private Sub ShowLicenseState()
+        Dim message As String = String.Empty
+        LicenseGuard.GetExpiryMessage(message)
+        If LicenseLabel.InvokeRequired Then
+            LicenseLabel.BeginInvoke(Sub() LicenseLabel.Text = message)
+        Else
+            LicenseLabel.Text = message
+        End If
+    End Sub
+
+    Private Sub StartButton_Click(sender As Object, e As EventArgs) Handles StartButton.Click
+        mController.Start()
+    End Sub
+
+    Private Sub StopButton_Click(sender As Object, e As EventArgs) Handles StopButton.Click
+        mController.Stop()
+    End Sub
+
+    Private Sub MainForm_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
+        If WindowState = FormWindowState.Minimized AndAlso mTray IsNot Nothing Then
+            mTray.MinimizeToTray()
+        End If
+    End Sub
+
+    Private Sub MainForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        If mController Is Nothing Then
+            Return
+        End If
+        RemoveHandler LogService.Log, AddressOf mLogGrid.AddMessage
+        mController.Stop()
+        mLogService.Stop2()
+        ClockLabel.StopClock()
+    End Sub
+
+    Private Const LogKeepDays As String = "30"
+    Private Const LogFolderName As String = "Log"
+
+End Class

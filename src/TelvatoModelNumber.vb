@@ -1,0 +1,4 @@
+Public Enum TelvatoModelNumber
+    SGTHA
+    SGTHACO2
+End Enum
