@@ -23,7 +23,7 @@ Public Class MainForm
         mLogGrid = New MessageLogGrid(LogGridView)
         AddHandler LogService.Log, AddressOf mLogGrid.AddMessage
 
-        mPresenter = New MainFormPresenter(Me, StateLabel, StartButton, StopButton, FileMenuItem, SettingsMenuItem)
+        mPresenter = New MainFormPresenter(Me, StateLabel, StartButton, StopButton, NewMenuItem, OpenMenuItem)
         mPresenter.ResetUi()
         mController = New CollectionController()
         AddHandler mController.StateChanged, AddressOf mPresenter.OnStateChanged
@@ -51,6 +51,35 @@ Public Class MainForm
 
     Private Sub StopButton_Click(sender As Object, e As EventArgs) Handles StopButton.Click
         mController.Stop()
+    End Sub
+
+    Private Sub NewMenuItem_Click(sender As Object, e As EventArgs) Handles NewMenuItem.Click
+        DocumentManager.ResetDocument()
+    End Sub
+
+    Private Sub OpenMenuItem_Click(sender As Object, e As EventArgs) Handles OpenMenuItem.Click
+        Dim message As String = String.Empty
+        If Not DocumentManager.TryOpenFile(message, False) Then
+            MessageBox.Show(Me, message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+    End Sub
+
+    Private Sub SaveMenuItem_Click(sender As Object, e As EventArgs) Handles SaveMenuItem.Click, SaveAsMenuItem.Click
+        Dim message As String = String.Empty
+        If Not DocumentManager.TrySave(message, sender Is SaveMenuItem, False) Then
+            MessageBox.Show(Me, message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' While collection runs or waits to start, the gateway settings are shown read-only.
+    ''' </summary>
+    Private Sub GatewayMenuItem_Click(sender As Object, e As EventArgs) Handles GatewayMenuItem.Click
+        Using editor As New ModbusGroupsForm()
+            Dim state As RunState = mController.GetState()
+            editor.SetReadOnly(state <> RunState.Stop AndAlso state <> RunState.NotInitialized)
+            editor.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub MainForm_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
