@@ -66,8 +66,8 @@ Partial Public NotInheritable Class DeviceConfigForm
         ' デバイスグリッド
         Me.DeviceListGrid = New GridManager(Me.DeviceGrid)
         With DeviceListGrid
-            .AddColumnDefinition("番号", "番号", 37, "Num", "Default", String.Empty)
-            .AddColumnDefinition("センサ名", "SensorMemo", 154, "Str", "Default", String.Empty)
+            .AddColumnDefinition("番号", "番号", 37, "Num", GridColumnDefinition.GetIdTextBox(), String.Empty)
+            .AddColumnDefinition("センサ名", "SensorMemo", 154, "Str", GridColumnDefinition.GetIdTextBox(), String.Empty)
             .BuildColumns()
         End With
         DeviceListGrid.SetColumnAutoFill(1, True)
@@ -80,7 +80,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         ' デバイスリスト（基本情報）
         Me.FromDeviceGrid = New GridManager(Me.BasicInfoGrid)
         With FromDeviceGrid
-            .AddColumnDefinition("センサ名", "Memo", 170, "Str", "Default", String.Empty)
+            .AddColumnDefinition("センサ名", "Memo", 170, "Str", GridColumnDefinition.GetIdTextBox(), String.Empty)
             .AddColumnDefinition("レジスタアドレス", "Address", 130, "Str", "Default", String.Empty)
             .BuildColumns()
         End With
@@ -290,6 +290,8 @@ Partial Public NotInheritable Class DeviceConfigForm
         Me.uVal.Description = Me.DescriptionTextBox.Text
         ' The combo text ends in 秒, so "30秒" is stored as 30.
         Me.uVal.ValueValidSec = SafeConverter.ToUShort(Me.ValueValidComboBox.Text.Replace("秒", String.Empty))
+        parseBasicInfoMapping()
+        parseGridToDevice()
         refreshDeviceNames()
     End Sub
     ''' <summary>

@@ -9,6 +9,8 @@ Public Class MainForm
     Private mController As CollectionController
     Private mPresenter As MainFormPresenter
     Private mTray As TrayIconController
+    Private mStartupStore As DeviceAdapter
+    Private mStartup As StatusResult
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Not SingleInstanceGuard.IsSingleInstance() Then
@@ -16,6 +18,7 @@ Public Class MainForm
             Return
         End If
 
+        log4net.Config.XmlConfigurator.Configure()
         mLogService = New LogService()
         mLogService.Initialize(LogKeepDays)
         mLogService.ReadValue(IO.Path.Combine(Application.StartupPath, LogFolderName))
@@ -31,19 +34,59 @@ Public Class MainForm
 
         mTray = New TrayIconController(Me, components)
         ClockLabel.StartTenthSecondClock(ClockTextLabel)
-        AddHandler LicenseGuard.StateChanged, AddressOf ShowLicenseState
-        ShowLicenseState()
+        AddHandler LicenseGuard.StateChanged, Sub() ShowLicenseState()
+        If Not ShowLicenseState() Then
+            AskLicense()
+        End If
+
+        ' The registry holds the settings file to load and whether to start collecting at once.
+        mStartupStore = New DeviceAdapter(New RegistrySettingsStore())
+        mStartup = mStartupStore.GetDevice()
+        DocumentManager.SetCurrentPath(mStartup.GetMessage())
+        AddHandler DocumentManager.StateChanged, AddressOf SaveStartupPath
+        If mStartup.GetSuccess() Then
+            mController.StartWithDelay(AutoStartDelaySeconds)
+        End If
     End Sub
 
-    Private Sub ShowLicenseState()
+    Private Sub SaveStartupPath(ByVal isPathChanged As Boolean)
+        If isPathChanged Then
+            mStartupStore.CanHandle(New StatusResult(mStartup.GetSuccess(), DocumentManager.GetCurrentPath(), mStartup.GetResultCode()))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Without a licence the user may go on unlicensed (Yes), quit (No) or look for the dongle
+    ''' again (Retry).
+    ''' </summary>
+    Private Sub AskLicense()
+        Dim dialog As New ChoiceDialog()
+        dialog.SetPromptState(CloseAction.DEVICE_UNKNOWN_ERROR, LicenseLabel.Text)
+        AddHandler dialog.OnFormClosed, AddressOf OnLicenseChoice
+        dialog.Show(Me)
+    End Sub
+
+    Private Sub OnLicenseChoice(ByVal errCode As CloseAction, ByVal userChoice As PromptChoice)
+        Select Case userChoice
+            Case PromptChoice.No
+                BeginInvoke(New MethodInvoker(AddressOf Close))
+            Case PromptChoice.RETRY
+                If Not ShowLicenseState() Then
+                    BeginInvoke(New MethodInvoker(AddressOf AskLicense))
+                End If
+        End Select
+    End Sub
+
+    Private Function ShowLicenseState() As Boolean
         Dim message As String = String.Empty
-        LicenseGuard.GetExpiryMessage(message)
+        Dim isValid As Boolean = LicenseGuard.GetExpiryMessage(message)
         If LicenseLabel.InvokeRequired Then
             LicenseLabel.BeginInvoke(Sub() LicenseLabel.Text = message)
         Else
             LicenseLabel.Text = message
         End If
-    End Sub
+        Return isValid
+    End Function
 
     Private Sub StartButton_Click(sender As Object, e As EventArgs) Handles StartButton.Click
         mController.Start()
@@ -82,6 +125,24 @@ Public Class MainForm
         End Using
     End Sub
 
+    Private Sub OpenLogFolderMenuItem_Click(sender As Object, e As EventArgs) Handles OpenLogFolderMenuItem.Click
+        mLogGrid.OpenLogFolder()
+    End Sub
+
+    ''' <summary>
+    ''' Closing while collection runs or waits to start asks first: OK closes, Cancel keeps the
+    ''' window.
+    ''' </summary>
+    Private Sub MainForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+        If mController Is Nothing OrElse mController.GetState() = RunState.Stop OrElse mController.GetState() = RunState.NotInitialized Then
+            Return
+        End If
+        Using dialog As New MessageDialog("Collection is running. Stop it and close?")
+            AddHandler dialog.DialogClosed, Sub(isCancelled) e.Cancel = isCancelled
+            dialog.ShowDialog(Me)
+        End Using
+    End Sub
+
     Private Sub MainForm_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
         If WindowState = FormWindowState.Minimized AndAlso mTray IsNot Nothing Then
             mTray.MinimizeToTray()
@@ -100,5 +161,6 @@ Public Class MainForm
 
     Private Const LogKeepDays As String = "30"
     Private Const LogFolderName As String = "Log"
+    Private Const AutoStartDelaySeconds As Integer = 30
 
 End Class
