@@ -6,6 +6,8 @@ cd "$(dirname "$0")/.."
 dotnet build tests -c Release -nologo -v q || exit 1
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 export MONO_IOMAP=all
+# A temp folder of its own, so the settings draft of a running program is not touched.
+export TMPDIR=$(mktemp -d)
 xvfb-run -a mono "$runner" tests/bin/Release/net48/SigfoxModbusGW.Tests.dll -parallel none -noshadow | tee /tmp/xunit-$$.log
 rc=${PIPESTATUS[0]}
 line=$(grep -E "Total: [0-9]+" /tmp/xunit-$$.log | tail -n 1)
