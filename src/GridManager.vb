@@ -273,28 +273,10 @@ Public NotInheritable Class GridManager
             Return False
         End If
 
-        ' InsertCopy copies the row's format but not its cell values, hence the loop below. For
-        ' example, moving row 3 inserts a blank copy at 2 and the original shifts to 4. Its values
-        ' go to 2 and row 4 is removed, so old row 2 ends at 3.
+        ' The two rows swap their cell values; no row is removed, so no selection event (Mono
+        ' raises one while a selected row is being removed) sees the rows half moved.
         iNewRow = iCurRow - 1
-
-        ' Copy content of current row to new row 
-        Dgv.Rows.InsertCopy(iCurRow, iNewRow)
-
-        ' Set new row content to current
-        With New DataGridViewRow
-            ' The temporary row only supplies the column count; it is never added to the grid.
-            .CreateCells(Dgv)
-
-            ' Copy dgv row one cell at a time
-            For iColIndex As Integer = 0 To .Cells.Count - 1
-                ' The original now sits at iCurRow + 1 because the insert pushed it down.
-                Dgv.Rows(iNewRow).Cells(iColIndex).Value = Dgv.Rows(iCurRow + 1).Cells(iColIndex).Value
-            Next
-        End With
-
-        ' Remove selected row as it still contains the original value
-        Dgv.Rows.RemoveAt(iCurRow + 1)
+        SwapRowValues(iCurRow, iNewRow)
 
         ' Put selection on new row
         SelectRow(iNewRow)
@@ -316,33 +298,22 @@ Public NotInheritable Class GridManager
         ' For security
         If iCurRow = GetRowCount() - 1 Then Return False
 
-        ' The copy goes below the next row. For example, moving row 1 inserts at 3, copies row 1
-        ' into it, then removes row 1. Old row 2 becomes 1 and the moved row lands at 2, which is
-        ' iCurRow + 1. On the last row, iCurRow + 2 would exceed the row count, which the check
-        ' above prevents.
-        iWantedRow = iCurRow + 2
-
-        ' Copy content of current row to new row 
-        Dgv.Rows.InsertCopy(iCurRow, iWantedRow)
-
-        ' Set new row content to current
-        With New DataGridViewRow
-            .CreateCells(Dgv)
-
-            ' Copy dgv row one cell at a time
-            For iColIndex As Integer = 0 To .Cells.Count - 1
-                ' Removing iCurRow below shifts every later row up by one.
-                Dgv.Rows(iWantedRow).Cells(iColIndex).Value = Dgv.Rows(iCurRow).Cells(iColIndex).Value
-            Next
-        End With
-
-        ' Remove selected row as it still contains the original value
-        Dgv.Rows.RemoveAt(iCurRow)
+        ' As in MoveSelectedRowUp, the two rows swap their cell values.
+        iWantedRow = iCurRow + 1
+        SwapRowValues(iCurRow, iWantedRow)
 
         ' Put selection on new row
         SelectRow(iCurRow + 1)
         Return True
     End Function
+
+    Private Sub SwapRowValues(ByVal viRowA As Integer, ByVal viRowB As Integer)
+        For iColIndex As Integer = 0 To Dgv.ColumnCount - 1
+            Dim oValue As Object = Dgv.Rows(viRowA).Cells(iColIndex).Value
+            Dgv.Rows(viRowA).Cells(iColIndex).Value = Dgv.Rows(viRowB).Cells(iColIndex).Value
+            Dgv.Rows(viRowB).Cells(iColIndex).Value = oValue
+        Next
+    End Sub
 
     ''' <summary> Removes a row </summary>
     ''' <param name="viRow">Row index to remove</param>
@@ -432,6 +403,7 @@ Public NotInheritable Class GridManager
             ' The indexer takes the column first, then the row.
             Dgv(iColIndex, viRowIndex).Selected = True
         Else
+            Dgv.ClearSelection()
             Dgv.Rows(viRowIndex).Selected = True
         End If
     End Sub
