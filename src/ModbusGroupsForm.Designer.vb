@@ -64,7 +64,7 @@ Partial Class ModbusGroupsForm
         Me.DeleteButton.Name = "btn_add_modbus"
         Me.DeleteButton.Size = New System.Drawing.Size(65, 31)
         Me.DeleteButton.TabIndex = 2
-        Me.DeleteButton.Text = "追加"
+        Me.DeleteButton.Text = "削除"
         Me.DeleteButton.UseVisualStyleBackColor = True
         '
         'AddButton
@@ -76,7 +76,7 @@ Partial Class ModbusGroupsForm
         Me.AddButton.Name = "btn_remove_modbus"
         Me.AddButton.Size = New System.Drawing.Size(65, 31)
         Me.AddButton.TabIndex = 0
-        Me.AddButton.Text = "削除"
+        Me.AddButton.Text = "追加"
         Me.AddButton.UseVisualStyleBackColor = True
         '
         'MoveDownButton
@@ -111,7 +111,7 @@ Partial Class ModbusGroupsForm
         Me.CloseButton.Name = "btn_add_group"
         Me.CloseButton.Size = New System.Drawing.Size(85, 42)
         Me.CloseButton.TabIndex = 4
-        Me.CloseButton.Text = "追加"
+        Me.CloseButton.Text = "閉じる"
         Me.CloseButton.UseVisualStyleBackColor = True
         '
         'SaveButton
@@ -123,7 +123,7 @@ Partial Class ModbusGroupsForm
         Me.SaveButton.Name = "btn_remove_group"
         Me.SaveButton.Size = New System.Drawing.Size(85, 42)
         Me.SaveButton.TabIndex = 3
-        Me.SaveButton.Text = "削除"
+        Me.SaveButton.Text = "保存"
         Me.SaveButton.UseVisualStyleBackColor = True
         '
         'GroupsGrid

@@ -63,4 +63,22 @@ Public Class MainWindowTests
         Assert.Same(seen(0), LogService.GetLogs().Last())
     End Sub
 
+    ' Job: a second start of the program ends by itself, and the first one keeps running.
+    <Fact>
+    Public Sub SecondStartEndsWhileTheFirstRuns()
+        Dim start As New ProcessStartInfo("mono", """" & GetType(MainForm).Assembly.Location & """") With {.UseShellExecute = False}
+        Using first As Process = Process.Start(start)
+            Dim second As Process = Nothing
+            Try
+                Threading.Thread.Sleep(5000)
+                second = Process.Start(start)
+                Assert.True(second.WaitForExit(15000))
+                Assert.False(first.HasExited)
+            Finally
+                If second IsNot Nothing AndAlso Not second.HasExited Then second.Kill()
+                first.Kill()
+            End Try
+        End Using
+    End Sub
+
 End Class

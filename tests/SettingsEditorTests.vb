@@ -30,6 +30,15 @@ Public Class SettingsEditorTests
         Return editor
     End Function
 
+    Private Shared Function ByCaption(parent As Control, caption As String) As Button
+        For Each child As Control In parent.Controls
+            If TypeOf child Is Button AndAlso child.Text = caption Then Return CType(child, Button)
+            Dim found As Button = ByCaption(child, caption)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
     ' Job 2: the gateway editor's add opens the group editor, and its Save puts the group in the list.
     <Fact>
     Public Sub GatewayEditorAddsTheGroupTheGroupEditorHandsBack()
@@ -52,8 +61,7 @@ Public Class SettingsEditorTests
             Dim grid As DataGridView = Find(Of DataGridView)(form, "DataGridView1")
             Dim rowsBefore As Integer = grid.RowCount
             timer.Start()
-            ' The button named btn_remove_modbus is the one wired to AddButton_Click.
-            Find(Of Button)(form, "btn_remove_modbus").PerformClick()
+            ByCaption(form, "追加").PerformClick()
             timer.Dispose()
 
             Assert.Equal(rowsBefore + 1, grid.RowCount)
@@ -63,9 +71,15 @@ Public Class SettingsEditorTests
             ' hidden maximum refuses here, so the status shows its message).
             Dim message As String = String.Empty
             Dim allowed As Boolean = LicenseGuard.CanAddDevices(0, message)
-            Assert.Equal(allowed, Find(Of Button)(form, "btn_remove_group").Enabled)
+            Assert.Equal(allowed, ByCaption(form, "保存").Enabled)
             If Not allowed Then Assert.Equal(message, Find(Of Label)(form, "loglabel").Text)
-            form.Close()
+
+            ' 削除 removes the selected group, and 閉じる closes the window.
+            grid.CurrentCell = grid.Rows(rowsBefore).Cells(0)
+            ByCaption(form, "削除").PerformClick()
+            Assert.Equal(rowsBefore, grid.RowCount)
+            ByCaption(form, "閉じる").PerformClick()
+            Assert.False(form.Visible)
         End Using
     End Sub
 
