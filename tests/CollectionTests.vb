@@ -266,4 +266,28 @@ Public Class CollectionTests
         Assert.Equal(1, fired)
     End Sub
 
+    ' Job: the metrics report hands LogService one INFO entry with the five channels.
+    <Fact>
+    Public Sub MetricsReportLogsTheFiveChannels()
+        Dim service As New LogService()
+        service.Initialize("30")
+        service.ReadValue(IO.Path.Combine(Application.StartupPath, "Log"))
+        Dim seen As New List(Of LogEntry)
+        Dim handler As LogService.LogEntryHandler = Sub(entry) seen.Add(entry)
+        AddHandler LogService.Log, handler
+        Try
+            Dim metrics As New MetricsReporter()
+            metrics.ReportMetrics()
+        Finally
+            RemoveHandler LogService.Log, handler
+        End Try
+
+        Assert.Single(seen)
+        Assert.Equal(LogLevel.INFO, seen(0).LogLevel)
+        Dim point As String = Text.RegularExpressions.Regex.Escape(Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
+        Dim match = Text.RegularExpressions.Regex.Match(seen(0).LogMessage, "^CH1 : [^ ]+,  CH2 : [^ ]+,  CH3 : [^ ]+,  CH4 : [^ ]+,  CH5 : ([0-9]+" & point & "[0-9]{2})$")
+        Assert.True(match.Success, seen(0).LogMessage)
+        Assert.True(Double.Parse(match.Groups(1).Value) > 0)
+    End Sub
+
 End Class
