@@ -187,7 +187,7 @@ Public Class AlvaroAiDevice
         End If
 
         Dim mInfo = DeviceCatalog.GetDeviceInfo(_modelNumber)
-        If IsNothing(maker) Then
+        If IsNothing(mInfo) Then
             tInfo.SetPartTwo(String.Empty)
         Else
             tInfo.SetPartTwo(mInfo.DispName)

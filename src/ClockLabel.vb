@@ -99,11 +99,11 @@ Public NotInheritable Class ClockLabel
     End Sub
 
     Public Shared Sub StopClock()
-        ' sTimer is not set back to Nothing, so a later StartClock call returns without starting a
-        ' new clock.
+        ' sTimer is set back to Nothing, so a later StartClock call starts a new clock.
         sTimer.Stop()
         sTimer.Close()
         sTimer.Dispose()
+        sTimer = Nothing
 
     End Sub
 

@@ -120,14 +120,17 @@ Public NotInheritable Class CollectionController
             Return False
         End If
 
-        ' Pollers whose Initialize fails are left out, and True is returned even if none were
-        ' added; Start then fails when no poller starts.
-        mPollers.Clear()
+        ' Pollers whose Initialize fails are disposed and left out, and True is returned even if
+        ' none were added; Start then fails when no poller starts.
+        DisposePollers()
         For Each group As DeviceGroup In mConfig.GroupList
             poller = New DevicePollManager(group)
             AddHandler poller.LogNotify, AddressOf WriteLog
             If poller.Initialize() Then
                 mPollers.Add(poller)
+            Else
+                poller.Dispose()
+                RemoveHandler poller.LogNotify, AddressOf WriteLog
             End If
         Next
 
@@ -211,11 +214,12 @@ Public NotInheritable Class CollectionController
             Return False
         End If
 
-        ' Running is raised before DeviceSessions.Start, so a failure there returns False with the
-        ' state still Running.
+        ' Running is raised before DeviceSessions.Start, so a failure there stops everything again,
+        ' which raises Stop, and returns False.
         ChangeState(RunState.Running)
 
         If Not DeviceSessions.Start() Then
+            [Stop]()
             Return False
         End If
 
@@ -241,9 +245,11 @@ Public NotInheritable Class CollectionController
             poller.Stop()
         Next
 
-        ' On failure this returns before the send queue stops and before the state changes, though
-        ' the pollers are already stopped.
+        ' On failure the send queue is stopped as well and a Running state ends, before False is
+        ' returned; the pollers are already stopped.
         If Not DeviceSessions.Stop() Then
+            HttpSendQueue.GetInstance().StopSending()
+            If mState = RunState.Running Then ChangeState(RunState.Stop)
             Return False
         End If
 

@@ -194,7 +194,7 @@ Public NotInheritable Class MessageMapper
     Public Function BuildSummary() As String
         Dim outStr As String = String.Empty
 
-        outStr += String.Format("SigFox ID: {0}" + ControlChars.NewLine, Me.GetSequenceNumber())
+        outStr += String.Format("Seq No: {0}" + ControlChars.NewLine, Me.GetSequenceNumber())
         outStr += String.Format("Received at: {0}" + ControlChars.NewLine, Me.GetReceiveTimeText())
         outStr += String.Format("Received LQI: {0}" + ControlChars.NewLine, Me.GetLinkQuality())
 

@@ -477,6 +477,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         ' The result arrives through setDeviceFromDetailDialog while the modal dialog is open.
         AddHandler b.SelectionConfirmed, AddressOf setDeviceFromDetailDialog
         b.ShowDialog()
+        b.Dispose()
 
     End Sub
 
@@ -758,7 +759,8 @@ Partial Public NotInheritable Class DeviceConfigForm
                 ' Each entry pairs the device name with an address. Addresses must be unique
                 ' across all devices and across both the basic-info and message-value blocks.
                 ' Values are compared as text, so device A's status at 5 and device B's message
-                ' value at 5 clash.
+                ' value at 5 clash. An unset (negative) address clashes with nothing.
+                If CInt(item.GetValue(dev.BasicInfoMapping)) < 0 Then Continue For
                 rowValue(target) = dev.DeviceId
                 rowValue(col) = CStr(item.GetValue(dev.BasicInfoMapping))
                 search = c.Find(Function(ByVal element As String()) element(col) = rowValue(col))
@@ -776,6 +778,7 @@ Partial Public NotInheritable Class DeviceConfigForm
             For Each conv As CnvParamEntry In dev.MessageValueMapping.CnvParamList
                 Dim constRowValue() As String
                 constRowValue = New String(1) {}
+                If conv.Address < 0 Then Continue For
                 constRowValue(target) = dev.DeviceId
                 constRowValue(col) = CStr(conv.Address)
                 search = c.Find(Function(ByVal element As String()) element(col) = constRowValue(col))
@@ -806,7 +809,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     Private Sub CancelButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
         ' On cancel the container is Nothing and isCancel is True. Handlers must not read the
         ' container in that case.
-        RaiseEvent SaveHandler(Nothing, False, True)
+        RaiseEvent SaveHandler(Nothing, newGwMode, True)
         Close()
     End Sub
 
@@ -894,6 +897,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         ' In observe mode the dialog can be opened for viewing but its confirmation is locked.
         a.SetConfirmLocked(newGwModeObserv)
         a.ShowDialog()
+        a.Dispose()
 
     End Sub
 

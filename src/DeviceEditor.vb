@@ -148,6 +148,7 @@ Public NotInheritable Class DeviceEditor
     ''' </summary>
     Private Sub UpdateMakerListInNameComboBox()
         Dim lMakerDevice As DeviceMaker = CType(MakerComboBox.SelectedItem, DeviceMaker)
+        RemoveHandler NameComboBox.SelectedIndexChanged, AddressOf OnDeviceModelChanged
         If lMakerDevice.TypeValue = DeviceMaker.NameType.Alvaro Then
             'OPTEXの場合
 
@@ -158,8 +159,8 @@ Public NotInheritable Class DeviceEditor
                 .ValueMember = StringResolver.GetString(-1407427319)
                 .Enabled = True
 
-                ' This handler is attached on every switch to this maker. It is removed only when
-                ' a maker without a model list is chosen.
+                ' This handler is removed at the top of this method first, so it is attached once
+                ' however often the maker is switched.
                 AddHandler .SelectedIndexChanged, AddressOf OnDeviceModelChanged
 
             End With

@@ -8,8 +8,9 @@ Public NotInheritable Class DeviceSessions
   ''' <returns>Operation result</returns>
   Public Shared Function Initialize(ByVal devices As List(Of ModbusEndpoint)) As Boolean
     Try
-      ' The old map is dropped even when devices is Nothing or empty; both cases leave no servers
-      ' and still return True.
+      ' The old servers are stopped and the map dropped even when devices is Nothing or empty;
+      ' both cases leave no servers and still return True.
+      [Stop]()
       _servers.Clear()
 
       If IsNothing(devices) Then Return True

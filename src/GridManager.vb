@@ -247,8 +247,8 @@ Public NotInheritable Class GridManager
             TryRemoveRow(iRowCount - 1)
         End If
 
-        ' Inserts a new line
-        Dgv.Rows.Insert(viRow, vDgvRow)
+        ' Inserts a new line; an index past the end, left by the removal above, appends it
+        Dgv.Rows.Insert(Math.Min(viRow, GetRowCount()), vDgvRow)
 
         Return True
     End Function

@@ -83,11 +83,14 @@ Public NotInheritable Class LogService
     End Function
 
     ''' <summary>
-    ''' mLogFile is Nothing until Initialize runs, so Write must not be called before it.
+    ''' mLogFile is Nothing until Initialize runs; until then entries reach only the buffer and the
+    ''' listeners.
     ''' </summary>
     Public Shared Function Write(ByRef entry As LogEntry) As Boolean
-        mLogFile.TryLog(entry)
-        mLogBuffer.Add(entry)
+        mLogFile?.TryLog(entry)
+        SyncLock mLogBuffer
+            mLogBuffer.Add(entry)
+        End SyncLock
         RaiseEvent Log(entry)
         ' Always True, whatever TryLog returned; buffer and event get the entry either way.
         Return True

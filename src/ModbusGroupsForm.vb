@@ -120,7 +120,9 @@ Partial Public NotInheritable Class ModbusGroupsForm
             ' Sigfoxグループリスト
             showSigfoxGroupList()
 
-        Catch
+        Catch ex As Exception
+            _eventLog.ShowError(ex.Message)
+            writeLog(LogLevel.ERROR, ex.Message)
             Return False
         End Try
         Return True
@@ -424,6 +426,7 @@ Partial Public NotInheritable Class ModbusGroupsForm
 
         ' フォーム表示
         Call _deviceConfigForm.ShowDialog()
+        _deviceConfigForm.Dispose()
 
     End Sub
 

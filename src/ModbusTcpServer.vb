@@ -28,6 +28,8 @@ Public NotInheritable Class ModbusTcpServer
 
     Public Function Configure(ByVal endpoint As ModbusEndpoint) As Boolean
         Try
+            ' A listening slave is stopped first, so the flag below never hides a running one.
+            Me.Stop()
             Me._endPointInfo = endpoint
             Me._isListen = False
         Catch ex As Exception
@@ -40,6 +42,8 @@ Public NotInheritable Class ModbusTcpServer
     Private Function CreateModbusTcpSlave() As Boolean
         Dim epaddr As IPAddress = IPAddress.Parse(Me._endPointInfo.IPAddress)
         Dim listener As TcpListener = New TcpListener(epaddr, Me._endPointInfo.PortNo)
+        ' A slave left from a failed listen is released before it is replaced.
+        Me._modbusTcpSlave?.Dispose()
         Me._modbusTcpSlave = ModbusTcpSlave.CreateTcp(Me._endPointInfo.ModbusId, listener)
         Me._modbusTcpSlave.DataStore = DataStoreFactory.CreateDefaultDataStore()
 
@@ -47,20 +51,16 @@ Public NotInheritable Class ModbusTcpServer
     End Function
 
     ''' <summary>
-    ''' Async Sub, so Start does not wait for this and logs success before Listen has run. The pool
-    ''' thread then sleeps forever to stay occupied. _isListen turns True only if Listen returns
-    ''' without throwing, and any exception here is swallowed.
+    ''' Start waits for this, so success is logged only after Listen has run, and an exception
+    ''' from Listen reaches Start. Listen starts the listener and returns, so the pool thread is
+    ''' released at once. _isListen turns True only if Listen returns without throwing.
     ''' </summary>
-    Private Async Sub Run()
-        Await Task.Run(
+    Private Sub Run()
+        Task.Run(
                 Sub()
-                    Try
-                        Me._modbusTcpSlave.Listen()
-                        Me._isListen = True
-                        Thread.Sleep(Timeout.Infinite)
-                    Catch
-                    End Try
-                End Sub)
+                    Me._modbusTcpSlave.Listen()
+                    Me._isListen = True
+                End Sub).Wait()
     End Sub
 
     Public Function Start() As Boolean
@@ -79,7 +79,8 @@ Public NotInheritable Class ModbusTcpServer
             Me.Run()
 
             Me.RaiseLogNotify(LogLevel.INFO, String.Format("Sart Modbus Slave [{0}:{1}]", Me._endPointInfo.IPAddress, Me._endPointInfo.PortNo))
-        Catch
+        Catch ex As Exception
+            Me.RaiseLogNotify(LogLevel.ERROR, ex.GetBaseException().Message)
             Return False
         End Try
 

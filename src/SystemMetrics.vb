@@ -91,7 +91,7 @@ Public NotInheritable Class SystemMetrics
                            If succeeded AndAlso Not IsNothing(_ProcessCounter) Then
                                _ProcessCounter.NextValue()
                            End If
-                       End Sub)
+                       End Sub).ConfigureAwait(False)
 
         Return succeeded
     End Function
@@ -203,8 +203,9 @@ Public NotInheritable Class SystemMetrics
     ''' <returns></returns>
     Public Function GetProcessCpuPercent() As Single
         If IsNothing(_ProcessCounter) Then
-            ' Result blocks the caller until the instance search ends. On failure 0 is returned,
-            ' and the next call tries again.
+            ' Result blocks the caller until the instance search ends; setupProcessCounter does not
+            ' resume on the caller's context, so a UI thread can wait here. On failure 0 is
+            ' returned, and the next call tries again.
             Dim t As Task(Of Boolean) = setupProcessCounter()
             If Not t.Result Then
                 Return 0.0
@@ -226,8 +227,8 @@ Public NotInheritable Class SystemMetrics
         ' Process keeps the values from its first read; Refresh makes the size current.
         _currentProcess.Refresh()
 
-        ' Bytes are divided once by 1024, so 52,428,800 bytes gives 51,200.
-        Dim totalMem As Single = CSng(_currentProcess.PrivateMemorySize64 / 1024)
+        ' Bytes are divided twice by 1024, so 52,428,800 bytes gives 50.
+        Dim totalMem As Single = CSng(_currentProcess.PrivateMemorySize64 / 1024 / 1024)
         Return totalMem
 
     End Function

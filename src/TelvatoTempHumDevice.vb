@@ -120,7 +120,7 @@ Public Class TelvatoTempHumDevice
         End If
 
         Dim mInfo = TelvatoDeviceCatalog.GetTelvatoDeviceInfo(_modelNumber)
-        If IsNothing(maker) Then
+        If IsNothing(mInfo) Then
             tInfo.SetPartTwo(String.Empty)
         Else
             tInfo.SetPartTwo(mInfo.DispName)

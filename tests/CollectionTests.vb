@@ -182,9 +182,15 @@ Public Class CollectionTests
         ' check run here.
         Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         GetType(ModbusTcpServer).GetMethod("CreateModbusTcpSlave", flags).Invoke(server, Nothing)
-        ' Run is an Async Sub that never ends; started off the test's context, xunit does not wait for it.
-        Task.Run(Sub() GetType(ModbusTcpServer).GetMethod("Run", flags).Invoke(server, Nothing)).Wait()
-        Assert.True(SpinWait.SpinUntil(Function() CBool(GetType(ModbusTcpServer).GetField("_isListen", flags).GetValue(server)), 2000))
+        ' Run returns once Listen has run, so the server counts as listening at once.
+        GetType(ModbusTcpServer).GetMethod("Run", flags).Invoke(server, Nothing)
+        Assert.True(CBool(GetType(ModbusTcpServer).GetField("_isListen", flags).GetValue(server)))
+        ' A second server on the same port fails to listen, and Run says so.
+        Dim second As New ModbusTcpServer()
+        second.Configure(ModbusEndpoint.Create("127.0.0.1", CUShort(port)))
+        GetType(ModbusTcpServer).GetMethod("CreateModbusTcpSlave", flags).Invoke(second, Nothing)
+        Assert.Throws(Of Reflection.TargetInvocationException)(Sub() GetType(ModbusTcpServer).GetMethod("Run", flags).Invoke(second, Nothing))
+        Assert.False(CBool(GetType(ModbusTcpServer).GetField("_isListen", flags).GetValue(second)))
 
         Dim entries As New EntryList()
         entries.AddEntry(40001, 1234)
@@ -287,7 +293,17 @@ Public Class CollectionTests
         Dim point As String = Text.RegularExpressions.Regex.Escape(Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
         Dim match = Text.RegularExpressions.Regex.Match(seen(0).LogMessage, "^CH1 : [^ ]+,  CH2 : [^ ]+,  CH3 : [^ ]+,  CH4 : [^ ]+,  CH5 : ([0-9]+" & point & "[0-9]{2})$")
         Assert.True(match.Success, seen(0).LogMessage)
-        Assert.True(Double.Parse(match.Groups(1).Value) > 0)
+        ' CH5 is the private memory in megabytes.
+        Dim megabytes As Double = Process.GetCurrentProcess().PrivateMemorySize64 / 1048576
+        Assert.InRange(Double.Parse(match.Groups(1).Value), megabytes / 2, megabytes * 2)
+
+        ' Asked on a thread with a window context, the process CPU reading does not deadlock.
+        Dim worker As New Thread(Sub()
+                                     SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                                     Call New SystemMetrics().GetProcessCpuPercent()
+                                 End Sub) With {.IsBackground = True}
+        worker.Start()
+        Assert.True(worker.Join(20000))
     End Sub
 
 End Class

@@ -16,6 +16,13 @@ Public Class MainWindowTests
             Assert.Equal(StringResolver.GetString(-1407433135), Find(Of Label)(form, "LicenseLabel").Text)
             form.Close()
         End Using
+        ' Closing stopped the clock; the next window starts it again.
+        Using form As New MainForm()
+            form.Show()
+            Application.DoEvents()
+            Assert.NotEmpty(Find(Of Label)(form, "ClockTextLabel").Text)
+            form.Close()
+        End Using
     End Sub
 
     <Fact>
@@ -49,11 +56,16 @@ Public Class MainWindowTests
     <Fact>
     Public Sub LogServiceHandsEachEntryToItsListenersAndBuffer()
         Dim service As New LogService()
-        Assert.True(service.Initialize("7"))
         Dim seen As New List(Of LogEntry)
         Dim handler As LogService.LogEntryHandler = Sub(entry) seen.Add(entry)
         AddHandler LogService.Log, handler
         Try
+            ' Started before Initialize, the cleanup check reports its error instead of throwing.
+            service.Start2()
+            service.Stop2()
+            Assert.Equal(LogLevel.ERROR, seen.Single().LogLevel)
+            seen.Clear()
+            Assert.True(service.Initialize("7"))
             LogService.Write(LogLevel.WARNING.ToString(), "probe")
         Finally
             RemoveHandler LogService.Log, handler

@@ -134,6 +134,9 @@ Public Class SettingsEditorTests
             Find(Of Button)(editor, "MoveDownButton").PerformClick()
             Assert.Equal({"1", "room-th", "2", "door-1"}, {CStr(devices(0, 0).Value), CStr(devices(1, 0).Value), CStr(devices(0, 1).Value), CStr(devices(1, 1).Value)})
             basicInfo(1, 0).Value = "30050"
+            ' Two addresses left unset do not clash with each other.
+            basicInfo(1, 1).Value = ""
+            basicInfo(1, 2).Value = ""
             Find(Of Button)(editor, "SaveButton").PerformClick()
         End Using
 
@@ -143,6 +146,7 @@ Public Class SettingsEditorTests
         Assert.Equal("Plant B", group.Name)
         Assert.Equal({"room-th", "door-1"}, group.DeviceList.Select(Function(d) d.DeviceId))
         Assert.Equal(30050, group.DeviceList(1).BasicInfoMapping.SeqNo)
+        Assert.Equal(-1, group.DeviceList(1).BasicInfoMapping.ReceiveMonth)
 
         handedBack.Clear()
         Using editor = OpenGroupEditor(NewGroup(door), False, handedBack)
