@@ -1,8 +1,0 @@
-<HideModuleName()>
-<DebuggerNonUserCode()>
-Friend Module SettingsModule
-
-    Friend Function GetSettings() As My.MySettings
-        Return My.MySettings.Default
-    End Function
-End Module
