@@ -75,21 +75,21 @@ Public Class AlvaroAiDevice
     ''' Builds the switch state from the current settings. SetDipSwitchValue reads the same state
     ''' back.
     ''' </summary>
-    Public Function GetDipSwitchValue() As StatusFlags
-        Dim result As New StatusFlags()
+    Public Function GetDipSwitchValue() As AlvaroAiDipSwitch
+        Dim result As New AlvaroAiDipSwitch()
 
-        ' ShowBanner is on only for Ack, so any other SendType reads back as Test.
+        ' Switch1 is on only for Ack, so any other SendType reads back as Test.
         If _sendType = AlvaroAiDeviceSettings.SendType.Ack Then
-            result.ShowBanner = True
+            result.Switch1 = True
         Else
-            result.ShowBanner = False
+            result.Switch1 = False
         End If
 
-        ' EnableLogging is on only for lamp Non, so any other LampType reads back as Blink.
+        ' Switch2 is on only for lamp Non, so any other LampType reads back as Blink.
         If _lampType = AlvaroAiDeviceSettings.LampType.Non Then
-            result.EnableLogging = True
+            result.Switch2 = True
         Else
-            result.EnableLogging = False
+            result.Switch2 = False
         End If
 
         GetSendIntervalSwState(result)
@@ -98,37 +98,37 @@ Public Class AlvaroAiDevice
     End Function
 
     ''' <summary>
-    ''' Interval to switch state: Min15 sets both off, Hour1 sets AutoStart only, Hour6 sets Verbose
+    ''' Interval to switch state: Min15 sets both off, Hour1 sets Switch3 only, Hour6 sets Switch4
     ''' only, and Hour12 sets both on. Any other interval gets the Min15 state.
     ''' </summary>
-    Private Sub GetSendIntervalSwState(ByRef dip As StatusFlags)
+    Private Sub GetSendIntervalSwState(ByRef dip As AlvaroAiDipSwitch)
         Select Case _sendIntervalSecType
             Case AlvaroAiDeviceSettings.SendIntervalMinutesType.Min15
-                dip.AutoStart = False
-                dip.Verbose = False
+                dip.Switch3 = False
+                dip.Switch4 = False
             Case AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour1
-                dip.AutoStart = True
-                dip.Verbose = False
+                dip.Switch3 = True
+                dip.Switch4 = False
             Case AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour6
-                dip.AutoStart = False
-                dip.Verbose = True
+                dip.Switch3 = False
+                dip.Switch4 = True
             Case AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour12
-                dip.AutoStart = True
-                dip.Verbose = True
+                dip.Switch3 = True
+                dip.Switch4 = True
             Case Else
-                dip.AutoStart = False
-                dip.Verbose = False
+                dip.Switch3 = False
+                dip.Switch4 = False
         End Select
     End Sub
 
-    Public Sub SetDipSwitchValue(vals As StatusFlags)
-        If vals.ShowBanner Then
+    Public Sub SetDipSwitchValue(vals As AlvaroAiDipSwitch)
+        If vals.Switch1 Then
             _sendType = AlvaroAiDeviceSettings.SendType.Ack
         Else
             _sendType = AlvaroAiDeviceSettings.SendType.Test
         End If
 
-        If vals.EnableLogging Then
+        If vals.Switch2 Then
             _lampType = AlvaroAiDeviceSettings.LampType.Non
         Else
             _lampType = AlvaroAiDeviceSettings.LampType.Blink
@@ -138,17 +138,17 @@ Public Class AlvaroAiDevice
     End Sub
 
     ''' <summary>
-    ''' The four branches cover every AutoStart and Verbose combination, so the interval is always
+    ''' The four branches cover every Switch3 and Switch4 combination, so the interval is always
     ''' replaced.
     ''' </summary>
-    Private Sub ChangeSendInterval(vals As StatusFlags)
-        If vals.AutoStart = False AndAlso vals.Verbose = False Then
+    Private Sub ChangeSendInterval(vals As AlvaroAiDipSwitch)
+        If vals.Switch3 = False AndAlso vals.Switch4 = False Then
             _sendIntervalSecType = AlvaroAiDeviceSettings.SendIntervalMinutesType.Min15
-        ElseIf vals.AutoStart AndAlso vals.Verbose = False Then
+        ElseIf vals.Switch3 AndAlso vals.Switch4 = False Then
             _sendIntervalSecType = AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour1
-        ElseIf vals.AutoStart = False AndAlso vals.Verbose Then
+        ElseIf vals.Switch3 = False AndAlso vals.Switch4 Then
             _sendIntervalSecType = AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour6
-        ElseIf vals.AutoStart AndAlso vals.Verbose Then
+        ElseIf vals.Switch3 AndAlso vals.Switch4 Then
             _sendIntervalSecType = AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour12
         End If
     End Sub

@@ -97,15 +97,15 @@ Public Class AlvaroDiDevice
     ''' is on for one-side notice and switch 4 for watchdog; otherwise switches 3 and 4 give the
     ''' send interval. SetDipSwitchValue reads the same state back.
     ''' </summary>
-    Public Function GetDipSwitchValue() As StatusFlags2
-        Dim result As New StatusFlags2()
+    Public Function GetDipSwitchValue() As AlvaroDiDipSwitch
+        Dim result As New AlvaroDiDipSwitch()
 
-        result.SetEnabled(_mode = AlvaroDiDeviceSettings.Mode.Pulse)
-        result.SetActive(_contactsType = AlvaroDiDeviceSettings.ContactsType.NormalClose)
+        result.SetSwitch1(_mode = AlvaroDiDeviceSettings.Mode.Pulse)
+        result.SetSwitch2(_contactsType = AlvaroDiDeviceSettings.ContactsType.NormalClose)
 
         If IsAlarmMode() Then
-            result.SetSuspended(_alarmNoticeType = AlvaroDiDeviceSettings.AlarmNoticeType.OneSide)
-            result.SetHidden(_watchDogEnable)
+            result.SetSwitch3(_alarmNoticeType = AlvaroDiDeviceSettings.AlarmNoticeType.OneSide)
+            result.SetSwitch4(_watchDogEnable)
         Else
             GetSendIntervalSwState(result)
         End If
@@ -117,54 +117,54 @@ Public Class AlvaroDiDevice
     ''' Interval to switch state: Min15 sets both off, Hour1 sets switch 3 only, Hour6 sets switch 4
     ''' only, and Hour12 sets both on. Any other interval gets the Min15 state.
     ''' </summary>
-    Private Sub GetSendIntervalSwState(ByRef dip As StatusFlags2)
+    Private Sub GetSendIntervalSwState(ByRef dip As AlvaroDiDipSwitch)
         Select Case _sendIntervalSecType
             Case AlvaroDiDeviceSettings.SendIntervalMinutesType.Hour1
-                dip.SetSuspended(True)
-                dip.SetHidden(False)
+                dip.SetSwitch3(True)
+                dip.SetSwitch4(False)
             Case AlvaroDiDeviceSettings.SendIntervalMinutesType.Hour6
-                dip.SetSuspended(False)
-                dip.SetHidden(True)
+                dip.SetSwitch3(False)
+                dip.SetSwitch4(True)
             Case AlvaroDiDeviceSettings.SendIntervalMinutesType.Hour12
-                dip.SetSuspended(True)
-                dip.SetHidden(True)
+                dip.SetSwitch3(True)
+                dip.SetSwitch4(True)
             Case Else
-                dip.SetSuspended(False)
-                dip.SetHidden(False)
+                dip.SetSwitch3(False)
+                dip.SetSwitch4(False)
         End Select
     End Sub
 
-    Public Sub SetDipSwitchValue(vals As StatusFlags2)
-        If vals.GetEnabled() Then
+    Public Sub SetDipSwitchValue(vals As AlvaroDiDipSwitch)
+        If vals.GetSwitch1() Then
             _mode = AlvaroDiDeviceSettings.Mode.Pulse
         Else
             _mode = AlvaroDiDeviceSettings.Mode.Alarm
         End If
 
-        If vals.GetActive() Then
+        If vals.GetSwitch2() Then
             _contactsType = AlvaroDiDeviceSettings.ContactsType.NormalClose
         Else
             _contactsType = AlvaroDiDeviceSettings.ContactsType.NormalOpen
         End If
 
         If IsAlarmMode() Then
-            If vals.GetSuspended() Then
+            If vals.GetSwitch3() Then
                 _alarmNoticeType = AlvaroDiDeviceSettings.AlarmNoticeType.OneSide
             Else
                 _alarmNoticeType = AlvaroDiDeviceSettings.AlarmNoticeType.BothSide
             End If
-            _watchDogEnable = vals.GetHidden()
+            _watchDogEnable = vals.GetSwitch4()
         Else
             ChangeSendInterval(vals)
         End If
     End Sub
 
-    Private Sub ChangeSendInterval(vals As StatusFlags2)
-        If vals.GetSuspended() = False AndAlso vals.GetHidden() = False Then
+    Private Sub ChangeSendInterval(vals As AlvaroDiDipSwitch)
+        If vals.GetSwitch3() = False AndAlso vals.GetSwitch4() = False Then
             _sendIntervalSecType = AlvaroDiDeviceSettings.SendIntervalMinutesType.Min15
-        ElseIf vals.GetSuspended() AndAlso vals.GetHidden() = False Then
+        ElseIf vals.GetSwitch3() AndAlso vals.GetSwitch4() = False Then
             _sendIntervalSecType = AlvaroDiDeviceSettings.SendIntervalMinutesType.Hour1
-        ElseIf vals.GetSuspended() = False AndAlso vals.GetHidden() Then
+        ElseIf vals.GetSwitch3() = False AndAlso vals.GetSwitch4() Then
             _sendIntervalSecType = AlvaroDiDeviceSettings.SendIntervalMinutesType.Hour6
         Else
             _sendIntervalSecType = AlvaroDiDeviceSettings.SendIntervalMinutesType.Hour12

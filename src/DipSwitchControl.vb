@@ -69,12 +69,12 @@ Public NotInheritable Class DipSwitchControl
 #End Region
 
     Private Sub UpdateDisplay()
-        Dim dis As StatusFlags2 = AlvaroDIDev.GetDipSwitchValue
+        Dim dis As AlvaroDiDipSwitch = AlvaroDIDev.GetDipSwitchValue
 
-        Switch1CheckBox.Checked = dis.GetEnabled
-        Switch2CheckBox.Checked = dis.GetActive
-        Switch3CheckBox.Checked = dis.GetSuspended
-        Switch4CheckBox.Checked = dis.GetHidden
+        Switch1CheckBox.Checked = dis.GetSwitch1
+        Switch2CheckBox.Checked = dis.GetSwitch2
+        Switch3CheckBox.Checked = dis.GetSwitch3
+        Switch4CheckBox.Checked = dis.GetSwitch4
 
     End Sub
 
@@ -84,11 +84,11 @@ Public NotInheritable Class DipSwitchControl
     ''' </summary>
     Private Sub CheckAD_CheckedChanged(sender As Object, e As EventArgs)
         ' set
-        Dim dis As New StatusFlags2
-        dis.SetEnabled(Switch1CheckBox.Checked)
-        dis.SetActive(Switch2CheckBox.Checked)
-        dis.SetSuspended(Switch3CheckBox.Checked)
-        dis.SetHidden(Switch4CheckBox.Checked)
+        Dim dis As New AlvaroDiDipSwitch
+        dis.SetSwitch1(Switch1CheckBox.Checked)
+        dis.SetSwitch2(Switch2CheckBox.Checked)
+        dis.SetSwitch3(Switch3CheckBox.Checked)
+        dis.SetSwitch4(Switch4CheckBox.Checked)
         AlvaroDIDev.SetDipSwitchValue(dis)
 
         ' Update GUI

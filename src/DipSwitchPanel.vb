@@ -57,20 +57,20 @@ Public NotInheritable Class DipSwitchPanel
     End Function
 
     Private Sub UpdateDisplay()
-        Dim dis As StatusFlags = AlvaroAIDev.GetDipSwitchValue
+        Dim dis As AlvaroAiDipSwitch = AlvaroAIDev.GetDipSwitchValue
 
-        SendTypeCheckBox.Checked = dis.ShowBanner
-        LampCheckBox.Checked = dis.EnableLogging
-        Interval1CheckBox.Checked = dis.AutoStart
-        Interval2CheckBox.Checked = dis.Verbose
+        SendTypeCheckBox.Checked = dis.Switch1
+        LampCheckBox.Checked = dis.Switch2
+        Interval1CheckBox.Checked = dis.Switch3
+        Interval2CheckBox.Checked = dis.Switch4
     End Sub
 
     Private Sub CheckAI_CheckedChanged(sender As Object, e As EventArgs)
-        Dim dis As New StatusFlags
-        dis.ShowBanner = SendTypeCheckBox.Checked
-        dis.EnableLogging = LampCheckBox.Checked
-        dis.AutoStart = Interval1CheckBox.Checked
-        dis.Verbose = Interval2CheckBox.Checked
+        Dim dis As New AlvaroAiDipSwitch
+        dis.Switch1 = SendTypeCheckBox.Checked
+        dis.Switch2 = LampCheckBox.Checked
+        dis.Switch3 = Interval1CheckBox.Checked
+        dis.Switch4 = Interval2CheckBox.Checked
         AlvaroAIDev.SetDipSwitchValue(dis)
 
         UpdateGuiByCtrl()

@@ -56,16 +56,16 @@ Public NotInheritable Class DipSwitchPanel2
     End Function
 
     Private Sub UpdateDisplay()
-        Dim dis As ConnectionFlags = TelvatoDev.GetDipSwitchValue
+        Dim dis As TelvatoDipSwitch = TelvatoDev.GetDipSwitchValue
 
-        Switch1CheckBox.Checked = dis.GetIsConnected
-        Switch2CheckBox.Checked = dis.GetIsSynchronized
+        Switch1CheckBox.Checked = dis.GetSwitch1
+        Switch2CheckBox.Checked = dis.GetSwitch2
     End Sub
 
     Private Sub CheckTH_CheckedChanged(sender As Object, e As EventArgs)
-        Dim dis As New ConnectionFlags
-        dis.SetIsConnected(Switch1CheckBox.Checked)
-        dis.SetIsSynchronized(Switch2CheckBox.Checked)
+        Dim dis As New TelvatoDipSwitch
+        dis.SetSwitch1(Switch1CheckBox.Checked)
+        dis.SetSwitch2(Switch2CheckBox.Checked)
         TelvatoDev.SetDipSwitchValue(dis)
 
         UpdateGuiByCtrl()

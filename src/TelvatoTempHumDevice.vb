@@ -49,8 +49,8 @@ Public Class TelvatoTempHumDevice
         End Set
     End Property
 
-    Public Function GetDipSwitchValue() As ConnectionFlags
-        Dim result As New ConnectionFlags()
+    Public Function GetDipSwitchValue() As TelvatoDipSwitch
+        Dim result As New TelvatoDipSwitch()
 
         GetSendIntervalSwState(result)
 
@@ -62,27 +62,27 @@ Public Class TelvatoTempHumDevice
     ''' only, Hour1 sets Synchronized only, and Hour2 sets both off. Any other interval gets the
     ''' Min15 state.
     ''' </summary>
-    Private Sub GetSendIntervalSwState(ByRef dip As ConnectionFlags)
+    Private Sub GetSendIntervalSwState(ByRef dip As TelvatoDipSwitch)
         Select Case _sendIntervalSecType
             Case TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Min15
-                dip.SetIsConnected(True)
-                dip.SetIsSynchronized(True)
+                dip.SetSwitch1(True)
+                dip.SetSwitch2(True)
             Case TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Min30
-                dip.SetIsConnected(True)
-                dip.SetIsSynchronized(False)
+                dip.SetSwitch1(True)
+                dip.SetSwitch2(False)
             Case TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Hour1
-                dip.SetIsConnected(False)
-                dip.SetIsSynchronized(True)
+                dip.SetSwitch1(False)
+                dip.SetSwitch2(True)
             Case TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Hour2
-                dip.SetIsConnected(False)
-                dip.SetIsSynchronized(False)
+                dip.SetSwitch1(False)
+                dip.SetSwitch2(False)
             Case Else
-                dip.SetIsConnected(True)
-                dip.SetIsSynchronized(True)
+                dip.SetSwitch1(True)
+                dip.SetSwitch2(True)
         End Select
     End Sub
 
-    Public Sub SetDipSwitchValue(vals As ConnectionFlags)
+    Public Sub SetDipSwitchValue(vals As TelvatoDipSwitch)
         ChangeSendInterval(vals)
     End Sub
 
@@ -90,14 +90,14 @@ Public Class TelvatoTempHumDevice
     ''' Inverse of GetSendIntervalSwState. The four branches cover every switch combination, so the
     ''' interval is always replaced.
     ''' </summary>
-    Private Sub ChangeSendInterval(vals As ConnectionFlags)
-        If vals.GetIsConnected() AndAlso vals.GetIsSynchronized() Then
+    Private Sub ChangeSendInterval(vals As TelvatoDipSwitch)
+        If vals.GetSwitch1() AndAlso vals.GetSwitch2() Then
             _sendIntervalSecType = TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Min15
-        ElseIf vals.GetIsConnected() AndAlso vals.GetIsSynchronized() = False Then
+        ElseIf vals.GetSwitch1() AndAlso vals.GetSwitch2() = False Then
             _sendIntervalSecType = TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Min30
-        ElseIf vals.GetIsConnected() = False AndAlso vals.GetIsSynchronized() Then
+        ElseIf vals.GetSwitch1() = False AndAlso vals.GetSwitch2() Then
             _sendIntervalSecType = TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Hour1
-        ElseIf vals.GetIsConnected() = False AndAlso vals.GetIsSynchronized() = False Then
+        ElseIf vals.GetSwitch1() = False AndAlso vals.GetSwitch2() = False Then
             _sendIntervalSecType = TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Hour2
         End If
     End Sub

@@ -146,8 +146,8 @@ Public Class DeviceModelTests
             .ContactsType = AlvaroDiDeviceSettings.ContactsType.NormalClose,
             .AlarmNoticeType = AlvaroDiDeviceSettings.AlarmNoticeType.OneSide,
             .WatchDogEnable = True}
-        Dim sw As StatusFlags2 = alarm.GetDipSwitchValue()
-        Assert.Equal({False, True, True, True}, {sw.GetEnabled(), sw.GetActive(), sw.GetSuspended(), sw.GetHidden()})
+        Dim sw As AlvaroDiDipSwitch = alarm.GetDipSwitchValue()
+        Assert.Equal({False, True, True, True}, {sw.GetSwitch1(), sw.GetSwitch2(), sw.GetSwitch3(), sw.GetSwitch4()})
         Dim copy As New AlvaroDiDevice() With {.Mode = AlvaroDiDeviceSettings.Mode.Pulse}
         copy.SetDipSwitchValue(sw)
         Assert.True(copy.IsAlarmMode())
@@ -158,7 +158,7 @@ Public Class DeviceModelTests
         ' In pulse mode switches 3 and 4 carry the send interval and leave the alarm settings alone.
         Dim hour6 As New AlvaroDiDevice() With {.Mode = AlvaroDiDeviceSettings.Mode.Pulse, .SendInterval = AlvaroDiDeviceSettings.SendIntervalMinutesType.Hour6}
         sw = hour6.GetDipSwitchValue()
-        Assert.Equal({True, False, False, True}, {sw.GetEnabled(), sw.GetActive(), sw.GetSuspended(), sw.GetHidden()})
+        Assert.Equal({True, False, False, True}, {sw.GetSwitch1(), sw.GetSwitch2(), sw.GetSwitch3(), sw.GetSwitch4()})
         For Each interval As AlvaroDiDeviceSettings.SendIntervalMinutesType In [Enum].GetValues(GetType(AlvaroDiDeviceSettings.SendIntervalMinutesType))
             Dim source As New AlvaroDiDevice() With {.Mode = AlvaroDiDeviceSettings.Mode.Pulse, .SendInterval = interval}
             Dim target As New AlvaroDiDevice() With {.WatchDogEnable = True}
@@ -174,8 +174,8 @@ Public Class DeviceModelTests
             .SendType = AlvaroAiDeviceSettings.SendType.Ack,
             .LampType = AlvaroAiDeviceSettings.LampType.Non,
             .SendInterval = AlvaroAiDeviceSettings.SendIntervalMinutesType.Hour1}
-        Dim flags As StatusFlags = ai.GetDipSwitchValue()
-        Assert.Equal({True, True, True, False}, {flags.ShowBanner, flags.EnableLogging, flags.AutoStart, flags.Verbose})
+        Dim flags As AlvaroAiDipSwitch = ai.GetDipSwitchValue()
+        Assert.Equal({True, True, True, False}, {flags.Switch1, flags.Switch2, flags.Switch3, flags.Switch4})
         For Each interval As AlvaroAiDeviceSettings.SendIntervalMinutesType In [Enum].GetValues(GetType(AlvaroAiDeviceSettings.SendIntervalMinutesType))
             Dim source As New AlvaroAiDevice() With {.SendType = AlvaroAiDeviceSettings.SendType.Ack, .SendInterval = interval}
             Dim target As New AlvaroAiDevice() With {.LampType = AlvaroAiDeviceSettings.LampType.Non}
@@ -186,11 +186,11 @@ Public Class DeviceModelTests
         Next
 
         Dim th As New TelvatoTempHumDevice()
-        Dim sw As ConnectionFlags = th.GetDipSwitchValue()
-        Assert.True(sw.GetIsConnected() AndAlso sw.GetIsSynchronized())
+        Dim sw As TelvatoDipSwitch = th.GetDipSwitchValue()
+        Assert.True(sw.GetSwitch1() AndAlso sw.GetSwitch2())
         th.SendInterval = TelvatoTempHumDeviceSettings.SendIntervalMinutesType.Hour1
         sw = th.GetDipSwitchValue()
-        Assert.Equal({False, True}, {sw.GetIsConnected(), sw.GetIsSynchronized()})
+        Assert.Equal({False, True}, {sw.GetSwitch1(), sw.GetSwitch2()})
         For Each interval As TelvatoTempHumDeviceSettings.SendIntervalMinutesType In [Enum].GetValues(GetType(TelvatoTempHumDeviceSettings.SendIntervalMinutesType))
             Dim source As New TelvatoTempHumDevice() With {.SendInterval = interval}
             Dim target As New TelvatoTempHumDevice()

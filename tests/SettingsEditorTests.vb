@@ -166,7 +166,7 @@ Public Class SettingsEditorTests
         Dim lampText = Find(Of Label)(aiPanel, "LampValueLabel")
         Dim textBefore As String = lampText.Text
         lamp.Checked = Not lamp.Checked
-        Assert.Equal(lamp.Checked, ai.GetDipSwitchValue().EnableLogging)
+        Assert.Equal(lamp.Checked, ai.GetDipSwitchValue().Switch2)
         Assert.NotEqual(textBefore, lampText.Text)
         Assert.Equal(New DeviceStatusFormatter(ai).GetLampText(), lampText.Text)
 
@@ -177,7 +177,7 @@ Public Class SettingsEditorTests
         Dim intervalText = Find(Of Label)(thPanel, "IntervalValueLabel")
         textBefore = intervalText.Text
         switch1.Checked = Not switch1.Checked
-        Assert.Equal(switch1.Checked, th.GetDipSwitchValue().GetIsConnected())
+        Assert.Equal(switch1.Checked, th.GetDipSwitchValue().GetSwitch1())
         Assert.NotEqual(textBefore, intervalText.Text)
         Assert.Equal(New SendIntervalLabel(th).GetSendIntervalText(), intervalText.Text)
 
@@ -186,7 +186,7 @@ Public Class SettingsEditorTests
         Dim di = CType(CType(diPanel, ILocatable).GetDevice(), AlvaroDiDevice)
         Dim watchDog = Find(Of CheckBox)(diPanel, "CheckBox4")
         watchDog.Checked = Not watchDog.Checked
-        Assert.Equal(watchDog.Checked, di.GetDipSwitchValue().GetHidden())
+        Assert.Equal(watchDog.Checked, di.GetDipSwitchValue().GetSwitch4())
     End Sub
 
     ' Job 5: each grid shows the columns its caller defines, editable only where edits are read back.
