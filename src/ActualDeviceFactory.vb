@@ -73,7 +73,7 @@ Public Class ActualDeviceFactory
                     End Select
                 ' Etc has no model numbers, so the model text is read but not checked.
                 Case DeviceMaker.NameType.Etc
-                    Dim dev = JsonConvert.DeserializeObject(Of MakerDevice)(obj.ToString)
+                    Dim dev = JsonConvert.DeserializeObject(Of EtcDevice)(obj.ToString)
                     Return dev
             End Select
         Catch
@@ -104,8 +104,8 @@ Public Class ActualDeviceFactory
         Return retVal
     End Function
 
-    Public Shared Function CreateEtcDevice() As MakerDevice
-        Dim obj As New MakerDevice
+    Public Shared Function CreateEtcDevice() As EtcDevice
+        Dim obj As New EtcDevice
         Return obj
     End Function
 

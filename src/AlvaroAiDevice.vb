@@ -176,8 +176,8 @@ Public Class AlvaroAiDevice
     ''' <summary>
     ''' Part three holds the send type text, which the Telvato device leaves unset.
     ''' </summary>
-    Public Function CreateTextInfo() As MessageFields Implements IDevice.CreateTextInfo
-        Dim tInfo As New MessageFields
+    Public Function CreateTextInfo() As DeviceTextInfo Implements IDevice.CreateTextInfo
+        Dim tInfo As New DeviceTextInfo
 
         Dim maker = DeviceMaker.CreateDeviceMakerByMakerType(_makerName)
         If IsNothing(maker) Then
@@ -186,16 +186,16 @@ Public Class AlvaroAiDevice
             tInfo.SetPartOne(maker.Name)
         End If
 
-        Dim mInfo = DeviceCatalog.GetDeviceInfo(_modelNumber)
+        Dim mInfo = AlvaroDeviceCatalog.GetDeviceInfo(_modelNumber)
         If IsNothing(mInfo) Then
             tInfo.SetPartTwo(String.Empty)
         Else
             tInfo.SetPartTwo(mInfo.DispName)
         End If
 
-        Dim master As New DeviceStatusFormatter(Me)
-        tInfo.SetPartThree(master.GetSendTypeText())
-        tInfo.SetPartFour(master.GetSendIntervalText())
+        Dim builder As New AlvaroAiTextInfoBuilder(Me)
+        tInfo.SetPartThree(builder.GetSendTypeText())
+        tInfo.SetPartFour(builder.GetSendIntervalText())
 
         Return tInfo
     End Function
@@ -215,14 +215,14 @@ Public Class AlvaroAiDevice
     ''' Four values at consecutive addresses after basicMaxAddress: 107 gives Status 108, Type 109,
     ''' AdValue 110 and Temp 111. With -1, all values keep -1.
     ''' </summary>
-    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As ParamList Implements IDevice.CreateMessageValueMapping
-        Dim vals As New List(Of CnvParamEntry)
-        vals.Add(New CnvParamEntry("Status", "xxxx", "1"))
-        vals.Add(New CnvParamEntry("Type", "x.y", "0.1"))
-        vals.Add(New CnvParamEntry("AdValue", "x", "1"))
-        vals.Add(New CnvParamEntry("Temp", "xxxx", "1"))
+    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As MessageValueMapping Implements IDevice.CreateMessageValueMapping
+        Dim vals As New List(Of MessageValueItem)
+        vals.Add(New MessageValueItem("Status", "xxxx", "1"))
+        vals.Add(New MessageValueItem("Type", "x.y", "0.1"))
+        vals.Add(New MessageValueItem("AdValue", "x", "1"))
+        vals.Add(New MessageValueItem("Temp", "xxxx", "1"))
 
-        Dim result As New ParamList()
+        Dim result As New MessageValueMapping()
         Dim address As Integer = basicMaxAddress
         For Each item In vals
             If Not (address = -1) Then

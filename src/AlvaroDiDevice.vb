@@ -190,8 +190,8 @@ Public Class AlvaroDiDevice
     ''' <summary>
     ''' Part three holds the mode text and part four the mode detail text.
     ''' </summary>
-    Public Function CreateTextInfo() As MessageFields Implements IDevice.CreateTextInfo
-        Dim tInfo As New MessageFields
+    Public Function CreateTextInfo() As DeviceTextInfo Implements IDevice.CreateTextInfo
+        Dim tInfo As New DeviceTextInfo
 
         Dim maker = DeviceMaker.CreateDeviceMakerByMakerType(_makerName)
         If IsNothing(maker) Then
@@ -200,16 +200,16 @@ Public Class AlvaroDiDevice
             tInfo.SetPartOne(maker.Name)
         End If
 
-        Dim mInfo = DeviceCatalog.GetDeviceInfo(_modelNumber)
+        Dim mInfo = AlvaroDeviceCatalog.GetDeviceInfo(_modelNumber)
         If IsNothing(mInfo) Then
             tInfo.SetPartTwo(String.Empty)
         Else
             tInfo.SetPartTwo(mInfo.DispName)
         End If
 
-        Dim master As New DeviceStatusText(Me)
-        tInfo.SetPartThree(master.GetAlarmModeText())
-        tInfo.SetPartFour(master.GetModeDetailText())
+        Dim builder As New AlvaroDiTextInfoBuilder(Me)
+        tInfo.SetPartThree(builder.GetAlarmModeText())
+        tInfo.SetPartFour(builder.GetModeDetailText())
 
         Return tInfo
     End Function
@@ -227,8 +227,8 @@ Public Class AlvaroDiDevice
     ''' <summary>
     ''' No message values are known for this model, so the mapping starts empty.
     ''' </summary>
-    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As ParamList Implements IDevice.CreateMessageValueMapping
-        Dim result As New ParamList()
+    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As MessageValueMapping Implements IDevice.CreateMessageValueMapping
+        Dim result As New MessageValueMapping()
 
         Return result
     End Function

@@ -326,11 +326,11 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' </summary>
     Private Sub parseGridToDevice()
 
-        Dim parm As List(Of CnvParamEntry) = New List(Of CnvParamEntry)
+        Dim parm As List(Of MessageValueItem) = New List(Of MessageValueItem)
 
-        Dim ToDevice As CnvParamEntry
+        Dim ToDevice As MessageValueItem
         For Each row As DataGridViewRow In ToDeviceGrid.GetGridControl().Rows
-            ToDevice = New CnvParamEntry()
+            ToDevice = New MessageValueItem()
             ToDevice.Address = SafeConverter.ToNonNegativeInt(row.Cells(1).Value)
             ToDevice.Memo = SafeConverter.ToTrimmedString(row.Cells(0).Value)
             parm.Add(ToDevice)
@@ -411,7 +411,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         ToDeviceGrid.ResetRows()
 
         Dim row As DataGridViewRow
-        For Each conv As CnvParamEntry In uVal.MessageValueMapping.CnvParamList
+        For Each conv As MessageValueItem In uVal.MessageValueMapping.CnvParamList
             row = ToDeviceGrid.CreateRow()
             ' カラム毎にデータをセット
             row.Cells(0).Value = conv.Memo
@@ -775,7 +775,7 @@ Partial Public NotInheritable Class DeviceConfigForm
             Next
 
             ' アドレス可変->固定
-            For Each conv As CnvParamEntry In dev.MessageValueMapping.CnvParamList
+            For Each conv As MessageValueItem In dev.MessageValueMapping.CnvParamList
                 Dim constRowValue() As String
                 constRowValue = New String(1) {}
                 If conv.Address < 0 Then Continue For

@@ -152,7 +152,7 @@ Public NotInheritable Class DeviceEditor
         If lMakerDevice.TypeValue = DeviceMaker.NameType.Alvaro Then
             'OPTEXの場合
 
-            Dim lOpModelList As List(Of AlvaroDeviceInfo) = DeviceCatalog.GetAllDevices()
+            Dim lOpModelList As List(Of AlvaroDeviceInfo) = AlvaroDeviceCatalog.GetAllDevices()
             With NameComboBox
                 .DataSource = New BindingSource(lOpModelList, Nothing)
                 .DisplayMember = StringResolver.GetString(-1407427272)

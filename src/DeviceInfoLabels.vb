@@ -30,7 +30,7 @@ Public NotInheritable Class DeviceInfoLabels
         ' The labels are cleared first, so a Nothing device leaves them blank instead of showing
         ' the previous device.
         UpdateBasicInformationLabel()
-        Dim texts As MessageFields
+        Dim texts As DeviceTextInfo
         If IsNothing(a_Device) Then
             Return
         End If

@@ -5,7 +5,7 @@ Public NotInheritable Class DeviceRecord
     'デフォルトコンストラクタ
     Public Sub New()
         m_basicInfoMapping = New BasicInfoMapping()
-        m_messageValueMapping = New ParamList()
+        m_messageValueMapping = New MessageValueMapping()
     End Sub
     ''' <summary>
     ''' A Nothing source returns early, leaving both mappings and the device as Nothing, because the
@@ -20,7 +20,7 @@ Public NotInheritable Class DeviceRecord
         ' New mapping objects are built from the source's instead of sharing the same instances;
         ' the attempt count is not carried over and starts at 0.
         m_basicInfoMapping = New BasicInfoMapping(src.BasicInfoMapping)
-        m_messageValueMapping = New ParamList(src.MessageValueMapping)
+        m_messageValueMapping = New MessageValueMapping(src.MessageValueMapping)
 
         Dim srcDev As IDevice = src.GetActualDevice()
         If IsNothing(srcDev) Then
@@ -70,11 +70,11 @@ Public NotInheritable Class DeviceRecord
             m_basicInfoMapping = value
         End Set
     End Property
-    Public Property MessageValueMapping As ParamList
+    Public Property MessageValueMapping As MessageValueMapping
         Get
             Return m_messageValueMapping
         End Get
-        Set(value As ParamList)
+        Set(value As MessageValueMapping)
             m_messageValueMapping = value
         End Set
     End Property
@@ -164,7 +164,7 @@ Public NotInheritable Class DeviceRecord
     Private m_description As String = String.Empty
     Private m_valueValidSec As UInt16 = 0
     Private m_basicInfoMapping As BasicInfoMapping
-    Private m_messageValueMapping As ParamList
+    Private m_messageValueMapping As MessageValueMapping
     '機器設定ファイルの実体
     Private m_actualDevice As IDevice
     Private m_attemptCount As Integer = 0

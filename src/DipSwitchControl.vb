@@ -5,7 +5,7 @@ Public NotInheritable Class DipSwitchControl
 
 #Region "Memberes"
     Private AlvaroDIDev As AlvaroDiDevice
-    Private Ctrl As DeviceStatusText
+    Private Ctrl As AlvaroDiTextInfoBuilder
     Private isIgnoreEvent As Boolean = False
 #End Region
 
@@ -43,7 +43,7 @@ Public NotInheritable Class DipSwitchControl
             AlvaroDIDev = dev
         End If
 
-        Ctrl = New DeviceStatusText(AlvaroDIDev)
+        Ctrl = New AlvaroDiTextInfoBuilder(AlvaroDIDev)
 
         ' Checkboxes are loaded from the device before the handlers are attached, so this initial
         ' load does not write the values back.

@@ -7,7 +7,7 @@ Public NotInheritable Class DipSwitchPanel
     Implements ILocatable
 
     Private AlvaroAIDev As AlvaroAiDevice
-    Private Ctrl As DeviceStatusFormatter
+    Private Ctrl As AlvaroAiTextInfoBuilder
     Private isIgnoreEvent As Boolean = False
 
     Private Property LocatableLocation As Point Implements ILocatable.Location
@@ -42,7 +42,7 @@ Public NotInheritable Class DipSwitchPanel
             AlvaroAIDev = dev
         End If
 
-        Ctrl = New DeviceStatusFormatter(AlvaroAIDev)
+        Ctrl = New AlvaroAiTextInfoBuilder(AlvaroAIDev)
 
         ' Loaded before the handlers are attached, so the load does not write the values back.
         UpdateDisplay()

@@ -7,7 +7,7 @@ Public NotInheritable Class DipSwitchPanel2
     Implements ILocatable
 
     Private TelvatoDev As TelvatoTempHumDevice
-    Private Ctrl As SendIntervalLabel
+    Private Ctrl As TelvatoTextInfoBuilder
     Private isIgnoreEvent As Boolean = False
 
     Private Property LocatableLocation As Point Implements ILocatable.Location
@@ -43,7 +43,7 @@ Public NotInheritable Class DipSwitchPanel2
             TelvatoDev = dev
         End If
 
-        Ctrl = New SendIntervalLabel(TelvatoDev)
+        Ctrl = New TelvatoTextInfoBuilder(TelvatoDev)
 
         ' Loaded before the handlers are attached, so the load does not write the values back.
         UpdateDisplay()

@@ -5,9 +5,9 @@ Public Interface IDevice
     Property Maker As DeviceMaker.NameType
     Function Clone() As IDevice
     Function GetModelNumber() As [Enum]
-    Function CreateTextInfo() As MessageFields
+    Function CreateTextInfo() As DeviceTextInfo
     Function GetIdString() As String
     Function CreateBaseInfoMapping(startAddress As Integer) As BasicInfoMapping
-    Function CreateMessageValueMapping(basicMaxAddress As Integer) As ParamList
+    Function CreateMessageValueMapping(basicMaxAddress As Integer) As MessageValueMapping
     Function GetClassName() As String
 End Interface

@@ -8,7 +8,7 @@ Public NotInheritable Class ParamRegistry
         Me._dictAddressInfo = New Dictionary(Of String, ValueParser)
     End Sub
 
-    Public Function LoadParams(ByVal addrInfo As ParamList) As Boolean
+    Public Function LoadParams(ByVal addrInfo As MessageValueMapping) As Boolean
         Try
             ' Cleared first, so a failed load keeps only the params added before the failure. A
             ' duplicate ValueName makes Add throw and returns False.

@@ -1,7 +1,7 @@
 Public NotInheritable Class StatusLabelControl
     Implements ILocatable
 
-    Private _device As MakerDevice
+    Private _device As EtcDevice
 
     Private _isEnabled As Boolean = False
     ''' <summary>
@@ -52,14 +52,14 @@ Public NotInheritable Class StatusLabelControl
     End Sub
 
     ''' <summary>
-    ''' Nothing is replaced by the factory device. Any other IDevice must be a MakerDevice, or
+    ''' Nothing is replaced by the factory device. Any other IDevice must be a EtcDevice, or
     ''' DirectCast throws an uncaught InvalidCastException.
     ''' </summary>
     Public Function UpdateDeviceInfo(ByVal device As IDevice) As Boolean Implements ILocatable.SetDevice
         If IsNothing(device) Then
             _device = SigfoxModbusGW.ActualDeviceFactory.CreateEtcDevice()
         Else
-            _device = DirectCast(device, MakerDevice)
+            _device = DirectCast(device, EtcDevice)
         End If
 
         Return True

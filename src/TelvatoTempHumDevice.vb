@@ -109,8 +109,8 @@ Public Class TelvatoTempHumDevice
     ''' <summary>
     ''' Fills parts one, two and four. Part three is left unset for this device.
     ''' </summary>
-    Public Function CreateTextInfo() As MessageFields Implements IDevice.CreateTextInfo
-        Dim tInfo As New MessageFields
+    Public Function CreateTextInfo() As DeviceTextInfo Implements IDevice.CreateTextInfo
+        Dim tInfo As New DeviceTextInfo
 
         Dim maker = DeviceMaker.CreateDeviceMakerByMakerType(_makerName)
         If IsNothing(maker) Then
@@ -126,8 +126,8 @@ Public Class TelvatoTempHumDevice
             tInfo.SetPartTwo(mInfo.DispName)
         End If
 
-        Dim master As New SendIntervalLabel(Me)
-        tInfo.SetPartFour(master.GetSendIntervalText())
+        Dim builder As New TelvatoTextInfoBuilder(Me)
+        tInfo.SetPartFour(builder.GetSendIntervalText())
 
         Return tInfo
     End Function
@@ -147,17 +147,17 @@ Public Class TelvatoTempHumDevice
     ''' Gives each value the next address after basicMaxAddress. For example, 107 yields LowTemp
     ''' 108, Temp 109 and Hum 110, plus Co2 111 on SGTHACO2. With -1, every value keeps -1.
     ''' </summary>
-    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As ParamList Implements IDevice.CreateMessageValueMapping
-        Dim vals As New List(Of CnvParamEntry)
-        vals.Add(New CnvParamEntry("LowTemp", "xx.y℃", "1"))
-        vals.Add(New CnvParamEntry("Temp", "xx.y℃", "1"))
-        vals.Add(New CnvParamEntry("Hum", "xx.yyyy", "0.0001"))
+    Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As MessageValueMapping Implements IDevice.CreateMessageValueMapping
+        Dim vals As New List(Of MessageValueItem)
+        vals.Add(New MessageValueItem("LowTemp", "xx.y℃", "1"))
+        vals.Add(New MessageValueItem("Temp", "xx.y℃", "1"))
+        vals.Add(New MessageValueItem("Hum", "xx.yyyy", "0.0001"))
         ' Only SGTHACO2 reports Co2, so its mapping is one address longer.
         If _modelNumber = TelvatoModelNumber.SGTHACO2 Then
-            vals.Add(New CnvParamEntry("Co2", "xx.y kgCo2/年", "0.1"))
+            vals.Add(New MessageValueItem("Co2", "xx.y kgCo2/年", "0.1"))
         End If
 
-        Dim result As New ParamList()
+        Dim result As New MessageValueMapping()
         Dim address As Integer = basicMaxAddress
         For Each item In vals
             If Not (address = -1) Then

@@ -4,7 +4,7 @@
 ''' </summary>
 Public NotInheritable Class ValueParser
 
-    Private m_entry As CnvParamEntry
+    Private m_entry As MessageValueItem
     ''' <summary>
     ''' Stays -1 when the parameter matches no case, and keeps the last value when a matching case
     ''' does not assign it.
@@ -12,7 +12,7 @@ Public NotInheritable Class ValueParser
     Private m_value As Integer = -1
     Private m_valueText As String = Nothing
 
-    Public Sub New(entry As CnvParamEntry)
+    Public Sub New(entry As MessageValueItem)
         m_entry = entry
     End Sub
 

@@ -71,7 +71,7 @@ Public Class CollectionTests
         ' The AI device maps Status, Type, AdValue and Temp after the eight basic fields. Temp gets
         ' the conversion parameter that ValueParser reads as the first four hex digits.
         Dim record As DeviceRecord = CreateRecord(New AlvaroAiDevice(), 40001)
-        Dim temp As CnvParamEntry = record.MessageValueMapping.CnvParamList.Last()
+        Dim temp As MessageValueItem = record.MessageValueMapping.CnvParamList.Last()
         temp.CnvParam = StringResolver.GetString(-1407419197)
         Dim handler As New AlvaroAiMessageHandler(CType(record.ActualDeviceInfo, AlvaroAiDevice))
         Assert.True(handler.LoadMappings(record))
@@ -126,10 +126,10 @@ Public Class CollectionTests
 
     <Fact>
     Public Sub EntryCollectionSkipsUnsetAddressesAndValues()
-        Dim params As New ParamList()
-        params.AddParam(New CnvParamEntry("Set", StringResolver.GetString(-1407419197), "1") With {.Address = 30001})
-        params.AddParam(New CnvParamEntry("NoAddress", StringResolver.GetString(-1407419197), "1") With {.Address = -1})
-        params.AddParam(New CnvParamEntry("NoCase", "xxxx", "1") With {.Address = 30002})
+        Dim params As New MessageValueMapping()
+        params.AddParam(New MessageValueItem("Set", StringResolver.GetString(-1407419197), "1") With {.Address = 30001})
+        params.AddParam(New MessageValueItem("NoAddress", StringResolver.GetString(-1407419197), "1") With {.Address = -1})
+        params.AddParam(New MessageValueItem("NoCase", "xxxx", "1") With {.Address = 30002})
         Dim registry As New ParamRegistry()
         Assert.True(registry.LoadParams(params))
         Assert.True(registry.ApplyValues(New ReceivedPacket() With {.data = "0010"}))
@@ -145,7 +145,7 @@ Public Class CollectionTests
         Assert.Equal(16, entry.GetValue())
 
         ' A value name used twice refuses the whole mapping.
-        params.AddParam(New CnvParamEntry("Set", "x", "1"))
+        params.AddParam(New MessageValueItem("Set", "x", "1"))
         Assert.False(registry.LoadParams(params))
     End Sub
 

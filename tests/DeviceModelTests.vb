@@ -59,7 +59,7 @@ Public Class DeviceModelTests
         Assert.IsType(Of AlvaroDiDevice)(loaded.GroupList(0).DeviceList(0).GetActualDevice())
         Assert.IsType(Of AlvaroAiDevice)(loaded.GroupList(0).DeviceList(1).GetActualDevice())
         Assert.IsType(Of TelvatoTempHumDevice)(loaded.GroupList(1).DeviceList(0).GetActualDevice())
-        Assert.IsType(Of MakerDevice)(loaded.GroupList(1).DeviceList(1).GetActualDevice())
+        Assert.IsType(Of EtcDevice)(loaded.GroupList(1).DeviceList(1).GetActualDevice())
         Assert.Equal(JsonConvert.SerializeObject(config), JsonConvert.SerializeObject(loaded))
 
         DocumentManager.ResetDocument()
@@ -206,11 +206,11 @@ Public Class DeviceModelTests
         Assert.Equal({30001, 30008}, {basic.GetEnableMinAddress(), basic.GetEnableMaxAddress()})
         Assert.Equal(-1, New BasicInfoMapping(-1).GetEnableMaxAddress())
 
-        Dim ai As ParamList = New AlvaroAiDevice().CreateMessageValueMapping(30008)
+        Dim ai As MessageValueMapping = New AlvaroAiDevice().CreateMessageValueMapping(30008)
         Assert.Equal({30009, 30010, 30011, 30012}, ai.CnvParamList.Select(Function(p) p.Address).ToArray())
-        Dim tha As ParamList = New TelvatoTempHumDevice().CreateMessageValueMapping(30008)
+        Dim tha As MessageValueMapping = New TelvatoTempHumDevice().CreateMessageValueMapping(30008)
         Assert.Equal({30009, 30010, 30011}, tha.CnvParamList.Select(Function(p) p.Address).ToArray())
-        Dim co2 As ParamList = New TelvatoTempHumDevice() With {.ModelNumber = TelvatoModelNumber.SGTHACO2}.CreateMessageValueMapping(-1)
+        Dim co2 As MessageValueMapping = New TelvatoTempHumDevice() With {.ModelNumber = TelvatoModelNumber.SGTHACO2}.CreateMessageValueMapping(-1)
         Assert.Equal({-1, -1, -1, -1}, co2.CnvParamList.Select(Function(p) p.Address).ToArray())
         Assert.Empty(New AlvaroDiDevice().CreateMessageValueMapping(30008).CnvParamList)
 
@@ -241,7 +241,7 @@ Public Class DeviceModelTests
         Dim notIndexable As Object = 5
         Assert.Null(ActualDeviceFactory.CreateByObject(notIndexable))
         Dim etc As Object = JObject.Parse("{""Maker"":""Etc"",""ModelNumber"":""NonNumber""}")
-        Assert.IsType(Of MakerDevice)(ActualDeviceFactory.CreateByObject(etc))
+        Assert.IsType(Of EtcDevice)(ActualDeviceFactory.CreateByObject(etc))
 
         Assert.Null(ActualDeviceFactory.CreateActualDevice(CType(9, DeviceMaker.NameType), AlvaroModelNumber.OWU101S))
         Assert.Null(ActualDeviceFactory.CreateActualDevice(DeviceMaker.NameType.Alvaro, Nothing))

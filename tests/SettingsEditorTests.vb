@@ -168,7 +168,7 @@ Public Class SettingsEditorTests
         lamp.Checked = Not lamp.Checked
         Assert.Equal(lamp.Checked, ai.GetDipSwitchValue().Switch2)
         Assert.NotEqual(textBefore, lampText.Text)
-        Assert.Equal(New DeviceStatusFormatter(ai).GetLampText(), lampText.Text)
+        Assert.Equal(New AlvaroAiTextInfoBuilder(ai).GetLampText(), lampText.Text)
 
         Dim thPanel As New DipSwitchPanel2()
         CType(thPanel, ILocatable).SetDevice(Nothing)
@@ -179,7 +179,7 @@ Public Class SettingsEditorTests
         switch1.Checked = Not switch1.Checked
         Assert.Equal(switch1.Checked, th.GetDipSwitchValue().GetSwitch1())
         Assert.NotEqual(textBefore, intervalText.Text)
-        Assert.Equal(New SendIntervalLabel(th).GetSendIntervalText(), intervalText.Text)
+        Assert.Equal(New TelvatoTextInfoBuilder(th).GetSendIntervalText(), intervalText.Text)
 
         Dim diPanel As New DipSwitchControl()
         CType(diPanel, ILocatable).SetDevice(Nothing)

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Holds four string parts with no validation. Each part is Nothing until it is set.
 ''' </summary>
-Public NotInheritable Class MessageFields
+Public NotInheritable Class DeviceTextInfo
     ''' <summary>
     ''' Getters return exactly what the setters stored, so callers must handle Nothing themselves.
     ''' </summary>

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' One named conversion parameter with a memo and an address.
 ''' </summary>
-Public NotInheritable Class CnvParamEntry
+Public NotInheritable Class MessageValueItem
 
     Public Sub New()
     End Sub
@@ -18,7 +18,7 @@ Public NotInheritable Class CnvParamEntry
     ''' <summary>
     ''' A Nothing source returns early, so the field initializers apply.
     ''' </summary>
-    Public Sub New(ByVal src As CnvParamEntry)
+    Public Sub New(ByVal src As MessageValueItem)
         If IsNothing(src) Then
             Return
         End If

@@ -1,21 +1,21 @@
-Public NotInheritable Class ParamList
+Public NotInheritable Class MessageValueMapping
 
-    Private mParamList As List(Of CnvParamEntry)
+    Private mParamList As List(Of MessageValueItem)
 
     Public Sub New()
-        mParamList = New List(Of CnvParamEntry)()
+        mParamList = New List(Of MessageValueItem)()
     End Sub
 
     ''' <summary>
     ''' Deep copy: each entry is copied through its copy constructor. With a Nothing source the list
     ''' stays Nothing.
     ''' </summary>
-    Public Sub New(ByVal source As ParamList)
-        Dim copied As List(Of CnvParamEntry)
+    Public Sub New(ByVal source As MessageValueMapping)
+        Dim copied As List(Of MessageValueItem)
         If Not IsNothing(source) Then
-            copied = New List(Of CnvParamEntry)()
-            For Each param As CnvParamEntry In source.CnvParamList
-                copied.Add(New CnvParamEntry(param))
+            copied = New List(Of MessageValueItem)()
+            For Each param As MessageValueItem In source.CnvParamList
+                copied.Add(New MessageValueItem(param))
             Next
             mParamList = copied
         End If
@@ -24,16 +24,16 @@ Public NotInheritable Class ParamList
     ''' <summary>
     ''' The setter stores the given list itself, not a copy.
     ''' </summary>
-    Public Property CnvParamList As List(Of CnvParamEntry)
+    Public Property CnvParamList As List(Of MessageValueItem)
         Get
             Return mParamList
         End Get
-        Set(value As List(Of CnvParamEntry))
+        Set(value As List(Of MessageValueItem))
             mParamList = value
         End Set
     End Property
 
-    Public Sub AddParam(ByVal param As CnvParamEntry)
+    Public Sub AddParam(ByVal param As MessageValueItem)
         mParamList.Add(param)
     End Sub
 
@@ -42,7 +42,7 @@ Public NotInheritable Class ParamList
     '----------------------------------------------------------------------------------------
     Public Function GetMinAddress() As Integer
         Dim addresses As New List(Of Integer)()
-        Dim param As CnvParamEntry
+        Dim param As MessageValueItem
         For Each param In mParamList
             addresses.Add(param.Address)
         Next

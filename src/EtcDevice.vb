@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Device description built only from a maker and a value kind; it holds no mappings of its own.
 ''' </summary>
-Public NotInheritable Class MakerDevice
+Public NotInheritable Class EtcDevice
     Implements IDevice
 
 #Region "Class Constructors"
@@ -16,7 +16,7 @@ Public NotInheritable Class MakerDevice
     ''' source.
     ''' </summary>
     Public Function Clone() As IDevice Implements IDevice.Clone
-        Dim myClone As New MakerDevice
+        Dim myClone As New EtcDevice
         With myClone
             .Maker = m_maker
             .ModelNumber = GetModelNumber()
@@ -48,8 +48,8 @@ Public NotInheritable Class MakerDevice
         Return m_modelNumber
     End Function
 
-    Public Function CreateTextInfo() As MessageFields Implements IDevice.CreateTextInfo
-        Dim ti As New MessageFields
+    Public Function CreateTextInfo() As DeviceTextInfo Implements IDevice.CreateTextInfo
+        Dim ti As New DeviceTextInfo
         ' A maker type with no matching DeviceMaker leaves the first text part empty instead of
         ' failing.
         Dim mdMaker As DeviceMaker = DeviceMaker.CreateDeviceMakerByMakerType(m_maker)
@@ -79,8 +79,8 @@ Public NotInheritable Class MakerDevice
         Return mdBase
     End Function
 
-    Public Function CreateMessageValueMapping(maxAddress As Integer) As ParamList Implements IDevice.CreateMessageValueMapping
-        Dim mdValue As New ParamList
+    Public Function CreateMessageValueMapping(maxAddress As Integer) As MessageValueMapping Implements IDevice.CreateMessageValueMapping
+        Dim mdValue As New MessageValueMapping
         Return mdValue
     End Function
 #End Region

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Holds a reference to the device, so each call reflects its current settings.
 ''' </summary>
-Public NotInheritable Class DeviceStatusFormatter
+Public NotInheritable Class AlvaroAiTextInfoBuilder
 
     Private _ai As AlvaroAiDevice
 

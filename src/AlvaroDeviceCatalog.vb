@@ -1,6 +1,6 @@
 Imports System.Xml.Serialization
 
-Public NotInheritable Class DeviceCatalog
+Public NotInheritable Class AlvaroDeviceCatalog
 
     ''' <summary>
     ''' Walks every enum value in enum order. Values GetDeviceInfo does not know return Nothing and
@@ -10,7 +10,7 @@ Public NotInheritable Class DeviceCatalog
         Dim alvaroDeviceList As List(Of AlvaroDeviceInfo) = New List(Of AlvaroDeviceInfo)
 
         For Each deviceType In System.Enum.GetValues(GetType(AlvaroModelNumber))
-            Dim optInfo As AlvaroDeviceInfo = DeviceCatalog.GetDeviceInfo(CType(deviceType, AlvaroModelNumber))
+            Dim optInfo As AlvaroDeviceInfo = AlvaroDeviceCatalog.GetDeviceInfo(CType(deviceType, AlvaroModelNumber))
             If (IsNothing(optInfo)) Then
                 Continue For
             End If

@@ -2,7 +2,7 @@
 ''' Builds display texts for a device's settings. Most of the texts depend on whether the device is
 ''' in alarm mode.
 ''' </summary>
-Public NotInheritable Class DeviceStatusText
+Public NotInheritable Class AlvaroDiTextInfoBuilder
 
     Private m_AlvaroDiDevice As AlvaroDiDevice
 

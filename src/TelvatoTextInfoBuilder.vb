@@ -1,4 +1,4 @@
-Public NotInheritable Class SendIntervalLabel
+Public NotInheritable Class TelvatoTextInfoBuilder
 
     Private device As TelvatoTempHumDevice
 
