@@ -361,13 +361,13 @@ Public NotInheritable Class DeviceEditor
         lModel = CType(CObj(lValue), AlvaroModelNumber)
         Select Case lModel
             Case AlvaroModelNumber.OWU101S
-                lPanel = New DipSwitchControl()
+                lPanel = New AlvaroDiDipSwitchPanel()
 
             Case AlvaroModelNumber.OWU102S
-                lPanel = New DipSwitchControl()
+                lPanel = New AlvaroDiDipSwitchPanel()
 
             Case AlvaroModelNumber.OWU201S
-                lPanel = New DipSwitchPanel()
+                lPanel = New AlvaroAiDipSwitchPanel()
 
             Case Else
                 Return Nothing
@@ -399,10 +399,10 @@ Public NotInheritable Class DeviceEditor
         lModel = CType(CObj(lValue), TelvatoModelNumber)
         Select Case lModel
             Case TelvatoModelNumber.SGTHA
-                lPanel = New DipSwitchPanel2()
+                lPanel = New TelvatoDipSwitchPanel()
 
             Case TelvatoModelNumber.SGTHACO2
-                lPanel = New DipSwitchPanel2()
+                lPanel = New TelvatoDipSwitchPanel()
 
             Case Else
                 Return Nothing
@@ -420,7 +420,7 @@ Public NotInheritable Class DeviceEditor
     ''' </summary>
     ''' <returns></returns>
     Private Function CreateEtcPanel() As ILocatable
-        Dim lPanel As New StatusLabelControl()
+        Dim lPanel As New EtcDevicePanel()
         lPanel.Location = GetValueButton.Location
 
         Return lPanel

@@ -107,7 +107,7 @@ Public Class SettingsEditorTests
             editor.Close()
         End Using
 
-        Dim panel As New DipSwitchPanel2()
+        Dim panel As New TelvatoDipSwitchPanel()
         CType(panel, ILocatable).SetLocked(True)
         CType(panel, ILocatable).SetDevice(Nothing)
         Assert.False(Find(Of CheckBox)(panel, "Switch1CheckBox").Enabled)
@@ -159,7 +159,7 @@ Public Class SettingsEditorTests
     ' Job 4: each model's panel edits its device; its switches change the settings and the texts.
     <Fact>
     Public Sub DevicePanelSwitchesChangeTheDeviceAndItsTexts()
-        Dim aiPanel As New DipSwitchPanel()
+        Dim aiPanel As New AlvaroAiDipSwitchPanel()
         CType(aiPanel, ILocatable).SetDevice(ActualDeviceFactory.CreateActualDevice(DeviceMaker.NameType.Alvaro, AlvaroModelNumber.OWU201S))
         Dim ai = CType(CType(aiPanel, ILocatable).GetDevice(), AlvaroAiDevice)
         Dim lamp = Find(Of CheckBox)(aiPanel, "LampCheckBox")
@@ -170,7 +170,7 @@ Public Class SettingsEditorTests
         Assert.NotEqual(textBefore, lampText.Text)
         Assert.Equal(New AlvaroAiTextInfoBuilder(ai).GetLampText(), lampText.Text)
 
-        Dim thPanel As New DipSwitchPanel2()
+        Dim thPanel As New TelvatoDipSwitchPanel()
         CType(thPanel, ILocatable).SetDevice(Nothing)
         Dim th = CType(CType(thPanel, ILocatable).GetDevice(), TelvatoTempHumDevice)
         Dim switch1 = Find(Of CheckBox)(thPanel, "Switch1CheckBox")
@@ -181,7 +181,7 @@ Public Class SettingsEditorTests
         Assert.NotEqual(textBefore, intervalText.Text)
         Assert.Equal(New TelvatoTextInfoBuilder(th).GetSendIntervalText(), intervalText.Text)
 
-        Dim diPanel As New DipSwitchControl()
+        Dim diPanel As New AlvaroDiDipSwitchPanel()
         CType(diPanel, ILocatable).SetDevice(Nothing)
         Dim di = CType(CType(diPanel, ILocatable).GetDevice(), AlvaroDiDevice)
         Dim watchDog = Find(Of CheckBox)(diPanel, "CheckBox4")

@@ -2,13 +2,13 @@
 ''' DIP switch panel of the analog-input model (OWU201S): send type, lamp and send interval
 ''' switches, with the texts of the current settings.
 ''' </summary>
-Public NotInheritable Class DipSwitchPanel
+Public NotInheritable Class AlvaroAiDipSwitchPanel
     Inherits UserControl
     Implements ILocatable
 
     Private AlvaroAIDev As AlvaroAiDevice
-    Private Ctrl As AlvaroAiTextInfoBuilder
-    Private isIgnoreEvent As Boolean = False
+    Private TextBuilder As AlvaroAiTextInfoBuilder
+    Private isLocked As Boolean = False
 
     Private Property LocatableLocation As Point Implements ILocatable.Location
         Get
@@ -27,14 +27,14 @@ Public NotInheritable Class DipSwitchPanel
         Me.Location = pt
     End Sub
 
-    Public Sub SetLocked(isAllowed As Boolean) Implements ILocatable.SetLocked
-        isIgnoreEvent = isAllowed
+    Public Sub SetLocked(locked As Boolean) Implements ILocatable.SetLocked
+        isLocked = locked
     End Sub
 
     ''' <summary>
     ''' Nothing is replaced by a new AI device. The lock set by SetLocked is applied here.
     ''' </summary>
-    Public Function SetModbusParam(dev As IDevice) As Boolean Implements ILocatable.SetDevice
+    Public Function SetDevice(dev As IDevice) As Boolean Implements ILocatable.SetDevice
         If (IsNothing(dev)) Then
             AlvaroAIDev = ActualDeviceFactory.CreateAlvaroAiDevice()
         Else
@@ -42,11 +42,11 @@ Public NotInheritable Class DipSwitchPanel
             AlvaroAIDev = dev
         End If
 
-        Ctrl = New AlvaroAiTextInfoBuilder(AlvaroAIDev)
+        TextBuilder = New AlvaroAiTextInfoBuilder(AlvaroAIDev)
 
         ' Loaded before the handlers are attached, so the load does not write the values back.
         UpdateDisplay()
-        UpdateGuiByCtrl()
+        UpdateTexts()
         AddHandler SendTypeCheckBox.CheckedChanged, AddressOf CheckAI_CheckedChanged
         AddHandler LampCheckBox.CheckedChanged, AddressOf CheckAI_CheckedChanged
         AddHandler Interval1CheckBox.CheckedChanged, AddressOf CheckAI_CheckedChanged
@@ -73,20 +73,20 @@ Public NotInheritable Class DipSwitchPanel
         dis.Switch4 = Interval2CheckBox.Checked
         AlvaroAIDev.SetDipSwitchValue(dis)
 
-        UpdateGuiByCtrl()
+        UpdateTexts()
     End Sub
 
-    Private Sub UpdateGuiByCtrl()
-        SendTypeValueLabel.Text = Ctrl.GetSendTypeText
-        LampValueLabel.Text = Ctrl.GetLampText
-        IntervalValueLabel.Text = Ctrl.GetSendIntervalText
+    Private Sub UpdateTexts()
+        SendTypeValueLabel.Text = TextBuilder.GetSendTypeText
+        LampValueLabel.Text = TextBuilder.GetLampText
+        IntervalValueLabel.Text = TextBuilder.GetSendIntervalText
     End Sub
 
     Private Sub SetCheckEnabled(enable As Boolean)
         Dim isEnabled As Boolean = enable
 
         ' A lock overrides the requested state.
-        If isIgnoreEvent Then
+        If isLocked Then
             isEnabled = False
         End If
 

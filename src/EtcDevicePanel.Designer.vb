@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class StatusLabelControl
+Partial Class EtcDevicePanel
     Inherits System.Windows.Forms.UserControl
 
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -38,7 +38,7 @@ Partial Class StatusLabelControl
         Me.StatusLabel.Text = "No special information about this device."
         Me.StatusLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'StatusLabelControl
+        'EtcDevicePanel
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font

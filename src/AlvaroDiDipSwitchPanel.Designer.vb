@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class DipSwitchControl
+Partial Class AlvaroDiDipSwitchPanel
     Inherits System.Windows.Forms.UserControl
 
     'UserControl が dispose をオーバーライドしてコンポーネントの一覧をクリーンアップします。
@@ -390,7 +390,7 @@ Partial Class DipSwitchControl
         Me.LeftTextBox2.TabStop = False
         Me.LeftTextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
-        'DipSwitchControl
+        'AlvaroDiDipSwitchPanel
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class DipSwitchPanel2
+Partial Class TelvatoDipSwitchPanel
     Inherits System.Windows.Forms.UserControl
 
     'UserControl overrides dispose to clean up the component list.
@@ -98,13 +98,13 @@ Partial Class DipSwitchPanel2
         Me.ValueGroupBox.TabStop = False
         Me.ValueGroupBox.Text = "Settings"
         '
-        'DipSwitchPanel2
+        'TelvatoDipSwitchPanel
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.ValueGroupBox)
         Me.Controls.Add(Me.SwitchGroupBox)
-        Me.Name = "DipSwitchPanel2"
+        Me.Name = "TelvatoDipSwitchPanel"
         Me.Size = New System.Drawing.Size(480, 184)
         Me.SwitchGroupBox.ResumeLayout(False)
         Me.SwitchGroupBox.PerformLayout()

@@ -2,13 +2,13 @@
 ''' DIP switch panel of the temperature and humidity models (SGTHA, SGTHACO2): the two send
 ''' interval switches, with the text of the current interval.
 ''' </summary>
-Public NotInheritable Class DipSwitchPanel2
+Public NotInheritable Class TelvatoDipSwitchPanel
     Inherits UserControl
     Implements ILocatable
 
     Private TelvatoDev As TelvatoTempHumDevice
-    Private Ctrl As TelvatoTextInfoBuilder
-    Private isIgnoreEvent As Boolean = False
+    Private TextBuilder As TelvatoTextInfoBuilder
+    Private isLocked As Boolean = False
 
     Private Property LocatableLocation As Point Implements ILocatable.Location
         Get
@@ -27,15 +27,15 @@ Public NotInheritable Class DipSwitchPanel2
         Me.Location = pt
     End Sub
 
-    Public Sub SetLocked(isAllowed As Boolean) Implements ILocatable.SetLocked
-        isIgnoreEvent = isAllowed
+    Public Sub SetLocked(locked As Boolean) Implements ILocatable.SetLocked
+        isLocked = locked
     End Sub
 
     ''' <summary>
     ''' Nothing is replaced by a new temperature and humidity device. The lock set by SetLocked is
     ''' applied here.
     ''' </summary>
-    Public Function SetModbusParam(dev As IDevice) As Boolean Implements ILocatable.SetDevice
+    Public Function SetDevice(dev As IDevice) As Boolean Implements ILocatable.SetDevice
         If (IsNothing(dev)) Then
             TelvatoDev = ActualDeviceFactory.CreateTelvatoTempHumDevice()
         Else
@@ -43,11 +43,11 @@ Public NotInheritable Class DipSwitchPanel2
             TelvatoDev = dev
         End If
 
-        Ctrl = New TelvatoTextInfoBuilder(TelvatoDev)
+        TextBuilder = New TelvatoTextInfoBuilder(TelvatoDev)
 
         ' Loaded before the handlers are attached, so the load does not write the values back.
         UpdateDisplay()
-        UpdateGuiByCtrl()
+        UpdateTexts()
         AddHandler Switch1CheckBox.CheckedChanged, AddressOf CheckTH_CheckedChanged
         AddHandler Switch2CheckBox.CheckedChanged, AddressOf CheckTH_CheckedChanged
         SetCheckEnabled(True)
@@ -68,18 +68,18 @@ Public NotInheritable Class DipSwitchPanel2
         dis.SetSwitch2(Switch2CheckBox.Checked)
         TelvatoDev.SetDipSwitchValue(dis)
 
-        UpdateGuiByCtrl()
+        UpdateTexts()
     End Sub
 
-    Private Sub UpdateGuiByCtrl()
-        IntervalValueLabel.Text = Ctrl.GetSendIntervalText
+    Private Sub UpdateTexts()
+        IntervalValueLabel.Text = TextBuilder.GetSendIntervalText
     End Sub
 
     Private Sub SetCheckEnabled(enable As Boolean)
         Dim isEnabled As Boolean = enable
 
         ' A lock overrides the requested state.
-        If isIgnoreEvent Then
+        If isLocked Then
             isEnabled = False
         End If
 

@@ -1,12 +1,12 @@
-Public NotInheritable Class DipSwitchControl
+Public NotInheritable Class AlvaroDiDipSwitchPanel
     Inherits UserControl
     Implements ILocatable
 
 
 #Region "Memberes"
     Private AlvaroDIDev As AlvaroDiDevice
-    Private Ctrl As AlvaroDiTextInfoBuilder
-    Private isIgnoreEvent As Boolean = False
+    Private TextBuilder As AlvaroDiTextInfoBuilder
+    Private isLocked As Boolean = False
 #End Region
 
     Private Property LocatableLocation As Point Implements ILocatable.Location
@@ -27,15 +27,15 @@ Public NotInheritable Class DipSwitchControl
     End Sub
 
 #Region "Events"
-    Public Sub SetLocked(isAllowed As Boolean) Implements ILocatable.SetLocked
-        isIgnoreEvent = isAllowed
+    Public Sub SetLocked(locked As Boolean) Implements ILocatable.SetLocked
+        isLocked = locked
     End Sub
 
     ''' <summary>
     ''' Each call adds another handler to every checkbox; call DetachHandlers before calling this
     ''' again. SetLocked must come first, because the lock is applied only here.
     ''' </summary>
-    Public Function SetModbusParam(dev As IDevice) As Boolean Implements ILocatable.SetDevice
+    Public Function SetDevice(dev As IDevice) As Boolean Implements ILocatable.SetDevice
         If (IsNothing(dev)) Then
             AlvaroDIDev = ActualDeviceFactory.CreateAlvaroDiDevice()
         Else
@@ -43,12 +43,12 @@ Public NotInheritable Class DipSwitchControl
             AlvaroDIDev = dev
         End If
 
-        Ctrl = New AlvaroDiTextInfoBuilder(AlvaroDIDev)
+        TextBuilder = New AlvaroDiTextInfoBuilder(AlvaroDIDev)
 
         ' Checkboxes are loaded from the device before the handlers are attached, so this initial
         ' load does not write the values back.
         UpdateDisplay()
-        UpdateGuiByCtrl()
+        UpdateTexts()
         AddHandler Switch1CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
         AddHandler Switch2CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
         AddHandler Switch3CheckBox.CheckedChanged, AddressOf CheckAD_CheckedChanged
@@ -92,16 +92,16 @@ Public NotInheritable Class DipSwitchControl
         AlvaroDIDev.SetDipSwitchValue(dis)
 
         ' Update GUI
-        UpdateGuiByCtrl()
+        UpdateTexts()
     End Sub
 
-    Private Sub UpdateGuiByCtrl()
+    Private Sub UpdateTexts()
 
-        ValueLabel1.Text = Ctrl.GetAlarmModeText
-        ValueLabel2.Text = Ctrl.GetContactsText
-        ValueLabel3.Text = Ctrl.GetModeDetailText
-        ValueLabel4.Text = Ctrl.GetNoticeText
-        ValueLabel5.Text = Ctrl.GetWatchDogText
+        ValueLabel1.Text = TextBuilder.GetAlarmModeText
+        ValueLabel2.Text = TextBuilder.GetContactsText
+        ValueLabel3.Text = TextBuilder.GetModeDetailText
+        ValueLabel4.Text = TextBuilder.GetNoticeText
+        ValueLabel5.Text = TextBuilder.GetWatchDogText
 
     End Sub
 
@@ -110,7 +110,7 @@ Public NotInheritable Class DipSwitchControl
         Dim isEnabled As Boolean = enable
 
         ' A lock overrides the requested state.
-        If isIgnoreEvent Then
+        If isLocked Then
             isEnabled = False
         End If
 

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class DipSwitchPanel
+Partial Class AlvaroAiDipSwitchPanel
     Inherits System.Windows.Forms.UserControl
 
     'UserControl overrides dispose to clean up the component list.
@@ -176,13 +176,13 @@ Partial Class DipSwitchPanel
         Me.ValueGroupBox.TabStop = False
         Me.ValueGroupBox.Text = "Settings"
         '
-        'DipSwitchPanel
+        'AlvaroAiDipSwitchPanel
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.ValueGroupBox)
         Me.Controls.Add(Me.SwitchGroupBox)
-        Me.Name = "DipSwitchPanel"
+        Me.Name = "AlvaroAiDipSwitchPanel"
         Me.Size = New System.Drawing.Size(480, 184)
         Me.SwitchGroupBox.ResumeLayout(False)
         Me.SwitchGroupBox.PerformLayout()

@@ -1,4 +1,4 @@
-Public NotInheritable Class StatusLabelControl
+Public NotInheritable Class EtcDevicePanel
     Implements ILocatable
 
     Private _device As EtcDevice
@@ -55,7 +55,7 @@ Public NotInheritable Class StatusLabelControl
     ''' Nothing is replaced by the factory device. Any other IDevice must be a EtcDevice, or
     ''' DirectCast throws an uncaught InvalidCastException.
     ''' </summary>
-    Public Function UpdateDeviceInfo(ByVal device As IDevice) As Boolean Implements ILocatable.SetDevice
+    Public Function SetDevice(ByVal device As IDevice) As Boolean Implements ILocatable.SetDevice
         If IsNothing(device) Then
             _device = SigfoxModbusGW.ActualDeviceFactory.CreateEtcDevice()
         Else
