@@ -9,8 +9,8 @@ Public Class MainForm
     Private mController As CollectionController
     Private mPresenter As MainFormPresenter
     Private mTray As TrayIconController
-    Private mStartupStore As DeviceAdapter
-    Private mStartup As StatusResult
+    Private mStartupStore As StartupSettingsAdapter
+    Private mStartup As StartupSettings
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Not SingleInstanceGuard.IsSingleInstance() Then
@@ -40,18 +40,18 @@ Public Class MainForm
         End If
 
         ' The registry holds the settings file to load and whether to start collecting at once.
-        mStartupStore = New DeviceAdapter(New RegistrySettingsStore())
-        mStartup = mStartupStore.GetDevice()
-        DocumentManager.SetCurrentPath(mStartup.GetMessage())
+        mStartupStore = New StartupSettingsAdapter(New RegistrySettingsStore())
+        mStartup = mStartupStore.LoadSettings()
+        DocumentManager.SetCurrentPath(mStartup.GetSettingsPath())
         AddHandler DocumentManager.StateChanged, AddressOf SaveStartupPath
-        If mStartup.GetSuccess() Then
+        If mStartup.GetAutoStart() Then
             mController.StartWithDelay(AutoStartDelaySeconds)
         End If
     End Sub
 
     Private Sub SaveStartupPath(ByVal isPathChanged As Boolean)
         If isPathChanged Then
-            mStartupStore.CanHandle(New StatusResult(mStartup.GetSuccess(), DocumentManager.GetCurrentPath(), mStartup.GetResultCode()))
+            mStartupStore.SaveSettings(New StartupSettings(mStartup.GetAutoStart(), DocumentManager.GetCurrentPath(), mStartup.GetInitialId()))
         End If
     End Sub
 

@@ -4,13 +4,13 @@ Option Strict On
 Imports Microsoft.Win32
 
 Public NotInheritable Class RegistrySettingsStore
-    Inherits DeviceDriver
+    Inherits StartupSettingsStore
 
     ''' <summary>
     ''' If the key is missing or reading fails, the defaults are False, an empty path and 0. Values
     ''' read before a failure are kept.
     ''' </summary>
-    Public Overrides Function LoadSettings() As StatusResult
+    Public Overrides Function LoadSettings() As StartupSettings
         Dim reg As RegistryKey = Nothing
         Dim isEnableAuto As Boolean = False
         Dim savedPath As String = String.Empty
@@ -57,13 +57,10 @@ Public NotInheritable Class RegistrySettingsStore
 
 ' Reached both by the GoTo when the key is missing and by normal completion.
 E_EXIT:
-        ' StatusResult is reused as a carrier: the success flag holds auto-load, the message holds
-        ' the path and the result code holds the initial ID. SaveSettings must use the same
-        ' mapping.
-        Return New StatusResult(isEnableAuto, savedPath, initId)
+        Return New StartupSettings(isEnableAuto, savedPath, initId)
     End Function
 
-    Public Overrides Function SaveSettings(ByVal data As StatusResult) As Boolean
+    Public Overrides Function SaveSettings(ByVal data As StartupSettings) As Boolean
         Dim reg As RegistryKey = Nothing
 
         Try
@@ -76,15 +73,15 @@ E_EXIT:
 
             ' CInt(False) is 0 in Visual Basic.
             Dim enable As Integer = CInt(False)
-            If data.GetSuccess() = True Then
+            If data.GetAutoStart() = True Then
                 enable = 1
             End If
 
             '自動ロードするか否か
             reg.SetValue("isEnableAuto", enable)
             '現在のパラメータファイルの格納パス。
-            reg.SetValue("currentParameterPath", data.GetMessage())
-            reg.SetValue("initialId", data.GetResultCode())
+            reg.SetValue("currentParameterPath", data.GetSettingsPath())
+            reg.SetValue("initialId", data.GetInitialId())
 
         Catch
             Return False

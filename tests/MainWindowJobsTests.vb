@@ -16,29 +16,29 @@ Public Class MainWindowJobsTests
     <Fact>
     Public Sub StartupSettingsRoundTripThroughTheRegistryStoreOnlyWhileItsKeyExists()
         Const keyPath As String = "Software\SigfoxGw"
-        Dim adapter As New DeviceAdapter(New RegistrySettingsStore())
+        Dim adapter As New StartupSettingsAdapter(New RegistrySettingsStore())
         Using key = Registry.CurrentUser.CreateSubKey(keyPath)
             key.SetValue("isEnableAuto", 1)
             key.SetValue("currentParameterPath", "/tmp/groups.jcfg")
             key.SetValue("initialId", 5)
         End Using
         Try
-            Dim loaded As StatusResult = adapter.GetDevice()
-            Assert.True(loaded.GetSuccess())
-            Assert.Equal("/tmp/groups.jcfg", loaded.GetMessage())
-            Assert.Equal(5, loaded.GetResultCode())
+            Dim loaded As StartupSettings = adapter.LoadSettings()
+            Assert.True(loaded.GetAutoStart())
+            Assert.Equal("/tmp/groups.jcfg", loaded.GetSettingsPath())
+            Assert.Equal(5, loaded.GetInitialId())
 
-            Assert.True(adapter.CanHandle(New StatusResult(False, "/tmp/other.jcfg", 5)))
-            Assert.False(adapter.GetDevice().GetSuccess())
-            Assert.Equal("/tmp/other.jcfg", adapter.GetDevice().GetMessage())
+            Assert.True(adapter.SaveSettings(New StartupSettings(False, "/tmp/other.jcfg", 5)))
+            Assert.False(adapter.LoadSettings().GetAutoStart())
+            Assert.Equal("/tmp/other.jcfg", adapter.LoadSettings().GetSettingsPath())
         Finally
             Registry.CurrentUser.DeleteSubKeyTree(keyPath)
         End Try
 
         ' Saving never creates the key, and a missing key reads as no auto-start and no file.
-        Assert.False(adapter.CanHandle(New StatusResult(True, "/tmp/groups.jcfg", 5)))
-        Assert.False(adapter.GetDevice().GetSuccess())
-        Assert.Equal(String.Empty, adapter.GetDevice().GetMessage())
+        Assert.False(adapter.SaveSettings(New StartupSettings(True, "/tmp/groups.jcfg", 5)))
+        Assert.False(adapter.LoadSettings().GetAutoStart())
+        Assert.Equal(String.Empty, adapter.LoadSettings().GetSettingsPath())
     End Sub
 
     <Fact>
