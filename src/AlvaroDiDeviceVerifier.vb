@@ -2,7 +2,7 @@ Public NotInheritable Class AlvaroDiDeviceVerifier
     Inherits UplinkValidatorBase
 
     Private mDevice As SigfoxModbusGW.AlvaroDiDevice
-    Private mSendInterval As Integer = -1
+    Private mExpireSeconds As Integer = -1
 
     Public Sub New(ByVal deviceObj As SigfoxModbusGW.AlvaroDiDevice)
         Me.mDevice = deviceObj
@@ -37,7 +37,7 @@ Public NotInheritable Class AlvaroDiDeviceVerifier
                         Me._basicInfoValidator.SetStatus(ConnectionStatus.MsgConvertError)
                     End If
                     ' 判斷資料是否是過期資料
-                    If respData.IsExpired(Me.GetSendIntervalInSec()) Then
+                    If respData.IsExpired(Me.GetExpireSeconds()) Then
                         Me._basicInfoValidator.SetStatus(ConnectionStatus.ExpiredMessage)
                     End If
                     Return True
@@ -47,13 +47,13 @@ Public NotInheritable Class AlvaroDiDeviceVerifier
     End Function
 
     Private Function IsDataContentMatch(ByVal respData As ReceivedPacket) As Boolean
-        Dim devFamliy As String = String.Empty
+        Dim devFamily As String = String.Empty
         ' Takes offset 0, length 4 of the hex data. If that cannot be converted, it counts as a
         ' mismatch.
-        If Not SafeConverter.TryHexToString(respData.data, 0, 4, devFamliy) Then
+        If Not SafeConverter.TryHexToString(respData.data, 0, 4, devFamily) Then
             Return False
         Else
-            If devFamliy = StringResolver.GetString(-1407420217) Then
+            If devFamily = StringResolver.GetString(-1407420217) Then
                 Return True
             Else
                 Return False
@@ -65,12 +65,12 @@ Public NotInheritable Class AlvaroDiDeviceVerifier
     ''' A value of -1 means not yet computed. The result is cached, so later changes to the device
     ''' interval are not picked up.
     ''' </summary>
-    Private Function GetSendIntervalInSec() As Integer
-        If Me.mSendInterval = -1 Then
+    Private Function GetExpireSeconds() As Integer
+        If Me.mExpireSeconds = -1 Then
             ' Message過期時間為 Send Interval + 180秒
-            Me.mSendInterval = Me.mDevice.GetSendIntervalInSec() + 180
+            Me.mExpireSeconds = Me.mDevice.GetSendIntervalInSec() + 180
         End If
-        Return Me.mSendInterval
+        Return Me.mExpireSeconds
     End Function
 
 End Class

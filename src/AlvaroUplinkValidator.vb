@@ -2,7 +2,7 @@ Public NotInheritable Class AlvaroUplinkValidator
     Inherits UplinkValidatorBase
 
     Private m_AlvaroDiDevice As AlvaroDiDevice
-    Private m_DeleteSeqNo_Interval As Integer = -1
+    Private m_ExpireSeconds As Integer = -1
     Private m_ValidMessageHeaders As List(Of String)
 
     Public Sub New(ByVal a_AlvaroDiDevice As AlvaroDiDevice)
@@ -47,7 +47,7 @@ Public NotInheritable Class AlvaroUplinkValidator
             _basicInfoValidator.SetStatus(ConnectionStatus.MsgConvertError)
         End If
 
-        If message.IsExpired(GetSendIntervalInSec()) Then
+        If message.IsExpired(GetExpireSeconds()) Then
             _basicInfoValidator.SetStatus(ConnectionStatus.ExpiredMessage)
         End If
         Return True
@@ -62,12 +62,12 @@ Public NotInheritable Class AlvaroUplinkValidator
         Return m_ValidMessageHeaders.Contains(str)
     End Function
 
-    Private Function GetSendIntervalInSec() As Integer
+    Private Function GetExpireSeconds() As Integer
         ' -1 means not yet computed. The value is the device interval plus 180 s, e.g. 900 gives
         ' 1080. It is computed once, so later interval changes are not picked up.
-        If m_DeleteSeqNo_Interval = -1 Then
-            m_DeleteSeqNo_Interval = m_AlvaroDiDevice.GetSendIntervalInSec() + 180
+        If m_ExpireSeconds = -1 Then
+            m_ExpireSeconds = m_AlvaroDiDevice.GetSendIntervalInSec() + 180
         End If
-        Return m_DeleteSeqNo_Interval
+        Return m_ExpireSeconds
     End Function
 End Class

@@ -83,8 +83,8 @@ Public NotInheritable Class MessageMapper
             Dim i As Integer
 
             ' Every public property of BasicInfoMapping becomes a record keyed by its name. The
-            ' property's integer value is stored as the record's raw count, which CollectEntries
-            ' later uses as the address.
+            ' property's integer value is stored as the record's address, which CollectEntries
+            ' writes the value to.
             Dim t As Type = GetType(SigfoxModbusGW.BasicInfoMapping)
             Dim p() As System.Reflection.PropertyInfo = t.GetProperties()
 
@@ -98,7 +98,7 @@ Public NotInheritable Class MessageMapper
                 prop = properties(i)
                 Dim record As New SendRecord
                 record.SetLabel(prop.Name)
-                record.SetRawCount(CType(prop.GetValue(mapping), Integer))
+                record.SetAddress(CType(prop.GetValue(mapping), Integer))
 
                 _records.Add(prop.Name, record)
             Next
@@ -172,11 +172,11 @@ Public NotInheritable Class MessageMapper
         ' If an error stops the loop, entries already added stay in the list.
         Try
             For Each record As SendRecord In _records.Values
-                ' A raw count or raw value of -1 means "not set", so that record is skipped. A
+                ' An address or raw value of -1 means "not set", so that record is skipped. A
                 ' real value of -1 is never sent.
-                If record.GetRawCount() = -1 OrElse record.GetRawValue() = -1 Then
+                If record.GetAddress() = -1 OrElse record.GetRawValue() = -1 Then
                 Else
-                    entries.AddEntry(record.GetRawCount(), record.GetRawValue())
+                    entries.AddEntry(record.GetAddress(), record.GetRawValue())
                 End If
             Next
         Catch ex As Exception

@@ -186,7 +186,7 @@ Partial Public NotInheritable Class DeviceConfigForm
             ' Grid row i and DeviceList item i must stay paired. The number is 1-based, so rows 0,
             ' 1, 2 get 1, 2, 3 in both the grid and the device. A grid row with no matching list
             ' item throws here.
-            appSetting.DeviceList.Item(body).SetAttemptCount(DeviceSeqNumber)
+            appSetting.DeviceList.Item(body).SetListNumber(DeviceSeqNumber)
             body = body + 1
         Next
     End Sub
@@ -366,7 +366,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         ' The lookup uses the sequence number, not the row index, so it still works if the grid
         ' and list orders differ. An empty or unknown number yields Nothing.
         search = appSetting.DeviceList.Find(
-            Function(ByVal element As DeviceRecord) element.GetAttemptCount().ToString() = tgtDevice)
+            Function(ByVal element As DeviceRecord) element.GetListNumber().ToString() = tgtDevice)
 
         If IsNothing(search) Then
             setMsg(True, "デバイスの設定にエラーがあります")

@@ -3,7 +3,7 @@ Public NotInheritable Class DeviceFactory
     ''' <summary>
     ''' 機器の種類に応じたハンドラーを取得します。
     ''' </summary>
-    Public Shared Function TryGetDeviceHandler(record As DeviceRecord, ByRef handler As ConnectionState) As Boolean
+    Public Shared Function TryGetDeviceHandler(record As DeviceRecord, ByRef handler As DeviceHandler) As Boolean
         ' Each DirectCast throws InvalidCastException if ActualDeviceInfo is not the expected
         ' type.
         Select Case record.GetActualDeviceClassName()
@@ -40,7 +40,7 @@ Public NotInheritable Class DeviceFactory
         End Select
     End Function
 
-    Private Shared Function CreateDiHandler(device As AlvaroDiDevice) As ConnectionState
+    Private Shared Function CreateDiHandler(device As AlvaroDiDevice) As DeviceHandler
         ' Only Alarm and Pulse have a handler; any other mode yields Nothing, which the caller
         ' reports as failure.
         Select Case device.Mode
@@ -53,11 +53,11 @@ Public NotInheritable Class DeviceFactory
         End Select
     End Function
 
-    Private Shared Function CreateAiHandler(device As AlvaroAiDevice) As ConnectionState
+    Private Shared Function CreateAiHandler(device As AlvaroAiDevice) As DeviceHandler
         Return New AlvaroAiMessageHandler(device)
     End Function
 
-    Private Shared Function CreateTempHumHandler(device As TelvatoTempHumDevice) As ConnectionState
+    Private Shared Function CreateTempHumHandler(device As TelvatoTempHumDevice) As DeviceHandler
         Return New TelvatoTempHumMessageHandler(device)
     End Function
 

@@ -6,15 +6,15 @@ Imports System.Xml.Serialization
 ''' Polls every connected device of one group on a repeating timer.
 ''' </summary>
 Public NotInheritable Class DevicePollManager
-    Private _sigfoxDevCtrl As DeviceGroup
-    Private _sigfoxDevGroup As List(Of DeviceClient)
+    Private _group As DeviceGroup
+    Private _clients As List(Of DeviceClient)
     Private _updateIntervalTimer As Timers.Timer
 
     Public Event LogNotify As DeviceLogHandler
 
-    Public Sub New(ByVal sigfoxControl As DeviceGroup)
-        Me._sigfoxDevCtrl = sigfoxControl
-        Me._sigfoxDevGroup = New List(Of DeviceClient)
+    Public Sub New(ByVal group As DeviceGroup)
+        Me._group = group
+        Me._clients = New List(Of DeviceClient)
         Me._updateIntervalTimer = New Timers.Timer
 
         ' Elapsed runs on a pool thread, so RequestData and log handlers run off the UI thread.
@@ -29,7 +29,7 @@ Public NotInheritable Class DevicePollManager
             .AutoReset = True
             ' Read once here, seconds to milliseconds, e.g. 30 gives 30000. Later changes are
             ' ignored, and a value of zero or less throws.
-            .Interval = Me._sigfoxDevCtrl.UpdateIntervalSec * 1000
+            .Interval = Me._group.UpdateIntervalSec * 1000
         End With
     End Sub
 
@@ -46,37 +46,37 @@ Public NotInheritable Class DevicePollManager
     End Function
 
     Private Function CreateDeviceObjectList() As Boolean
-        If (IsNothing(Me._sigfoxDevCtrl)) Then Return False
+        If (IsNothing(Me._group)) Then Return False
 
         ' Cleared so that calling Initialize again does not duplicate devices.
-        Me._sigfoxDevGroup.Clear()
+        Me._clients.Clear()
 
-        Dim sigfoxDevice As DeviceClient
-        For Each appDevice In Me._sigfoxDevCtrl.DeviceList
-            sigfoxDevice = New DeviceClient(Me._sigfoxDevCtrl.Login, Me._sigfoxDevCtrl.Password, appDevice)
+        Dim client As DeviceClient
+        For Each appDevice In Me._group.DeviceList
+            client = New DeviceClient(Me._group.Login, Me._group.Password, appDevice)
             ' The listener is attached before TryConnect, so any messages raised while connecting
             ' are forwarded.
-            AddHandler sigfoxDevice.MessageReceived, New DeviceClient.MessageHandler(AddressOf Me.PassthroughSigfoxDeviceLogNotify)
+            AddHandler client.MessageReceived, New DeviceClient.MessageHandler(AddressOf Me.PassthroughSigfoxDeviceLogNotify)
             ' Devices that fail to connect are dropped. True is still returned even if none
             ' connected, and Start reports that case.
-            If (sigfoxDevice.TryConnect() = False) Then
+            If (client.TryConnect() = False) Then
                 Continue For
             End If
 
-            Me._sigfoxDevGroup.Add(sigfoxDevice)
+            Me._clients.Add(client)
         Next
 
         Return True
     End Function
 
     Private Sub SendSigfoxAll()
-        For Each device In Me._sigfoxDevGroup
+        For Each device In Me._clients
             device.RequestData()
         Next
     End Sub
 
     Public Function Start() As Boolean
-        If (Me._sigfoxDevGroup.Count < 1) Then
+        If (Me._clients.Count < 1) Then
             Me.RaiseLogNotify(LogLevel.WARNING, StringResolver.GetString(-1407429370))
             Return False
         End If
@@ -104,7 +104,7 @@ Public NotInheritable Class DevicePollManager
 
     Private Sub RaiseLogNotify(ByVal level As LogLevel, ByVal msg As String)
         Dim logMessage As String = String.Format("{0} {1}",
-                                                 Me._sigfoxDevCtrl.Name,
+                                                 Me._group.Name,
                                                  msg)
         RaiseEvent LogNotify(New LogEntry(level, logMessage))
         Return
@@ -114,7 +114,7 @@ Public NotInheritable Class DevicePollManager
     ''' The timer is released here, so this object cannot be started again.
     ''' </summary>
     Public Sub Dispose()
-        For Each device In Me._sigfoxDevGroup
+        For Each device In Me._clients
             device.Reset()
         Next
 

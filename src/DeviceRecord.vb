@@ -18,7 +18,7 @@ Public NotInheritable Class DeviceRecord
         m_description = src.Description
         m_valueValidSec = src.ValueValidSec
         ' New mapping objects are built from the source's instead of sharing the same instances;
-        ' the attempt count is not carried over and starts at 0.
+        ' the list number is not carried over and starts at 0.
         m_basicInfoMapping = New BasicInfoMapping(src.BasicInfoMapping)
         m_messageValueMapping = New MessageValueMapping(src.MessageValueMapping)
 
@@ -121,11 +121,11 @@ Public NotInheritable Class DeviceRecord
         Return returnValue
     End Function
 
-    Public Sub SetAttemptCount(count As Integer)
-        Me.m_attemptCount = count
+    Public Sub SetListNumber(count As Integer)
+        Me.m_listNumber = count
     End Sub
-    Public Function GetAttemptCount() As Integer
-        Return Me.m_attemptCount
+    Public Function GetListNumber() As Integer
+        Return Me.m_listNumber
     End Function
 #End Region
 
@@ -167,7 +167,7 @@ Public NotInheritable Class DeviceRecord
     Private m_messageValueMapping As MessageValueMapping
     '機器設定ファイルの実体
     Private m_actualDevice As IDevice
-    Private m_attemptCount As Integer = 0
+    Private m_listNumber As Integer = 0
 #End Region
 
 End Class

@@ -1,27 +1,28 @@
 ''' <summary>
-''' Holds one key and two ids and renders them as a one-element JSON array.
+''' Holds one key, a raw value and a register address, and renders them as a one-element JSON
+''' array.
 ''' </summary>
 Public NotInheritable Class SendRecord
 
 	''' <summary>
-	''' The ids start at -1 and the key empty until the setters run.
+	''' The value and address start at -1 and the key empty until the setters run.
 	''' </summary>
 	Public Sub New()
 		_Key = String.Empty
-		_DevId = -1
-		_BaseId = -1
+		_RawValue = -1
+		_Address = -1
 	End Sub
 
 	Public Sub SetLabel(ByVal key As String)
 		_Key = key
 	End Sub
 
-	Public Sub SetRawValue(ByVal devid As Integer)
-		_DevId = devid
+	Public Sub SetRawValue(ByVal value As Integer)
+		_RawValue = value
 	End Sub
 
-	Public Sub SetRawCount(ByVal baseid As Integer)
-		_BaseId = baseid
+	Public Sub SetAddress(ByVal address As Integer)
+		_Address = address
 	End Sub
 
 	Public Function GetLabel() As String
@@ -29,11 +30,11 @@ Public NotInheritable Class SendRecord
 	End Function
 
 	Public Function GetRawValue() As Integer
-		Return _DevId
+		Return _RawValue
 	End Function
 
-	Public Function GetRawCount() As Integer
-		Return _BaseId
+	Public Function GetAddress() As Integer
+		Return _Address
 	End Function
 
 	Public Function Describe() As String
@@ -41,14 +42,14 @@ Public NotInheritable Class SendRecord
 
 		' Doubled braces are literal braces in String.Format, so key "a", 5, 7 gives [{"Key":"a",
 		' "DevId":5, "BaseId":7, "Values":{}}].
-		JsonString = String.Format("[{{""Key"":""{0}"", ""DevId"":{1}, ""BaseId"":{2}, ""Values"":{{}}}}]", _Key, _DevId, _BaseId)
+		JsonString = String.Format("[{{""Key"":""{0}"", ""DevId"":{1}, ""BaseId"":{2}, ""Values"":{{}}}}]", _Key, _RawValue, _Address)
 
 		Return JsonString
 
 	End Function
 
 	Private _Key As String
-	Private _DevId As Integer
-	Private _BaseId As Integer
+	Private _RawValue As Integer
+	Private _Address As Integer
 
 End Class

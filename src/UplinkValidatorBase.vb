@@ -3,7 +3,7 @@
 ''' status that BuildStatusMessage turns into a log entry.
 ''' </summary>
 Public MustInherit Class UplinkValidatorBase
-    Inherits ConnectionState
+    Inherits DeviceHandler
 
     Private m_AppDataFileContent As DeviceRecord
     Protected _basicInfoValidator As MessageMapper
