@@ -3,18 +3,18 @@ Partial Public NotInheritable Class DeviceConfigForm
 #Region "Field"
     Private appSetting As DeviceGroup
     Private DeviceListGrid As GridManager
-    Private FromDeviceGrid As GridManager
-    Private ToDeviceGrid As GridManager
-    Private pFailed As Boolean
-    Private DevSetChanged As Boolean
+    Private BasicInfoListGrid As GridManager
+    Private MessageValueListGrid As GridManager
+    Private isInitialized As Boolean
+    Private isDeviceChanged As Boolean
     ''' <summary>
     ''' The device shown in the detail panel. Pending form edits are written into it.
     ''' </summary>
-    Private uVal As DeviceRecord
+    Private selectedDevice As DeviceRecord
     Public Event SaveHandler As SaveRequestHandler
-    Private bin As DeviceInfoLabels
-    Private newGwMode As Boolean
-    Private newGwModeObserv As Boolean
+    Private deviceInfoLabels As DeviceInfoLabels
+    Private isNewGroup As Boolean
+    Private isReadOnly As Boolean
 
     ''' <summary>
     ''' container is Nothing when isCancel is True. isNewMode is whatever LoadConfig received.
@@ -24,9 +24,9 @@ Partial Public NotInheritable Class DeviceConfigForm
 
 #Region "Constructor"
     Public Sub New()
-        pFailed = False
-        DevSetChanged = False
-        newGwModeObserv = False
+        isInitialized = False
+        isDeviceChanged = False
+        isReadOnly = False
         Me.InitializeComponent()
     End Sub
 #End Region
@@ -43,17 +43,17 @@ Partial Public NotInheritable Class DeviceConfigForm
         If IsInitializeSuccess() = False Then
             Call enableForm(False)
         Else
-            ' pFailed becomes True only after initialization succeeded. The selection handler
+            ' isInitialized becomes True only after initialization succeeded. The selection handler
             ' ignores every SelectionChanged raised while it is False, including those raised
             ' while setCurrentItem fills the grid.
-            pFailed = True
+            isInitialized = True
             Call enableForm(True)
 
             If DeviceListGrid.GetRowCount() < 1 Then
                 Return
             End If
 
-            ' This must come after pFailed is set, because this selection is the first one the
+            ' This must come after isInitialized is set, because this selection is the first one the
             ' handler acts on and it fills the detail panel.
             Call DeviceListGrid.SelectRow(0)
         End If
@@ -76,43 +76,43 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <summary>
     ''' [処理]基本情報のDataGridViewを設定します。
     ''' </summary>
-    Private Sub initializeFromDeviceGrid()
+    Private Sub initializeBasicInfoGrid()
         ' デバイスリスト（基本情報）
-        Me.FromDeviceGrid = New GridManager(Me.BasicInfoGrid)
-        With FromDeviceGrid
+        Me.BasicInfoListGrid = New GridManager(Me.BasicInfoGrid)
+        With BasicInfoListGrid
             .AddColumnDefinition("センサ名", "Memo", 170, "Str", GridColumnDefinition.GetIdTextBox(), String.Empty)
             .AddColumnDefinition("レジスタアドレス", "Address", 130, "Str", "Default", String.Empty)
             .BuildColumns()
         End With
-        FromDeviceGrid.SetColumnAutoFill(0, True)
-        FromDeviceGrid.GetGridControl().SelectionMode = DataGridViewSelectionMode.FullRowSelect
+        BasicInfoListGrid.SetColumnAutoFill(0, True)
+        BasicInfoListGrid.GetGridControl().SelectionMode = DataGridViewSelectionMode.FullRowSelect
     End Sub
     ''' <summary>
     ''' [処理]メッセージ値のDataGridViewを設定します。
     ''' </summary>
-    Private Sub initializeToDeviceGrid()
+    Private Sub initializeMessageValueGrid()
         ' デバイスリスト（メッセージ値）
-        Me.ToDeviceGrid = New GridManager(Me.MessageValueGrid)
-        With ToDeviceGrid
+        Me.MessageValueListGrid = New GridManager(Me.MessageValueGrid)
+        With MessageValueListGrid
             .AddColumnDefinition("センサ名", "Memo", 170, "Str", "Default", String.Empty)
             .AddColumnDefinition("レジスタアドレス", "Address", 130, "Str", "Default", String.Empty)
             .BuildColumns()
         End With
-        ToDeviceGrid.SetColumnAutoFill(0, True)
-        ToDeviceGrid.GetGridControl().SelectionMode = DataGridViewSelectionMode.FullRowSelect
+        MessageValueListGrid.SetColumnAutoFill(0, True)
+        MessageValueListGrid.GetGridControl().SelectionMode = DataGridViewSelectionMode.FullRowSelect
     End Sub
     ''' <summary>
     ''' 初期描画動作
     ''' </summary>
     ''' <param name="container"></param>
     ''' <param name="isNewMode"></param>
-    ''' <param name="observe"></param>
-    Public Sub LoadConfig(ByRef container As DeviceGroup, ByVal isNewMode As Boolean, ByVal observe As Boolean)
+    ''' <param name="readOnlyMode"></param>
+    Public Sub LoadConfig(ByRef container As DeviceGroup, ByVal isNewMode As Boolean, ByVal readOnlyMode As Boolean)
         ' The dialog edits this DeviceGroup, built from container, and this is what SaveHandler
         ' hands back. Call this before the form loads, because setCurrentItem reads appSetting.
         appSetting = New DeviceGroup(container)
-        newGwMode = isNewMode
-        newGwModeObserv = observe
+        isNewGroup = isNewMode
+        isReadOnly = readOnlyMode
     End Sub
 
     ''' <summary>
@@ -122,10 +122,10 @@ Partial Public NotInheritable Class DeviceConfigForm
         Try
 
             initializeDatagrid()
-            initializeFromDeviceGrid()
-            initializeToDeviceGrid()
+            initializeBasicInfoGrid()
+            initializeMessageValueGrid()
 
-            Me.bin = New DeviceInfoLabels(Me.SummaryLabel1, Me.SummaryLabel4, Me.SummaryLabel3, Me.SummaryLabel2)
+            Me.deviceInfoLabels = New DeviceInfoLabels(Me.SummaryLabel1, Me.SummaryLabel4, Me.SummaryLabel3, Me.SummaryLabel2)
 
             For Each Item As String In IntervalOptions.GetIntervalLabels()
                 Me.UpdateIntervalComboBox.Items.Add(Item & "秒")
@@ -178,16 +178,16 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' [処理]シーケンス番号を再割り当て
     ''' </summary>
     Private Sub rearrangeSeq()
-        Dim body As Integer = 0
-        Dim DeviceSeqNumber As Integer = 0
+        Dim index As Integer = 0
+        Dim listNumber As Integer = 0
         For Each row As DataGridViewRow In DeviceListGrid.GetGridControl().Rows
-            DeviceSeqNumber = body + 1
-            row.Cells(0).Value = DeviceSeqNumber
+            listNumber = index + 1
+            row.Cells(0).Value = listNumber
             ' Grid row i and DeviceList item i must stay paired. The number is 1-based, so rows 0,
             ' 1, 2 get 1, 2, 3 in both the grid and the device. A grid row with no matching list
             ' item throws here.
-            appSetting.DeviceList.Item(body).SetListNumber(DeviceSeqNumber)
-            body = body + 1
+            appSetting.DeviceList.Item(index).SetListNumber(listNumber)
+            index = index + 1
         Next
     End Sub
     ''' <summary>
@@ -197,9 +197,9 @@ Partial Public NotInheritable Class DeviceConfigForm
     Private Sub enableForm(ByVal f As Boolean)
 
         Dim x As Boolean = f
-        ' In observe mode every input is disabled whatever f says. The name, login and password
+        ' In read-only mode every input is disabled whatever f says. The name, login and password
         ' boxes are only touched in this mode, so otherwise they keep their designer state.
-        If newGwModeObserv = True Then
+        If isReadOnly = True Then
             x = False
             Me.NameTextBox.Enabled = x
             Me.LoginTextBox.Enabled = x
@@ -218,13 +218,13 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' [制御]デバイス詳細項目の使用可否を設定
     ''' </summary>
     ''' <param name="f"></param>
-    Private Sub enableIcon(ByVal f As Boolean)
+    Private Sub enableDeviceDetail(ByVal f As Boolean)
 
-        ' The edit button follows f even in observe mode, so details can still be opened
+        ' The edit button follows f even in read-only mode, so details can still be opened
         ' read-only.
         Me.EditDeviceButton.Enabled = f
         Dim x As Boolean = f
-        If newGwModeObserv = True Then
+        If isReadOnly = True Then
             x = False
             Me.DescriptionTextBox.Enabled = x
         End If
@@ -243,7 +243,7 @@ Partial Public NotInheritable Class DeviceConfigForm
 
         clearMsg()
 
-        If pFailed = False Then
+        If isInitialized = False Then
             Return
         End If
 
@@ -251,18 +251,18 @@ Partial Public NotInheritable Class DeviceConfigForm
         rearrangeSeq()
 
         ' 更新があった場合、対象デバイスを更新する
-        If DevSetChanged = True Then
-            ' Flush pending edits into uVal while it still refers to the previously selected
-            ' device. IsUptate below replaces uVal, so moving this call after it would write the
-            ' old form values into the newly selected device.
+        If isDeviceChanged = True Then
+            ' Flush pending edits into selectedDevice while it still refers to the previously
+            ' selected device. TrySelectDevice below replaces selectedDevice, so moving this call
+            ' after it would write the old form values into the newly selected device.
             updateSelectedDevice()
         End If
 
         Dim rowExists As Boolean
-        rowExists = IsUptate()
+        rowExists = TrySelectDevice()
 
         ' データセット
-        enableIcon(rowExists)
+        enableDeviceDetail(rowExists)
 
         setValToForm()
 
@@ -272,24 +272,24 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' </summary>
     Private Sub updateSelectedDevice()
 
-        If IsNothing(uVal) Then
+        If IsNothing(selectedDevice) Then
             Return
         End If
 
-        setUidDevice()
-        DevSetChanged = False
+        writeFormToDevice()
+        isDeviceChanged = False
 
     End Sub
     ''' <summary>
     ''' updateSelectedDeviceのサブルーチン
     ''' selectedDeviceにデータを入れ込む
     ''' </summary>
-    Private Sub setUidDevice()
+    Private Sub writeFormToDevice()
         ' デバイス
-        Me.uVal.DeviceId = Me.InfoLabel43.Text
-        Me.uVal.Description = Me.DescriptionTextBox.Text
+        Me.selectedDevice.DeviceId = Me.InfoLabel43.Text
+        Me.selectedDevice.Description = Me.DescriptionTextBox.Text
         ' The combo text ends in 秒, so "30秒" is stored as 30.
-        Me.uVal.ValueValidSec = SafeConverter.ToUShort(Me.ValueValidComboBox.Text.Replace("秒", String.Empty))
+        Me.selectedDevice.ValueValidSec = SafeConverter.ToUShort(Me.ValueValidComboBox.Text.Replace("秒", String.Empty))
         parseBasicInfoMapping()
         parseGridToDevice()
         refreshDeviceNames()
@@ -319,7 +319,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         mapping.ReceiveMin = getValueFromGrid(5)
         mapping.ReceiveSec = getValueFromGrid(6)
         mapping.CommStatus = getValueFromGrid(7)
-        uVal.BasicInfoMapping = mapping
+        selectedDevice.BasicInfoMapping = mapping
     End Sub
     ''' <summary>
     ''' [処理]メッセージ値グリッドの内容を変換パラメータに設定する
@@ -329,7 +329,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         Dim parm As List(Of MessageValueItem) = New List(Of MessageValueItem)
 
         Dim ToDevice As MessageValueItem
-        For Each row As DataGridViewRow In ToDeviceGrid.GetGridControl().Rows
+        For Each row As DataGridViewRow In MessageValueListGrid.GetGridControl().Rows
             ToDevice = New MessageValueItem()
             ToDevice.Address = SafeConverter.ToNonNegativeInt(row.Cells(1).Value)
             ToDevice.Memo = SafeConverter.ToTrimmedString(row.Cells(0).Value)
@@ -338,17 +338,17 @@ Partial Public NotInheritable Class DeviceConfigForm
 
         ' Replaces the whole list with the grid contents in grid order. Column 1 is the address
         ' and column 0 the memo.
-        uVal.MessageValueMapping.CnvParamList = parm
+        selectedDevice.MessageValueMapping.CnvParamList = parm
 
     End Sub
     ''' <summary>
     ''' [処理]選択されているデバイスを取得する。
     ''' </summary>
-    Private Function IsUptate() As Boolean
+    Private Function TrySelectDevice() As Boolean
 
         ' Start from an empty record, so that on every failure path below setValToForm clears the
         ' detail panel instead of showing the last device.
-        uVal = New DeviceRecord()
+        selectedDevice = New DeviceRecord()
 
         If DeviceListGrid.GetRowCount() < 1 Then
             setMsg(True, "デバイスの設定が行われていません。")
@@ -373,7 +373,7 @@ Partial Public NotInheritable Class DeviceConfigForm
             Return False
         End If
 
-        uVal = search
+        selectedDevice = search
 
         Return True
 
@@ -383,19 +383,19 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' </summary>
     Private Sub setValToForm()
 
-        Me.InfoLabel43.Text = uVal.DeviceId
-        Me.DescriptionTextBox.Text = uVal.Description
+        Me.InfoLabel43.Text = selectedDevice.DeviceId
+        Me.DescriptionTextBox.Text = selectedDevice.Description
 
         ' デバイス
-        bin.ShowInfo(uVal.GetActualDevice())
+        deviceInfoLabels.ShowInfo(selectedDevice.GetActualDevice())
 
-        Dim comboVal As String = uVal.ValueValidSec.ToString() & "秒"
+        Dim comboVal As String = selectedDevice.ValueValidSec.ToString() & "秒"
         If Me.ValueValidComboBox.FindString(comboVal) < 0 Then
 
             ' The stored value is not one of the presets. The combo falls back to the first
             ' preset, and the flag makes that fallback get written back on the next switch or
             ' save. For example, a stored 7 with presets starting at 10 is saved as 10.
-            DevSetChanged = True
+            isDeviceChanged = True
             Me.ValueValidComboBox.SelectedIndex = 0
 
         Else
@@ -405,14 +405,14 @@ Partial Public NotInheritable Class DeviceConfigForm
         End If
 
         ' 基本情報マッピング
-        setDeviceMapping(uVal)
+        setDeviceMapping(selectedDevice)
 
-        ' ToDeviceGrid
-        ToDeviceGrid.ResetRows()
+        ' MessageValueListGrid
+        MessageValueListGrid.ResetRows()
 
         Dim row As DataGridViewRow
-        For Each conv As MessageValueItem In uVal.MessageValueMapping.CnvParamList
-            row = ToDeviceGrid.CreateRow()
+        For Each conv As MessageValueItem In selectedDevice.MessageValueMapping.CnvParamList
+            row = MessageValueListGrid.CreateRow()
             ' カラム毎にデータをセット
             row.Cells(0).Value = conv.Memo
             ' A negative address is shown as a blank cell.
@@ -421,7 +421,7 @@ Partial Public NotInheritable Class DeviceConfigForm
             Else
                 row.Cells(1).Value = conv.Address
             End If
-            ToDeviceGrid.AddRow(row)
+            MessageValueListGrid.AddRow(row)
         Next
 
     End Sub
@@ -430,7 +430,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' </summary>
     Private Sub setDeviceMapping(ByVal device As DeviceRecord)
 
-        FromDeviceGrid.ResetRows()
+        BasicInfoListGrid.ResetRows()
 
         Dim row As DataGridViewRow
         Dim value As Integer
@@ -444,7 +444,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         Dim len As Integer = [Enum].GetNames(GetType(SigfoxModbusGW.BasicInfoGridRowIndex)).Length - 1
         For idx As Integer = 0 To len Step 1
 
-            row = FromDeviceGrid.CreateRow()
+            row = BasicInfoListGrid.CreateRow()
             ' カラム毎にデータをセット
             row.Cells(0).Value = StatusTextHelper.GetStatusDetail(idx)
 
@@ -456,7 +456,7 @@ Partial Public NotInheritable Class DeviceConfigForm
                 row.Cells(1).Value = value
             End If
 
-            FromDeviceGrid.AddRow(row)
+            BasicInfoListGrid.AddRow(row)
         Next
 
     End Sub
@@ -471,13 +471,13 @@ Partial Public NotInheritable Class DeviceConfigForm
 
         clearMsg()
 
-        Dim a As ReadRequest = New ReadRequest()
-        a.Reset()
-        Dim b As SelectionDialog = New SelectionDialog(a)
+        Dim selection As ReadRequest = New ReadRequest()
+        selection.Reset()
+        Dim dialog As SelectionDialog = New SelectionDialog(selection)
         ' The result arrives through setDeviceFromDetailDialog while the modal dialog is open.
-        AddHandler b.SelectionConfirmed, AddressOf setDeviceFromDetailDialog
-        b.ShowDialog()
-        b.Dispose()
+        AddHandler dialog.SelectionConfirmed, AddressOf setDeviceFromDetailDialog
+        dialog.ShowDialog()
+        dialog.Dispose()
 
     End Sub
 
@@ -585,7 +585,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     Private Sub DescriptionTextBox_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles DescriptionTextBox.GotFocus
         ' The flag is set on focus, not on change, so merely entering the field causes a
         ' write-back on the next switch or save.
-        DevSetChanged = True
+        isDeviceChanged = True
     End Sub
     ''' <summary>
     ''' [処理]有効時間更新フラグを立てる
@@ -593,7 +593,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub ValueValidComboBox_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles ValueValidComboBox.GotFocus
-        DevSetChanged = True
+        isDeviceChanged = True
     End Sub
 
     ''' <summary>
@@ -606,7 +606,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         Dim rtn As Integer
         Dim address As String = String.Empty
 
-        FromDeviceGrid.TryGetCellText(rid, 1, address)
+        BasicInfoListGrid.TryGetCellText(rid, 1, address)
         rtn = SafeConverter.ToNonNegativeInt(address)
 
         Return rtn
@@ -620,10 +620,10 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <param name="e"></param>
     Private Sub InfoButton66_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InfoButton66.Click
 
-        DevSetChanged = True
+        isDeviceChanged = True
         clearMsg()
-        Dim row As DataGridViewRow = ToDeviceGrid.CreateRow()
-        ToDeviceGrid.AddRow(row)
+        Dim row As DataGridViewRow = MessageValueListGrid.CreateRow()
+        MessageValueListGrid.AddRow(row)
 
     End Sub
 
@@ -634,23 +634,23 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <param name="e"></param>
     Private Sub InfoButton65_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InfoButton65.Click
 
-        DevSetChanged = True
+        isDeviceChanged = True
         clearMsg()
 
-        Dim selected As Integer = ToDeviceGrid.GetSelectedRowIndex()
-        ToDeviceGrid.TryRemoveRow(selected)
+        Dim selected As Integer = MessageValueListGrid.GetSelectedRowIndex()
+        MessageValueListGrid.TryRemoveRow(selected)
 
         Dim nextSel As Integer = selected
-        If ToDeviceGrid.GetRowCount() < 1 Then
+        If MessageValueListGrid.GetRowCount() < 1 Then
             Return
         End If
 
         ' Same reselect rule as for devices: keep the index, or take the last row if it ran past
         ' the end.
-        If ToDeviceGrid.GetRowCount() <= nextSel Then
-            nextSel = ToDeviceGrid.GetRowCount() - 1
+        If MessageValueListGrid.GetRowCount() <= nextSel Then
+            nextSel = MessageValueListGrid.GetRowCount() - 1
         End If
-        ToDeviceGrid.SelectRow(nextSel)
+        MessageValueListGrid.SelectRow(nextSel)
 
     End Sub
 
@@ -661,10 +661,10 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <param name="e"></param>
     Private Sub InfoButton64_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InfoButton64.Click
 
-        DevSetChanged = True
+        isDeviceChanged = True
         clearMsg()
 
-        ToDeviceGrid.MoveSelectedRowUp()
+        MessageValueListGrid.MoveSelectedRowUp()
 
     End Sub
 
@@ -675,18 +675,18 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <param name="e"></param>
     Private Sub InfoButton63_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InfoButton63.Click
 
-        DevSetChanged = True
+        isDeviceChanged = True
         clearMsg()
 
-        ToDeviceGrid.MoveSelectedRowDown()
+        MessageValueListGrid.MoveSelectedRowDown()
 
     End Sub
 
     Private Sub grid_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles BasicInfoGrid.CellEndEdit
-        DevSetChanged = True
+        isDeviceChanged = True
     End Sub
     Private Sub grid_CellEndEdit2(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles MessageValueGrid.CellEndEdit
-        DevSetChanged = True
+        isDeviceChanged = True
     End Sub
 
     ''' <summary>
@@ -705,7 +705,7 @@ Partial Public NotInheritable Class DeviceConfigForm
         appSetting.UpdateIntervalSec = SafeConverter.ToUShort(UpdateIntervalComboBox.Text.Replace("秒", String.Empty))
 
         ' Write the shown device's edits into appSetting before validating, so the check sees what
-        ' is on screen. This runs whether or not DevSetChanged is set.
+        ' is on screen. This runs whether or not isDeviceChanged is set.
         updateSelectedDevice()
 
         ' 検証に失敗した場合、画面を閉じない
@@ -713,7 +713,7 @@ Partial Public NotInheritable Class DeviceConfigForm
             Return
         End If
 
-        RaiseEvent SaveHandler(appSetting, newGwMode, False)
+        RaiseEvent SaveHandler(appSetting, isNewGroup, False)
         Close()
     End Sub
 
@@ -809,7 +809,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     Private Sub CancelButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
         ' On cancel the container is Nothing and isCancel is True. Handlers must not read the
         ' container in that case.
-        RaiseEvent SaveHandler(Nothing, newGwMode, True)
+        RaiseEvent SaveHandler(Nothing, isNewGroup, True)
         Close()
     End Sub
 
@@ -848,7 +848,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub EditDeviceButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles EditDeviceButton.Click
-        updateSelectedSlave()
+        openDeviceDetail()
     End Sub
 
     ''' <summary>
@@ -857,13 +857,13 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub dgvDevice_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DeviceGrid.CellDoubleClick
-        updateSelectedSlave()
+        openDeviceDetail()
     End Sub
 
     ''' <summary>
     ''' [処理]選択されているデバイスの詳細ダイアログを開く
     ''' </summary>
-    Private Sub updateSelectedSlave()
+    Private Sub openDeviceDetail()
 
         clearMsg()
 
@@ -873,31 +873,31 @@ Partial Public NotInheritable Class DeviceConfigForm
             Return
         End If
 
-        If DevSetChanged = True Then
-            ' Flush edits into uVal first, because the request below is built from uVal.
+        If isDeviceChanged = True Then
+            ' Flush edits into selectedDevice first, because the request below is built from it.
             updateSelectedDevice()
         End If
 
         Dim detailContainer As ReadRequest = New ReadRequest()
-        detailContainer.SetName(uVal.DeviceId)
-        detailContainer.SetSlotIndex(uVal.GetLowestAddress())
+        detailContainer.SetName(selectedDevice.DeviceId)
+        detailContainer.SetSlotIndex(selectedDevice.GetLowestAddress())
 
         ' クローン
-        Dim cloneStatusMapping As IDevice = uVal.GetActualDevice()
+        Dim cloneStatusMapping As IDevice = selectedDevice.GetActualDevice()
         If IsNothing(cloneStatusMapping) Then
             detailContainer.SetDevice(Nothing)
         Else
-            ' The dialog gets the result of Clone() rather than uVal's own device, so it only
-            ' changes uVal through setDeviceFromDetailDialog.
+            ' The dialog gets the result of Clone() rather than selectedDevice's own device, so it
+            ' only changes selectedDevice through setDeviceFromDetailDialog.
             detailContainer.SetDevice(cloneStatusMapping.Clone())
         End If
 
-        Dim a As SelectionDialog = New SelectionDialog(detailContainer)
-        AddHandler a.SelectionConfirmed, AddressOf setDeviceFromDetailDialog
-        ' In observe mode the dialog can be opened for viewing but its confirmation is locked.
-        a.SetConfirmLocked(newGwModeObserv)
-        a.ShowDialog()
-        a.Dispose()
+        Dim dialog As SelectionDialog = New SelectionDialog(detailContainer)
+        AddHandler dialog.SelectionConfirmed, AddressOf setDeviceFromDetailDialog
+        ' In read-only mode the dialog can be opened for viewing but its confirmation is locked.
+        dialog.SetConfirmLocked(isReadOnly)
+        dialog.ShowDialog()
+        dialog.Dispose()
 
     End Sub
 
@@ -908,11 +908,11 @@ Partial Public NotInheritable Class DeviceConfigForm
     Private Sub setDeviceFromDetailDialog(ByVal container As ReadRequest)
 
         ' A pending request means a new device to add. Otherwise the dialog edited the device
-        ' currently held in uVal.
+        ' currently held in selectedDevice.
         If container.IsPending() = True Then
-            updateFoundDevice(container)
+            addDeviceFromDialog(container)
         Else
-            updateNotDelFoundDevice(container)
+            updateDeviceFromDialog(container)
         End If
 
     End Sub
@@ -920,7 +920,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' [処理]デバイスの追加。
     ''' </summary>
     ''' <param name="container"></param>
-    Private Sub updateFoundDevice(ByVal container As ReadRequest)
+    Private Sub addDeviceFromDialog(ByVal container As ReadRequest)
 
         ' The dialog was closed without choosing a device, so nothing is added.
         If container.HasDevice() = False Then
@@ -944,16 +944,16 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' [処理]デバイスの編集（自身）。
     ''' </summary>
     ''' <param name="container"></param>
-    Private Sub updateNotDelFoundDevice(ByVal container As ReadRequest)
+    Private Sub updateDeviceFromDialog(ByVal container As ReadRequest)
 
         ' 編集
-        uVal.Initialize(container)
+        selectedDevice.Initialize(container)
 
         refreshDeviceNames()
         ' デバイス詳細をリセット
         setValToForm()
         ' ステータス表示を更新
-        bin.ShowInfo(uVal.GetActualDevice())
+        deviceInfoLabels.ShowInfo(selectedDevice.GetActualDevice())
 
     End Sub
 #End Region
