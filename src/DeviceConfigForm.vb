@@ -471,7 +471,7 @@ Partial Public NotInheritable Class DeviceConfigForm
 
         clearMsg()
 
-        Dim selection As ReadRequest = New ReadRequest()
+        Dim selection As DeviceSelection = New DeviceSelection()
         selection.Reset()
         Dim dialog As SelectionDialog = New SelectionDialog(selection)
         ' The result arrives through setDeviceFromDetailDialog while the modal dialog is open.
@@ -878,9 +878,9 @@ Partial Public NotInheritable Class DeviceConfigForm
             updateSelectedDevice()
         End If
 
-        Dim detailContainer As ReadRequest = New ReadRequest()
+        Dim detailContainer As DeviceSelection = New DeviceSelection()
         detailContainer.SetName(selectedDevice.DeviceId)
-        detailContainer.SetSlotIndex(selectedDevice.GetLowestAddress())
+        detailContainer.SetStartAddress(selectedDevice.GetLowestAddress())
 
         ' クローン
         Dim cloneStatusMapping As IDevice = selectedDevice.GetActualDevice()
@@ -905,7 +905,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' [処理]詳細ダイアログの結果を反映する
     ''' </summary>
     ''' <param name="container"></param>
-    Private Sub setDeviceFromDetailDialog(ByVal container As ReadRequest)
+    Private Sub setDeviceFromDetailDialog(ByVal container As DeviceSelection)
 
         ' A pending request means a new device to add. Otherwise the dialog edited the device
         ' currently held in selectedDevice.
@@ -920,7 +920,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' [処理]デバイスの追加。
     ''' </summary>
     ''' <param name="container"></param>
-    Private Sub addDeviceFromDialog(ByVal container As ReadRequest)
+    Private Sub addDeviceFromDialog(ByVal container As DeviceSelection)
 
         ' The dialog was closed without choosing a device, so nothing is added.
         If container.HasDevice() = False Then
@@ -944,7 +944,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' [処理]デバイスの編集（自身）。
     ''' </summary>
     ''' <param name="container"></param>
-    Private Sub updateDeviceFromDialog(ByVal container As ReadRequest)
+    Private Sub updateDeviceFromDialog(ByVal container As DeviceSelection)
 
         ' 編集
         selectedDevice.Initialize(container)

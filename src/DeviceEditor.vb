@@ -5,30 +5,30 @@
 Public NotInheritable Class DeviceEditor
     Private OwnerForm As Form
     Private MakerComboBox As ComboBox
-    Private NameComboBox As ComboBox
+    Private ModelComboBox As ComboBox
     Private IdTextbox As TextBox
-    Private Sub2Box As TextBox
+    Private StartAddressTextBox As TextBox
     Private GetValueButton As Button
 
-    Private FocusToLabel As StatusDisplay
+    Private ErrorDisplay As StatusDisplay
 
     ''' <summary>
     ''' Panel cache keyed by the device's GetIdString. Panels are reused, so values entered in a
     ''' panel survive switching to another model and back.
     ''' </summary>
-    Private NameList As Dictionary(Of String, ILocatable)
+    Private PanelCache As Dictionary(Of String, ILocatable)
 
     ''' <summary>
     ''' 現在表示されている機器パネル
     ''' </summary>
-    Private CurrentController As ILocatable
+    Private CurrentPanel As ILocatable
 
-    Private CurrentRequest As ReadRequest
+    Private CurrentSelection As DeviceSelection
 
     ''' <summary>
     ''' 読み取り専用の場合 True
     ''' </summary>
-    Private IsLockedByOther As Boolean
+    Private IsReadOnly As Boolean
 
     ''' <summary>
     ''' Stays False until the saved selection has been restored. Until then, combo box change events
@@ -42,33 +42,33 @@ Public NotInheritable Class DeviceEditor
     ''' </summary>
     ''' <param name="aForm"></param>
     ''' <param name="aMakerComboBox"></param>
-    ''' <param name="aNameComboBox"></param>
+    ''' <param name="aModelComboBox"></param>
     ''' <param name="aIdTextBox"></param>
-    ''' <param name="aDeviceId2TextBox"></param>
+    ''' <param name="aStartAddressTextBox"></param>
     ''' <param name="aGetValueButton"></param>
     ''' <param name="aFocusLabel"></param>
     ''' <param name="aRequest"></param>
     Public Sub New(ByRef aForm As Form,
                    ByRef aMakerComboBox As ComboBox,
-                   ByRef aNameComboBox As ComboBox,
+                   ByRef aModelComboBox As ComboBox,
                    ByRef aIdTextBox As TextBox,
-                   ByRef aDeviceId2TextBox As TextBox,
+                   ByRef aStartAddressTextBox As TextBox,
                    ByRef aGetValueButton As Button,
                    ByRef aFocusLabel As Label,
-                   aRequest As ReadRequest)
-        IsLockedByOther = False
+                   aRequest As DeviceSelection)
+        IsReadOnly = False
         IsFormStart = False
 
         OwnerForm = aForm
         MakerComboBox = aMakerComboBox
-        NameComboBox = aNameComboBox
+        ModelComboBox = aModelComboBox
         IdTextbox = aIdTextBox
-        Sub2Box = aDeviceId2TextBox
-        FocusToLabel = New StatusDisplay(aFocusLabel)
-        NameList = New Dictionary(Of String, ILocatable)
+        StartAddressTextBox = aStartAddressTextBox
+        ErrorDisplay = New StatusDisplay(aFocusLabel)
+        PanelCache = New Dictionary(Of String, ILocatable)
         GetValueButton = aGetValueButton
 
-        CurrentRequest = aRequest
+        CurrentSelection = aRequest
 
     End Sub
 
@@ -77,7 +77,7 @@ Public NotInheritable Class DeviceEditor
     ''' </summary>
     ''' <param name="aIsLocked"></param>
     Public Sub SetReadOnly(aIsLocked As Boolean)
-        IsLockedByOther = aIsLocked
+        IsReadOnly = aIsLocked
 
     End Sub
 
@@ -92,7 +92,7 @@ Public NotInheritable Class DeviceEditor
         LoadMakers()
 
         'デバイスメーカーコンボボックスを更新
-        UpdateMakerListInNameComboBox()
+        UpdateModelComboBox()
 
         SetDisplayNameByBackup()
 
@@ -105,9 +105,9 @@ Public NotInheritable Class DeviceEditor
     ''' 現在有効な設定値を画面に反映する
     ''' </summary>
     Private Sub SetDisplayValueByLoad()
-        IdTextbox.Text = CurrentRequest.GetNameOrEmpty()
+        IdTextbox.Text = CurrentSelection.GetNameOrEmpty()
 
-        Sub2Box.Text = CurrentRequest.GetSlotText()
+        StartAddressTextBox.Text = CurrentSelection.GetStartAddressText()
 
     End Sub
 
@@ -117,7 +117,7 @@ Public NotInheritable Class DeviceEditor
     Public Sub LoadMakers()
         ' The model list stays disabled until a maker list is bound. If there are no makers, it is
         ' left disabled.
-        NameComboBox.Enabled = False
+        ModelComboBox.Enabled = False
 
         Dim lMakersList As List(Of DeviceMaker) = DeviceMaker.GetAllMakerList()
         If lMakersList.Count = 0 Then
@@ -135,7 +135,7 @@ Public NotInheritable Class DeviceEditor
             ' once per call made.
             AddHandler .SelectedIndexChanged,
             Sub()
-                UpdateMakerListInNameComboBox()
+                UpdateModelComboBox()
 
             End Sub
 
@@ -146,14 +146,14 @@ Public NotInheritable Class DeviceEditor
     ''' <summary>
     ''' メーカーに応じて表示されている操作対象の機器名一覧を変更するときのイベントで実施する処理
     ''' </summary>
-    Private Sub UpdateMakerListInNameComboBox()
+    Private Sub UpdateModelComboBox()
         Dim lMakerDevice As DeviceMaker = CType(MakerComboBox.SelectedItem, DeviceMaker)
-        RemoveHandler NameComboBox.SelectedIndexChanged, AddressOf OnDeviceModelChanged
+        RemoveHandler ModelComboBox.SelectedIndexChanged, AddressOf OnDeviceModelChanged
         If lMakerDevice.TypeValue = DeviceMaker.NameType.Alvaro Then
             'OPTEXの場合
 
             Dim lOpModelList As List(Of AlvaroDeviceInfo) = AlvaroDeviceCatalog.GetAllDevices()
-            With NameComboBox
+            With ModelComboBox
                 .DataSource = New BindingSource(lOpModelList, Nothing)
                 .DisplayMember = StringResolver.GetString(-1407427272)
                 .ValueMember = StringResolver.GetString(-1407427319)
@@ -169,7 +169,7 @@ Public NotInheritable Class DeviceEditor
             'マスプロの場合
 
             Dim lTelvatoModelList As List(Of TelvatoDeviceInfo) = TelvatoDeviceCatalog.GetTelvatoDevices()
-            With NameComboBox
+            With ModelComboBox
                 .DataSource = New BindingSource(lTelvatoModelList, Nothing)
                 .DisplayMember = StringResolver.GetString(-1407427272)
                 .ValueMember = StringResolver.GetString(-1407427319)
@@ -181,9 +181,9 @@ Public NotInheritable Class DeviceEditor
 
         Else
             '選択できるものがない場合
-            NameComboBox.DataSource = Nothing
-            NameComboBox.Enabled = False
-            RemoveHandler NameComboBox.SelectedIndexChanged, AddressOf OnDeviceModelChanged
+            ModelComboBox.DataSource = Nothing
+            ModelComboBox.Enabled = False
+            RemoveHandler ModelComboBox.SelectedIndexChanged, AddressOf OnDeviceModelChanged
 
         End If
 
@@ -230,8 +230,8 @@ Public NotInheritable Class DeviceEditor
         Dim lDevice As IDevice = Nothing
         ' A saved device is shown with its stored settings instead of a fresh device of the
         ' selected model.
-        If CurrentRequest.HasDevice() Then
-            lDevice = CurrentRequest.GetDevice()
+        If CurrentSelection.HasDevice() Then
+            lDevice = CurrentSelection.GetDevice()
 
         Else
             lDevice = CreateSelectedDevice()
@@ -253,18 +253,18 @@ Public NotInheritable Class DeviceEditor
     Private Sub SetFormEnabled(aIsEnabled As Boolean)
         Dim lIsEnabled As Boolean = aIsEnabled
         ' The read-only state always overrides the requested enabled state.
-        If IsLockedByOther Then
+        If IsReadOnly Then
             lIsEnabled = False
 
         End If
 
         MakerComboBox.Enabled = lIsEnabled
 
-        NameComboBox.Enabled = lIsEnabled
+        ModelComboBox.Enabled = lIsEnabled
 
         IdTextbox.Enabled = lIsEnabled
 
-        Sub2Box.Enabled = lIsEnabled
+        StartAddressTextBox.Enabled = lIsEnabled
 
     End Sub
 
@@ -274,7 +274,7 @@ Public NotInheritable Class DeviceEditor
     ''' <returns></returns>
     Private Function CreateSelectedDevice() As IDevice
         Dim lMaker As [Enum] = CType(MakerComboBox.SelectedValue, [Enum])
-        Dim lModel As [Enum] = CType(NameComboBox.SelectedValue, [Enum])
+        Dim lModel As [Enum] = CType(ModelComboBox.SelectedValue, [Enum])
 
         ' The model is passed as a plain Enum because each maker uses its own model enum type.
         Return ActualDeviceFactory.CreateActualDevice(CType(CInt(CObj(lMaker)), DeviceMaker.NameType), lModel)
@@ -295,7 +295,7 @@ Public NotInheritable Class DeviceEditor
         lKey = aDevice.GetIdString()
         ' A panel is created only for a key not seen before. This also keeps the Add below from
         ' meeting a duplicate key.
-        If Not NameList.ContainsKey(lKey) Then
+        If Not PanelCache.ContainsKey(lKey) Then
             lNewPanel = CreatePanel()
             ' If the maker or model has no panel type, the panel already on screen stays as it is.
             If IsNothing(lNewPanel) Then
@@ -304,20 +304,20 @@ Public NotInheritable Class DeviceEditor
             End If
 
             lNewPanel.SetDevice(aDevice)
-            NameList.Add(lKey, lNewPanel)
+            PanelCache.Add(lKey, lNewPanel)
 
         End If
 
-        lPanel = NameList(lKey)
-        ' Only one panel is on the form at a time. The removed panel stays in NameList and is not
+        lPanel = PanelCache(lKey)
+        ' Only one panel is on the form at a time. The removed panel stays in PanelCache and is not
         ' disposed here.
-        If Not IsNothing(CurrentController) Then
-            OwnerForm.Controls.Remove(CType(CurrentController, Control))
+        If Not IsNothing(CurrentPanel) Then
+            OwnerForm.Controls.Remove(CType(CurrentPanel, Control))
 
         End If
 
-        CurrentController = lPanel
-        OwnerForm.Controls.Add(CType(CurrentController, Control))
+        CurrentPanel = lPanel
+        OwnerForm.Controls.Add(CType(CurrentPanel, Control))
 
     End Sub
 
@@ -349,7 +349,7 @@ Public NotInheritable Class DeviceEditor
     ''' </summary>
     ''' <returns></returns>
     Private Function CreateAlvaroPanel() As ILocatable
-        Dim lValue As [Enum] = CType(NameComboBox.SelectedValue, [Enum])
+        Dim lValue As [Enum] = CType(ModelComboBox.SelectedValue, [Enum])
         Dim lModel As AlvaroModelNumber
         Dim lPanel As ILocatable
         If IsNothing(lValue) Then
@@ -376,7 +376,7 @@ Public NotInheritable Class DeviceEditor
 
         ' The read-only state is applied only when the panel is created. SetReadOnly does not
         ' update panels already cached.
-        lPanel.SetLocked(IsLockedByOther)
+        lPanel.SetLocked(IsReadOnly)
         ' The panel is placed at the location of the value button.
         lPanel.SetLocation(GetValueButton.Location)
 
@@ -388,7 +388,7 @@ Public NotInheritable Class DeviceEditor
     ''' </summary>
     ''' <returns></returns>
     Private Function CreateTelvatoPanel() As ILocatable
-        Dim lValue As [Enum] = CType(NameComboBox.SelectedValue, [Enum])
+        Dim lValue As [Enum] = CType(ModelComboBox.SelectedValue, [Enum])
         Dim lModel As TelvatoModelNumber
         Dim lPanel As ILocatable
         If IsNothing(lValue) Then
@@ -409,7 +409,7 @@ Public NotInheritable Class DeviceEditor
 
         End Select
 
-        lPanel.SetLocked(IsLockedByOther)
+        lPanel.SetLocked(IsReadOnly)
         lPanel.SetLocation(GetValueButton.Location)
 
         Return lPanel
@@ -430,8 +430,8 @@ Public NotInheritable Class DeviceEditor
     ''' 登録済みの機器のメーカーを選択
     ''' </summary>
     Private Sub SelectMakerByRequest()
-        If CurrentRequest.HasDevice() Then
-            Dim lMaker As DeviceMaker.NameType = CurrentRequest.GetDevice().Maker
+        If CurrentSelection.HasDevice() Then
+            Dim lMaker As DeviceMaker.NameType = CurrentSelection.GetDevice().Maker
             MakerComboBox.SelectedValue = lMaker
 
         Else
@@ -446,12 +446,12 @@ Public NotInheritable Class DeviceEditor
     ''' 登録済みの機器の機種を選択
     ''' </summary>
     Private Sub SelectModelByRequest()
-        If CurrentRequest.HasDevice() Then
-            Dim lModel As [Enum] = CurrentRequest.GetDevice().GetModelNumber()
-            NameComboBox.SelectedValue = lModel
+        If CurrentSelection.HasDevice() Then
+            Dim lModel As [Enum] = CurrentSelection.GetDevice().GetModelNumber()
+            ModelComboBox.SelectedValue = lModel
 
         Else
-            NameComboBox.SelectedIndex = 0
+            ModelComboBox.SelectedIndex = 0
 
         End If
 
@@ -463,26 +463,26 @@ Public NotInheritable Class DeviceEditor
     ''' <param name="aRequest"></param>
     ''' <param name="aErrorMessage"></param>
     ''' <returns></returns>
-    Public Function TryBuildConfig(ByRef aRequest As ReadRequest, ByRef aErrorMessage As String) As Boolean
+    Public Function TryBuildConfig(ByRef aRequest As DeviceSelection, ByRef aErrorMessage As String) As Boolean
         If Not IsValidInput() Then
             Return False
 
         End If
 
         ' With no panel shown this returns False without setting aErrorMessage.
-        If IsNothing(CurrentController) Then
+        If IsNothing(CurrentPanel) Then
             Return False
 
         End If
 
-        aRequest = New ReadRequest()
+        aRequest = New DeviceSelection()
         With aRequest
             .SetName(IdTextbox.Text)
-            .SetSlotIndex(GetSlotNumber())
-            .SetDevice(CurrentController.GetDevice())
+            .SetStartAddress(GetStartAddress())
+            .SetDevice(CurrentPanel.GetDevice())
         End With
 
-        If CurrentRequest.IsPending() Then
+        If CurrentSelection.IsPending() Then
             aRequest.Reset()
 
         End If
@@ -495,20 +495,20 @@ Public NotInheritable Class DeviceEditor
     ''' </summary>
     ''' <returns></returns>
     Private Function IsValidInput() As Boolean
-        Dim lSlotNo As Integer
+        Dim lStartAddress As Integer
         Dim lText As String
         If IdTextbox.Text = String.Empty Then
-            FocusToLabel.ShowError(StringResolver.GetString(-1407427305))
+            ErrorDisplay.ShowError(StringResolver.GetString(-1407427305))
             Return False
 
         End If
 
-        lText = Sub2Box.Text
-        ' An empty text skips parsing and leaves lSlotNo at 0, which fails the range check below.
-        ' The number is therefore required in practice.
+        lText = StartAddressTextBox.Text
+        ' An empty text skips parsing and leaves lStartAddress at 0, which fails the range check
+        ' below. The number is therefore required in practice.
         If Not lText.Equals(String.Empty) Then
-            If Not Integer.TryParse(lText, lSlotNo) Then
-                FocusToLabel.ShowError(StringResolver.GetString(-1407427210))
+            If Not Integer.TryParse(lText, lStartAddress) Then
+                ErrorDisplay.ShowError(StringResolver.GetString(-1407427210))
                 Return False
 
             End If
@@ -517,12 +517,12 @@ Public NotInheritable Class DeviceEditor
 
         ' The accepted range is 30001 to 39999 inclusive. For example, 30001 passes and 40000
         ' fails.
-        If lSlotNo < 30001 Then
-            FocusToLabel.ShowError(GetRangeMessage())
+        If lStartAddress < 30001 Then
+            ErrorDisplay.ShowError(GetRangeMessage())
             Return False
 
-        ElseIf lSlotNo > 39999 Then
-            FocusToLabel.ShowError(GetRangeMessage())
+        ElseIf lStartAddress > 39999 Then
+            ErrorDisplay.ShowError(GetRangeMessage())
             Return False
 
         End If
@@ -539,10 +539,10 @@ Public NotInheritable Class DeviceEditor
     ''' 入力されている番号を返す (未入力・不正の場合は -1)
     ''' </summary>
     ''' <returns></returns>
-    Private Function GetSlotNumber() As Integer
+    Private Function GetStartAddress() As Integer
         ' Returns -1 for empty or unparsable text. After IsValidInput has passed, it returns the
         ' validated number.
-        Dim lText As String = Sub2Box.Text
+        Dim lText As String = StartAddressTextBox.Text
         If lText.Equals(String.Empty) Then
             Return -1
 

@@ -131,20 +131,20 @@ Public NotInheritable Class DeviceRecord
 
 #Region "Common Implementation"
     'パラメータをコピーする
-    Public Sub Initialize(request As ReadRequest)
+    Public Sub Initialize(request As DeviceSelection)
         m_deviceId = request.GetName()
         ' The request's device is stored as it is, not cloned, so the record and the request share
         ' it.
         m_actualDevice = request.GetDevice()
 
-        m_basicInfoMapping = request.GetDevice().CreateBaseInfoMapping(request.GetSlotIndex())
+        m_basicInfoMapping = request.GetDevice().CreateBaseInfoMapping(request.GetStartAddress())
         ' The value mapping is sized from the basic mapping's highest enabled address, so the
         ' basic mapping must be built first.
         m_messageValueMapping = request.GetDevice().CreateMessageValueMapping(m_basicInfoMapping.GetEnableMaxAddress())
     End Sub
 
     'パラメータをコピーして生成する
-    Public Shared Function Create(request As ReadRequest) As DeviceRecord
+    Public Shared Function Create(request As DeviceSelection) As DeviceRecord
         Dim result As New DeviceRecord
         result.Initialize(request)
         Return result

@@ -1,17 +1,17 @@
 Public NotInheritable Class SelectionDialog
 
-    Dim mSettingSub As DeviceEditor
-    Dim mDvcMaker As ReadRequest
-    Dim mIsB3 As Boolean = False
+    Dim mEditor As DeviceEditor
+    Dim mSelection As DeviceSelection
+    Dim mIsLocked As Boolean = False
 
     Public Event SelectionConfirmed As SelectionChosenHandler
 
-    Public Sub New(pDvcMaker As ReadRequest)
+    Public Sub New(pSelection As DeviceSelection)
         ' 此為設計工具所需的呼叫。
         InitializeComponent()
 
         ' 在 InitializeComponent() 呼叫之後加入任何初始設定。
-        mDvcMaker = pDvcMaker
+        mSelection = pSelection
 
         InitializeSubs()
 
@@ -24,7 +24,7 @@ Public NotInheritable Class SelectionDialog
         'place in center
         Me.StartPosition = FormStartPosition.CenterParent
 
-        mSettingSub = New DeviceEditor(Me, CategoryCombo, ItemCombo, ThirdValueBox, FourthValueBox, PreviewButton, MessageLabel, mDvcMaker)
+        mEditor = New DeviceEditor(Me, CategoryCombo, ItemCombo, ThirdValueBox, FourthValueBox, PreviewButton, MessageLabel, mSelection)
 
     End Sub
 #End Region
@@ -34,13 +34,13 @@ Public NotInheritable Class SelectionDialog
     ''' Call this before the dialog loads; Load reads the flag once for read-only mode and the
     ''' confirm button.
     ''' </summary>
-    Public Sub SetConfirmLocked(pIsb3 As Boolean)
-        mIsB3 = pIsb3
+    Public Sub SetConfirmLocked(pIsLocked As Boolean)
+        mIsLocked = pIsLocked
     End Sub
 
     Private Sub SelectionDialog_Load(sender As Object, e As EventArgs) Handles Me.Load
-        mSettingSub.SetReadOnly(mIsB3)
-        mSettingSub.Initialize()
+        mEditor.SetReadOnly(mIsLocked)
+        mEditor.Initialize()
         SetEnableNext(True)
     End Sub
 
@@ -49,7 +49,7 @@ Public NotInheritable Class SelectionDialog
         Dim tEnable As Boolean = pEnable
 
         ' The lock overrides the requested state, so confirm stays disabled whatever is passed.
-        If mIsB3 = True Then
+        If mIsLocked = True Then
             tEnable = False
         End If
 
@@ -62,14 +62,14 @@ Public NotInheritable Class SelectionDialog
 #Region "Events"
     Private Sub ConfirmButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ConfirmButton.Click
 
-        Dim vClass As ReadRequest = Nothing
+        Dim selection As DeviceSelection = Nothing
         Dim str As String = String.Empty
 
         ' On failure the dialog stays open and raises nothing; on success handlers run before
         ' Close.
-        If mSettingSub.TryBuildConfig(vClass, str) = False Then
+        If mEditor.TryBuildConfig(selection, str) = False Then
         Else
-            RaiseEvent SelectionConfirmed(vClass)
+            RaiseEvent SelectionConfirmed(selection)
             Me.Close()
         End If
 
@@ -81,6 +81,6 @@ Public NotInheritable Class SelectionDialog
 
 #End Region
 
-    Public Delegate Sub SelectionChosenHandler(pDevice As ReadRequest)
+    Public Delegate Sub SelectionChosenHandler(pDevice As DeviceSelection)
 
 End Class

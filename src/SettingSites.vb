@@ -82,7 +82,7 @@ Public NotInheritable Class DeviceGroup
         _DeviceList.Add(dev)
     End Sub
 
-    Public Sub AddDevice(ByVal cd As ReadRequest)
+    Public Sub AddDevice(ByVal cd As DeviceSelection)
         Dim dev As DeviceRecord
         dev = DeviceRecord.Create(cd)
         _DeviceList.Add(dev)

@@ -59,10 +59,10 @@ Public Class CollectionTests
     End Function
 
     Private Shared Function CreateRecord(device As IDevice, slot As Integer) As DeviceRecord
-        Dim request As New ReadRequest()
+        Dim request As New DeviceSelection()
         request.SetName("1A2B3C")
         request.SetDevice(device)
-        request.SetSlotIndex(slot)
+        request.SetStartAddress(slot)
         Return DeviceRecord.Create(request)
     End Function
 

@@ -4,10 +4,10 @@ Imports Newtonsoft.Json.Linq
 Public Class DeviceModelTests
 
     Private Shared Function AddDevice(group As DeviceGroup, name As String, device As IDevice, startAddress As Integer) As IDevice
-        Dim request As New ReadRequest()
+        Dim request As New DeviceSelection()
         request.SetName(name)
         request.SetDevice(device)
-        request.SetSlotIndex(startAddress)
+        request.SetStartAddress(startAddress)
         group.AddDevice(request)
         Return device
     End Function
@@ -215,14 +215,14 @@ Public Class DeviceModelTests
         Assert.Empty(New AlvaroDiDevice().CreateMessageValueMapping(30008).CnvParamList)
 
         ' A record lays its values out after its basic fields; its lowest address is the start.
-        Dim request As New ReadRequest()
+        Dim request As New DeviceSelection()
         request.SetName("AI-1")
         request.SetDevice(New AlvaroAiDevice())
-        request.SetSlotIndex(30101)
+        request.SetStartAddress(30101)
         Dim record As DeviceRecord = DeviceRecord.Create(request)
         Assert.Equal(30109, record.MessageValueMapping.GetMinAddress())
         Assert.Equal(30101, record.GetLowestAddress())
-        request.SetSlotIndex(-1)
+        request.SetStartAddress(-1)
         Assert.Equal(-1, DeviceRecord.Create(request).GetLowestAddress())
     End Sub
 

@@ -5,9 +5,9 @@ Public Class SettingsEditorTests
     End Function
 
     Private Shared Function NewDevice(name As String, maker As DeviceMaker.NameType, model As [Enum], startRegister As Integer) As DeviceRecord
-        Dim request As New ReadRequest()
+        Dim request As New DeviceSelection()
         request.SetName(name)
-        request.SetSlotIndex(startRegister)
+        request.SetStartAddress(startRegister)
         request.SetDevice(ActualDeviceFactory.CreateActualDevice(maker, model))
         Return DeviceRecord.Create(request)
     End Function
@@ -233,7 +233,7 @@ Public Class SettingsEditorTests
         Assert.Empty(handedBack)
 
         Using form As New Form(), maker As New ComboBox(), model As New ComboBox(), id As New TextBox(), start As New TextBox(), placeHolder As New Button(), message As New Label()
-            Dim editor As New DeviceEditor(form, maker, model, id, start, placeHolder, message, New ReadRequest())
+            Dim editor As New DeviceEditor(form, maker, model, id, start, placeHolder, message, New DeviceSelection())
             Dim rangeMessage As String = String.Format(StringResolver.GetString(-1407427411), 30001, 39999)
             id.Text = "dev"
             For Each value In {"30000", "40000", String.Empty}

@@ -2,17 +2,18 @@ Imports System.Windows.Forms
 Imports System.Xml.Serialization
 
 ''' <summary>
-''' Slot index -1 means no slot.
+''' A device chosen in the device dialog: its ID, register start address and device. A start
+''' address of -1 means none.
 ''' </summary>
-Public NotInheritable Class ReadRequest
+Public NotInheritable Class DeviceSelection
     Private _name As String
     Private _device As IDevice
-    Private _slotIndex As Integer
+    Private _startAddress As Integer
 
     Private _currentState As LoadState
 
     Public Sub New()
-        Me.SetSlotIndex(-1)
+        Me.SetStartAddress(-1)
         ' A new request starts Loaded. Reset is the only way to Pending, and nothing shown sets it
         ' back.
         Me._currentState = LoadState.Loaded
@@ -34,12 +35,12 @@ Public NotInheritable Class ReadRequest
         Me._device = value
     End Sub
 
-    Public Function GetSlotIndex() As Integer
-        Return Me._slotIndex
+    Public Function GetStartAddress() As Integer
+        Return Me._startAddress
     End Function
 
-    Public Sub SetSlotIndex(ByVal value As Integer)
-        Me._slotIndex = value
+    Public Sub SetStartAddress(ByVal value As Integer)
+        Me._startAddress = value
     End Sub
 
     Public Function GetNameOrEmpty() As String
@@ -49,11 +50,11 @@ Public NotInheritable Class ReadRequest
         Return Me.GetName()
     End Function
 
-    Public Function GetSlotText() As String
+    Public Function GetStartAddressText() As String
         ' Only -1 shows as empty, and other negatives print as numbers.
-        If (Me.GetSlotIndex() = -1) Then Return String.Empty
+        If (Me.GetStartAddress() = -1) Then Return String.Empty
 
-        Return Me.GetSlotIndex().ToString()
+        Return Me.GetStartAddress().ToString()
     End Function
 
     Public Function HasDevice() As Boolean
