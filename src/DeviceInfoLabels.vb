@@ -2,42 +2,42 @@
 ''' Shows the four text parts of a device in four labels.
 ''' </summary>
 Public NotInheritable Class DeviceInfoLabels
-    Private m_DateTimeLabel As Label
-    Private m_LogTypeLabel As Label
-    Private m_ErrorTextLabel As Label
-    Private m_MessageLabel As Label
+    Private m_PartOneLabel As Label
+    Private m_PartTwoLabel As Label
+    Private m_PartThreeLabel As Label
+    Private m_PartFourLabel As Label
 
-    Public Sub New(ByRef a_DateTimeLabel As Label,
-                   ByRef a_LogTypeLabel As Label,
-                   ByRef a_ErrorTextLabel As Label,
-                   ByRef a_MessageLabel As Label)
-        m_DateTimeLabel = a_DateTimeLabel
-        m_LogTypeLabel = a_LogTypeLabel
-        m_ErrorTextLabel = a_ErrorTextLabel
-        m_MessageLabel = a_MessageLabel
+    Public Sub New(ByRef a_PartOneLabel As Label,
+                   ByRef a_PartTwoLabel As Label,
+                   ByRef a_PartThreeLabel As Label,
+                   ByRef a_PartFourLabel As Label)
+        m_PartOneLabel = a_PartOneLabel
+        m_PartTwoLabel = a_PartTwoLabel
+        m_PartThreeLabel = a_PartThreeLabel
+        m_PartFourLabel = a_PartFourLabel
         ' All labels start blank.
-        UpdateBasicInformationLabel()
+        ClearLabels()
     End Sub
 
-    Private Sub UpdateBasicInformationLabel()
-        m_DateTimeLabel.Text = String.Empty
-        m_LogTypeLabel.Text = String.Empty
-        m_ErrorTextLabel.Text = String.Empty
-        m_MessageLabel.Text = String.Empty
+    Private Sub ClearLabels()
+        m_PartOneLabel.Text = String.Empty
+        m_PartTwoLabel.Text = String.Empty
+        m_PartThreeLabel.Text = String.Empty
+        m_PartFourLabel.Text = String.Empty
     End Sub
 
     Public Sub ShowInfo(ByRef a_Device As IDevice)
         ' The labels are cleared first, so a Nothing device leaves them blank instead of showing
         ' the previous device.
-        UpdateBasicInformationLabel()
+        ClearLabels()
         Dim texts As DeviceTextInfo
         If IsNothing(a_Device) Then
             Return
         End If
         texts = a_Device.CreateTextInfo()
-        m_DateTimeLabel.Text = texts.GetPartOne()
-        m_LogTypeLabel.Text = texts.GetPartTwo()
-        m_ErrorTextLabel.Text = texts.GetPartThree()
-        m_MessageLabel.Text = texts.GetPartFour()
+        m_PartOneLabel.Text = texts.GetPartOne()
+        m_PartTwoLabel.Text = texts.GetPartTwo()
+        m_PartThreeLabel.Text = texts.GetPartThree()
+        m_PartFourLabel.Text = texts.GetPartFour()
     End Sub
 End Class

@@ -503,9 +503,9 @@ Public NotInheritable Class GridManager
                 Dim oCboCol As New DataGridViewComboBoxColumn
 
                 oCboCol.Name = oMgdCol.GetHeaderText()
-                ' The header comes from COm.GetHdrFormat rather than the definition, and no width
+                ' The header comes from GridTexts.GetFormatHeader rather than the definition, and no width
                 ' is set for this column.
-                oCboCol.HeaderText = COm.GetHdrFormat()
+                oCboCol.HeaderText = GridTexts.GetFormatHeader()
                 ' A cell value outside these two items raises the grid's DataError event.
                 oCboCol.Items.Add(My.Resources.sDecimal)
                 oCboCol.Items.Add(My.Resources.sHexa)

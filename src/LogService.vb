@@ -8,9 +8,9 @@ Public NotInheritable Class LogService
     Private Shared mLogBuffer As LogBuffer
 
     ''' <summary>
-    ''' Ticks every 1000 ms; CheckEveryMinute does real work only when the day of month has changed.
+    ''' Ticks every 1000 ms; CheckDayChanged does real work only when the day of month has changed.
     ''' </summary>
-    Private WithEvents OnEveryMinute As System.Timers.Timer
+    Private WithEvents mDayCheckTimer As System.Timers.Timer
 
     Private mLastDay As Integer
 
@@ -25,29 +25,30 @@ Public NotInheritable Class LogService
     Sub New()
         mLogFile = Nothing
         mLogBuffer = New LogBuffer()
-        OnEveryMinute = New System.Timers.Timer()
-        OnEveryMinute.AutoReset = True
-        OnEveryMinute.Interval = 1000.0
+        mDayCheckTimer = New System.Timers.Timer()
+        mDayCheckTimer.AutoReset = True
+        mDayCheckTimer.Interval = 1000.0
     End Sub
 
-    Public Sub Start2()
+    Public Sub StartCleanup()
 
-        ' Zero is never a day of month, so the first check after Start2 always runs the cleanup.
+        ' Zero is never a day of month, so the first check after StartCleanup always runs the
+        ' cleanup.
         mLastDay = 0
 
         ' Runs the check once right away instead of waiting for the first tick.
-        CheckEveryMinute()
+        CheckDayChanged()
 
-        OnEveryMinute.Start()
+        mDayCheckTimer.Start()
     End Sub
 
-    Public Sub Stop2()
+    Public Sub StopCleanup()
 
-        OnEveryMinute.Stop()
+        mDayCheckTimer.Stop()
 
     End Sub
 
-    Private Sub CheckEveryMinute() Handles OnEveryMinute.Elapsed
+    Private Sub CheckDayChanged() Handles mDayCheckTimer.Elapsed
 
         Dim nowDay = DateTime.Now.Day
 
@@ -55,7 +56,7 @@ Public NotInheritable Class LogService
         If (nowDay <> mLastDay) Then
 
             mLastDay = nowDay
-            CheckConnection()
+            DeleteOldLogs()
 
         End If
 
@@ -73,7 +74,7 @@ Public NotInheritable Class LogService
         Return mLogFile.TryInitializeLogger()
     End Function
 
-    Public Function ReadValue(ByVal directory As String) As Boolean
+    Public Function SetLogDirectory(ByVal directory As String) As Boolean
         Return CBool(mLogFile.TrySetDirectory(directory))
     End Function
 
@@ -102,9 +103,10 @@ Public NotInheritable Class LogService
     '   返り値：True(成功) / False(エラー)
     '
     '----------------------------------------------------------------------------------------
-    Public Function CheckConnection() As Boolean
+    Public Function DeleteOldLogs() As Boolean
 
-        ' The timer or Start2 can reach here before Initialize has created the log file manager.
+        ' The timer or StartCleanup can reach here before Initialize has created the log file
+        ' manager.
         If IsNothing(mLogFile) Then
             WriteLog(LogLevel.ERROR, StringResolver.GetString(-1407433564))
             Return False
@@ -130,7 +132,7 @@ Public NotInheritable Class LogService
         Return mLogBuffer.GetEntries()
     End Function
 
-    Public Shared Function GetStatus() As String
+    Public Shared Function GetLogDirectory() As String
         Return mLogFile.GetLogDirectory()
     End Function
 

@@ -21,8 +21,8 @@ Public Class MainForm
         log4net.Config.XmlConfigurator.Configure()
         mLogService = New LogService()
         mLogService.Initialize(LogKeepDays)
-        mLogService.ReadValue(IO.Path.Combine(Application.StartupPath, LogFolderName))
-        mLogService.Start2()
+        mLogService.SetLogDirectory(IO.Path.Combine(Application.StartupPath, LogFolderName))
+        mLogService.StartCleanup()
         mLogGrid = New MessageLogGrid(LogGridView)
         AddHandler LogService.Log, AddressOf mLogGrid.AddMessage
 
@@ -155,7 +155,7 @@ Public Class MainForm
         End If
         RemoveHandler LogService.Log, AddressOf mLogGrid.AddMessage
         mController.Stop()
-        mLogService.Stop2()
+        mLogService.StopCleanup()
         ClockLabel.StopClock()
     End Sub
 

@@ -7,17 +7,17 @@ Public NotInheritable Class MainFormPresenter
     Private mStatusLabel As StatusLabel
     Private mStartButton As Button
     Private mStopButton As Button
-    Private mFirstMenuItem As ToolStripMenuItem
-    Private mSecondMenuItem As ToolStripMenuItem
+    Private mNewMenuItem As ToolStripMenuItem
+    Private mOpenMenuItem As ToolStripMenuItem
     Private mForm As Form
 
-    Public Sub New(ByRef form As Form, ByRef label As Label, ByRef startButton As Button, ByRef stopButton As Button, ByRef firstMenuItem As ToolStripMenuItem, ByRef secondMenuItem As ToolStripMenuItem)
+    Public Sub New(ByRef form As Form, ByRef label As Label, ByRef startButton As Button, ByRef stopButton As Button, ByRef newMenuItem As ToolStripMenuItem, ByRef openMenuItem As ToolStripMenuItem)
         mForm = form
         mStatusLabel = New StatusLabel(label)
         mStartButton = startButton
         mStopButton = stopButton
-        mFirstMenuItem = firstMenuItem
-        mSecondMenuItem = secondMenuItem
+        mNewMenuItem = newMenuItem
+        mOpenMenuItem = openMenuItem
     End Sub
 
     '----------------------------------------------------------------------------------------
@@ -48,22 +48,22 @@ Public NotInheritable Class MainFormPresenter
                     mStatusLabel.ShowGreen(StringResolver.GetString(-1407418589))
                     mStartButton.Enabled = False
                     mStopButton.Enabled = True
-                    mFirstMenuItem.Enabled = False
-                    mSecondMenuItem.Enabled = False
+                    mNewMenuItem.Enabled = False
+                    mOpenMenuItem.Enabled = False
                 Case RunState.Stop
                     mStatusLabel.ShowGray(StringResolver.GetString(-1407418570))
                     mStartButton.Enabled = True
                     mStopButton.Enabled = False
-                    mFirstMenuItem.Enabled = True
-                    mSecondMenuItem.Enabled = True
+                    mNewMenuItem.Enabled = True
+                    mOpenMenuItem.Enabled = True
                 ' Both buttons are enabled while waiting, so the user can start at once or stop
                 ' the pending start.
                 Case RunState.WaitStartup
                     mStatusLabel.ShowGray(StringResolver.GetString(-1407418615))
                     mStartButton.Enabled = True
                     mStopButton.Enabled = True
-                    mFirstMenuItem.Enabled = False
-                    mSecondMenuItem.Enabled = False
+                    mNewMenuItem.Enabled = False
+                    mOpenMenuItem.Enabled = False
                 ' FATAL, Error and WARNING change only the label; buttons and menu items keep
                 ' their last state.
                 Case RunState.FATAL

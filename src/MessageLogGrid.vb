@@ -3,17 +3,17 @@
 ''' detail window shows the selected row.
 ''' </summary>
 Public NotInheritable Class MessageLogGrid
-    Private m_ViewClass As GridManager
+    Private m_Grid As GridManager
 
-    Private m_LogDetailForm As DeviceForm
+    Private m_LogDetailForm As LogForm
 
     Private Delegate Sub AddMessageHandler(ByVal a_LogItem As LogEntry)
 
     Public Sub New(ByRef a_DataGridView As DataGridView)
-        m_ViewClass = New GridManager(a_DataGridView)
-        AddHandler m_ViewClass.CellDoubleClick, AddressOf ViewClass_CellDoubleClick
-        AddHandler m_ViewClass.SelectionChanged, AddressOf ViewClass_SelectionChanged
-        With m_ViewClass
+        m_Grid = New GridManager(a_DataGridView)
+        AddHandler m_Grid.CellDoubleClick, AddressOf Grid_CellDoubleClick
+        AddHandler m_Grid.SelectionChanged, AddressOf Grid_SelectionChanged
+        With m_Grid
             .AddColumnDefinition(StringResolver.GetString(-1407433422), StringResolver.GetString(-1407433469), 160, StringResolver.GetString(-1407430613), StringResolver.GetString(-1407430606), String.Empty)
             .AddColumnDefinition(StringResolver.GetString(-1407433448), StringResolver.GetString(-1407433363), 100, StringResolver.GetString(-1407430613), StringResolver.GetString(-1407430606), String.Empty)
             .AddColumnDefinition(StringResolver.GetString(-1407433376), StringResolver.GetString(-1407433354), 500, StringResolver.GetString(-1407430442), StringResolver.GetString(-1407430606), String.Empty)
@@ -21,10 +21,10 @@ Public NotInheritable Class MessageLogGrid
             .SetMaxRows(300)
             .SetFullRowSelection()
         End With
-        SetGridRowVisible(2, True)
+        SetColumnAutoFill(2, True)
     End Sub
 
-    Private Sub ViewClass_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Grid_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
         ' The row index is read through late-bound property lookups on sender. The resolved names
         ' must exist on the sender at run time, or CallByName throws here.
         Dim rowIdx As Integer = CInt(CallByName(CallByName(sender, StringResolver.GetString(-1407433403), CallType.Get), StringResolver.GetString(-1407433389), CallType.Get))
@@ -38,7 +38,7 @@ Public NotInheritable Class MessageLogGrid
         UpdateLogDetailForm(rowIdx)
     End Sub
 
-    Private Sub ViewClass_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
         Dim rowIdx As Integer = e.RowIndex
         ' A double-click on the column header gives -1 and is ignored.
         If rowIdx < 0 Then
@@ -47,7 +47,7 @@ Public NotInheritable Class MessageLogGrid
         ' The window is created once and reused. A double-click while it is visible does nothing,
         ' so the shown row then changes only through selection.
         If IsNothing(m_LogDetailForm) Then
-            m_LogDetailForm = New DeviceForm()
+            m_LogDetailForm = New LogForm()
         End If
         If m_LogDetailForm.Visible Then
             Return
@@ -65,20 +65,20 @@ Public NotInheritable Class MessageLogGrid
     ''' Columns 0, 1 and 2 follow the order of the column definitions in the constructor.
     ''' </summary>
     Private Sub UpdateLogDetailForm(ByVal a_RowIndex As Integer)
-        Dim _DT As String = String.Empty
-        m_ViewClass.TryGetCellText(a_RowIndex, 0, _DT)
+        Dim dateTimeText As String = String.Empty
+        m_Grid.TryGetCellText(a_RowIndex, 0, dateTimeText)
 
-        Dim _LT As String = String.Empty
-        m_ViewClass.TryGetCellText(a_RowIndex, 1, _LT)
+        Dim levelText As String = String.Empty
+        m_Grid.TryGetCellText(a_RowIndex, 1, levelText)
 
-        Dim _M As String = String.Empty
-        m_ViewClass.TryGetCellText(a_RowIndex, 2, _M)
+        Dim messageText As String = String.Empty
+        m_Grid.TryGetCellText(a_RowIndex, 2, messageText)
 
-        m_LogDetailForm.SetLogInfo(_DT, _LT, _M)
+        m_LogDetailForm.SetLogInfo(dateTimeText, levelText, messageText)
     End Sub
 
-    Public Sub SetGridRowVisible(ByVal a_rate As Integer, ByVal a_canChange As Boolean)
-        m_ViewClass.SetColumnAutoFill(a_rate, a_canChange)
+    Public Sub SetColumnAutoFill(ByVal a_columnIndex As Integer, ByVal a_isEnabled As Boolean)
+        m_Grid.SetColumnAutoFill(a_columnIndex, a_isEnabled)
     End Sub
 
     Public Sub AddMessage(ByVal a_LogItem As LogEntry)
@@ -90,10 +90,10 @@ Public NotInheritable Class MessageLogGrid
     ''' waits until the row is added.
     ''' </summary>
     Public Sub AddMessageRow(ByVal a_LogItem As LogEntry)
-        If m_ViewClass.GetGridControl().InvokeRequired Then
-            m_ViewClass.GetGridControl().Invoke(New AddMessageHandler(AddressOf AddMessageRow), New Object() {a_LogItem})
+        If m_Grid.GetGridControl().InvokeRequired Then
+            m_Grid.GetGridControl().Invoke(New AddMessageHandler(AddressOf AddMessageRow), New Object() {a_LogItem})
         Else
-            Dim _DataGridViewRow As DataGridViewRow = m_ViewClass.CreateRow()
+            Dim _DataGridViewRow As DataGridViewRow = m_Grid.CreateRow()
             _DataGridViewRow.Cells(0).Value = a_LogItem.GetDateTimeStr()
             _DataGridViewRow.Cells(1).Value = a_LogItem.GetLogLevelStr()
             _DataGridViewRow.Cells(2).Value = a_LogItem.GetMessage()
@@ -115,19 +115,19 @@ Public NotInheritable Class MessageLogGrid
             End Select
             ' Index 0 is the top, so the list runs newest first. The colour is set after the
             ' insert because it targets index 0.
-            m_ViewClass.InsertRow(0, _DataGridViewRow)
-            m_ViewClass.SetRowBackColor(0, c)
+            m_Grid.InsertRow(0, _DataGridViewRow)
+            m_Grid.SetRowBackColor(0, c)
         End If
     End Sub
 
     Public Sub ClearRows()
-        m_ViewClass.ResetRows()
+        m_Grid.ResetRows()
     End Sub
 
     Public Sub OpenLogFolder()
-        Dim a_dirPath As String = LogService.GetStatus()
+        Dim a_dirPath As String = LogService.GetLogDirectory()
         ' If the folder cannot be created, nothing opens and no error is raised.
-        If Not IfNotExistsThenCreateDirectroy(a_dirPath) Then
+        If Not IfNotExistsThenCreateDirectory(a_dirPath) Then
             Return
         End If
         Process.Start(a_dirPath)
@@ -137,7 +137,7 @@ Public NotInheritable Class MessageLogGrid
     ''' Returns False on any exception from the check or the creation. An existing folder returns
     ''' True.
     ''' </summary>
-    Private Function IfNotExistsThenCreateDirectroy(ByVal a_dirPath As String) As Boolean
+    Private Function IfNotExistsThenCreateDirectory(ByVal a_dirPath As String) As Boolean
         Try
             If Not IO.Directory.Exists(a_dirPath) Then
                 IO.Directory.CreateDirectory(a_dirPath)

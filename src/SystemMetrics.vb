@@ -37,7 +37,7 @@ Public NotInheritable Class SystemMetrics
 
                            Try
                                _CpuCounter = New PerformanceCounter(StringResolver.GetString(-1407421568),
-                                                                    CCNV.PRC_TIME,
+                                                                    CounterNames.PRC_TIME,
                                                                     StringResolver.GetString(-1407421447), True)
                                _MemCounter = New PerformanceCounter(StringResolver.GetString(-1407421492),
                                                                     StringResolver.GetString(-1407421478),
@@ -75,8 +75,8 @@ Public NotInheritable Class SystemMetrics
                            Try
                                _InstanceName = FindInstanceName(_currentProcess.Id)
                                If _InstanceName <> String.Empty Then
-                                   _ProcessCounter = New PerformanceCounter(CCNV.PROCESS,
-                                                                                       CCNV.PRC_TIME,
+                                   _ProcessCounter = New PerformanceCounter(CounterNames.PROCESS,
+                                                                                       CounterNames.PRC_TIME,
                                                                                        _InstanceName, True)
                                Else
                                    succeeded = False
@@ -110,12 +110,12 @@ Public NotInheritable Class SystemMetrics
 
             ' Several processes can share one name, so the instance is matched by its process-ID
             ' counter value, not by name.
-            Dim category = New PerformanceCounterCategory(CCNV.PROCESS)
-            If category.CounterExists(CCNV.ID_PRC) Then
+            Dim category = New PerformanceCounterCategory(CounterNames.PROCESS)
+            If category.CounterExists(CounterNames.ID_PRC) Then
                 Dim instance As String() = category.GetInstanceNames()
                 For Each s As String In instance
                     Try
-                        Using cnt = New PerformanceCounter(CCNV.PROCESS, CCNV.ID_PRC, s, True)
+                        Using cnt = New PerformanceCounter(CounterNames.PROCESS, CounterNames.ID_PRC, s, True)
                             If Not IsNothing(cnt) AndAlso Not IsNothing(cnt.RawValue) AndAlso cnt.RawValue = pid Then
                                 result = s
                                 Exit For

@@ -277,7 +277,7 @@ Public Class CollectionTests
     Public Sub MetricsReportLogsTheFiveChannels()
         Dim service As New LogService()
         service.Initialize("30")
-        service.ReadValue(IO.Path.Combine(Application.StartupPath, "Log"))
+        service.SetLogDirectory(IO.Path.Combine(Application.StartupPath, "Log"))
         Dim seen As New List(Of LogEntry)
         Dim handler As LogService.LogEntryHandler = Sub(entry) seen.Add(entry)
         AddHandler LogService.Log, handler

@@ -47,9 +47,9 @@ Public Class MainWindowJobsTests
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "sgw-log-" & Guid.NewGuid().ToString("N"))
         Dim service As New LogService()
         service.Initialize("7")
-        Assert.True(service.ReadValue(folder))
+        Assert.True(service.SetLogDirectory(folder))
         LogService.Write(LogLevel.NOTICE.ToString(), "written-to-file")
-        service.ReadValue(String.Empty)
+        service.SetLogDirectory(String.Empty)
 
         Dim files = IO.Directory.GetFiles(IO.Path.GetTempPath(), IO.Path.GetFileName(folder) & "*.log")
         Assert.Single(files)
@@ -68,7 +68,7 @@ Public Class MainWindowJobsTests
             Assert.Equal(Color.Bisque, grid.Rows(1).DefaultCellStyle.BackColor)
 
             grid.DoubleClickRow(1)
-            Dim detail As DeviceForm = Application.OpenForms.OfType(Of DeviceForm)().Single()
+            Dim detail As LogForm = Application.OpenForms.OfType(Of LogForm)().Single()
             Try
                 Assert.True(detail.Visible)
                 Assert.Equal("first", Find(Of TextBox)(detail, "tbLog").Text)

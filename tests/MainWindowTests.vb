@@ -61,8 +61,8 @@ Public Class MainWindowTests
         AddHandler LogService.Log, handler
         Try
             ' Started before Initialize, the cleanup check reports its error instead of throwing.
-            service.Start2()
-            service.Stop2()
+            service.StartCleanup()
+            service.StopCleanup()
             Assert.Equal(LogLevel.ERROR, seen.Single().LogLevel)
             seen.Clear()
             Assert.True(service.Initialize("7"))

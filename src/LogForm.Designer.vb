@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class DeviceForm
+Partial Class LogForm
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -88,7 +88,7 @@ Partial Class DeviceForm
         Me.lblDate.Text = "-"
         Me.lblDate.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'DeviceForm
+        'LogForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font

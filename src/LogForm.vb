@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Public NotInheritable Class DeviceForm
+Public NotInheritable Class LogForm
     Public Sub SetLogInfo(deviceName As String, productCode As String, text As String)
         lblLogTitle.Text = deviceName
         lblDate.Text = productCode
@@ -9,7 +9,7 @@ Public NotInheritable Class DeviceForm
         tbLog.SelectionStart = text.Length
     End Sub
 
-    Private Sub DeviceForm_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
+    Private Sub LogForm_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
         TopMost = False
         ' Cancelling keeps the form undisposed so it can be shown again.
         e.Cancel = True
