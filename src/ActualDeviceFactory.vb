@@ -47,14 +47,11 @@ Public Class ActualDeviceFactory
                         Case AlvaroModelNumber.OWU101S
                             ' OWU101S and OWU102S share the digital-input class. The model number
                             ' is taken from the JSON.
-                            Dim dev = JsonConvert.DeserializeObject(Of AlvaroDiDevice)(obj.ToString)
-                            Return dev
+                            Return JsonConvert.DeserializeObject(Of AlvaroDiDevice)(obj.ToString)
                         Case AlvaroModelNumber.OWU102S
-                            Dim dev = JsonConvert.DeserializeObject(Of AlvaroDiDevice)(obj.ToString)
-                            Return dev
+                            Return JsonConvert.DeserializeObject(Of AlvaroDiDevice)(obj.ToString)
                         Case AlvaroModelNumber.OWU201S
-                            Dim dev = JsonConvert.DeserializeObject(Of AlvaroAiDevice)(obj.ToString)
-                            Return dev
+                            Return JsonConvert.DeserializeObject(Of AlvaroAiDevice)(obj.ToString)
                     End Select
                 Case DeviceMaker.NameType.Telvato
                     Dim telvatoModelNumber As TelvatoModelNumber
@@ -65,16 +62,13 @@ Public Class ActualDeviceFactory
 
                     Select Case telvatoModelNumber
                         Case TelvatoModelNumber.SGTHA
-                            Dim dev = JsonConvert.DeserializeObject(Of TelvatoTempHumDevice)(obj.ToString)
-                            Return dev
+                            Return JsonConvert.DeserializeObject(Of TelvatoTempHumDevice)(obj.ToString)
                         Case TelvatoModelNumber.SGTHACO2
-                            Dim dev = JsonConvert.DeserializeObject(Of TelvatoTempHumDevice)(obj.ToString)
-                            Return dev
+                            Return JsonConvert.DeserializeObject(Of TelvatoTempHumDevice)(obj.ToString)
                     End Select
                 ' Etc has no model numbers, so the model text is read but not checked.
                 Case DeviceMaker.NameType.Etc
-                    Dim dev = JsonConvert.DeserializeObject(Of EtcDevice)(obj.ToString)
-                    Return dev
+                    Return JsonConvert.DeserializeObject(Of EtcDevice)(obj.ToString)
             End Select
         Catch
             Return Nothing
@@ -105,8 +99,7 @@ Public Class ActualDeviceFactory
     End Function
 
     Public Shared Function CreateEtcDevice() As EtcDevice
-        Dim obj As New EtcDevice
-        Return obj
+        Return New EtcDevice()
     End Function
 
     Public Shared Function CreateAlvaroDeviceByModelNumber(modelNumber As [Enum]) As IDevice
@@ -153,17 +146,14 @@ Public Class ActualDeviceFactory
     End Function
 
     Public Shared Function CreateAlvaroDiDevice() As AlvaroDiDevice
-        Dim obj As New AlvaroDiDevice()
-        Return obj
+        Return New AlvaroDiDevice()
     End Function
 
     Public Shared Function CreateAlvaroAiDevice() As AlvaroAiDevice
-        Dim obj As New AlvaroAiDevice()
-        Return obj
+        Return New AlvaroAiDevice()
     End Function
 
     Public Shared Function CreateTelvatoTempHumDevice() As TelvatoTempHumDevice
-        Dim obj As New TelvatoTempHumDevice()
-        Return obj
+        Return New TelvatoTempHumDevice()
     End Function
 End Class

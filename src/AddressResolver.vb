@@ -1,11 +1,11 @@
 Public NotInheritable Class AddressResolver
 
-    Public Shared Function TryParseAddress(intputAddress As Integer, ByRef outTypeAddress As AddressType, ByRef outValue As Integer) As Boolean
+    Public Shared Function TryParseAddress(inputAddress As Integer, ByRef outTypeAddress As AddressType, ByRef outValue As Integer) As Boolean
         ' With fewer than five digits the type digit is taken as omitted, so 123 becomes
         ' CoilDiscretes with value 123.
-        If intputAddress.ToString().Length < 5 Then '第5桁目（PDUアドレス）が省略されていた場合の補正
+        If inputAddress.ToString().Length < 5 Then '第5桁目（PDUアドレス）が省略されていた場合の補正
             outTypeAddress = AddressType.CoilDiscretes
-            outValue = intputAddress
+            outValue = inputAddress
             Return True
         End If
 
@@ -15,9 +15,9 @@ Public NotInheritable Class AddressResolver
             Dim value As String = type
 
             Dim len As Integer = value.Length
-            If Left(intputAddress, len) = value Then
+            If Left(inputAddress, len) = value Then
                 outTypeAddress = value
-                outValue = CInt(Mid(intputAddress, len + 1, intputAddress.ToString().Length - 1))
+                outValue = CInt(Mid(inputAddress, len + 1, inputAddress.ToString().Length - 1))
                 ' A zero offset after the type prefix is rejected, but outTypeAddress is still
                 ' set.
                 If outValue = 0 Then

@@ -206,9 +206,7 @@ Public Class AlvaroAiDevice
     End Function
 
     Public Function CreateBaseInfoMapping(startAddress As Integer) As BasicInfoMapping Implements IDevice.CreateBaseInfoMapping
-        Dim info As New BasicInfoMapping(startAddress)
-
-        Return info
+        Return New BasicInfoMapping(startAddress)
     End Function
 
     ''' <summary>

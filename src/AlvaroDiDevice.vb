@@ -219,18 +219,14 @@ Public Class AlvaroDiDevice
     End Function
 
     Public Function CreateBaseInfoMapping(startAddress As Integer) As BasicInfoMapping Implements IDevice.CreateBaseInfoMapping
-        Dim info As New BasicInfoMapping(startAddress)
-
-        Return info
+        Return New BasicInfoMapping(startAddress)
     End Function
 
     ''' <summary>
     ''' No message values are known for this model, so the mapping starts empty.
     ''' </summary>
     Public Function CreateMessageValueMapping(basicMaxAddress As Integer) As MessageValueMapping Implements IDevice.CreateMessageValueMapping
-        Dim result As New MessageValueMapping()
-
-        Return result
+        Return New MessageValueMapping()
     End Function
 
     Public Function GetClassName() As String Implements IDevice.GetClassName

@@ -38,8 +38,7 @@ Public NotInheritable Class EntryList
     Public Function GetEntries() As List(Of AddressedValue)
         ' The internal list is returned, not a copy, so anything a caller adds or removes changes
         ' this EntryList.
-        Dim list As List(Of AddressedValue) = _entries
-        Return list
+        Return _entries
     End Function
 End Class
 
@@ -85,15 +84,12 @@ Public NotInheritable Class MessageMapper
             ' Every public property of BasicInfoMapping becomes a record keyed by its name. The
             ' property's integer value is stored as the record's address, which CollectEntries
             ' writes the value to.
-            Dim t As Type = GetType(SigfoxModbusGW.BasicInfoMapping)
-            Dim p() As System.Reflection.PropertyInfo = t.GetProperties()
-
             '前回のデータを削除
             _records.Clear()
 
             ' The old records are already cleared at this point. If a CType conversion fails
             ' partway through, the map is left partial and the method returns False.
-            properties = p
+            properties = GetType(SigfoxModbusGW.BasicInfoMapping).GetProperties()
             For i = 0 To properties.Length - 1
                 prop = properties(i)
                 Dim record As New SendRecord
@@ -158,8 +154,7 @@ Public NotInheritable Class MessageMapper
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetStatus() As ConnectionStatus
-        Dim status As ConnectionStatus = _status
-        Return status
+        Return _status
     End Function
 
     ''' <summary>

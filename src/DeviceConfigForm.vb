@@ -603,13 +603,10 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <returns></returns>
     Private Function getValueFromGrid(ByVal rid As Integer) As Integer
 
-        Dim rtn As Integer
         Dim address As String = String.Empty
 
         BasicInfoListGrid.TryGetCellText(rid, 1, address)
-        rtn = SafeConverter.ToNonNegativeInt(address)
-
-        Return rtn
+        Return SafeConverter.ToNonNegativeInt(address)
 
     End Function
 
@@ -837,8 +834,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' <param name="msg"></param>
     Private Sub commonOutputMessage(ByVal level As LogLevel, ByVal msg As String)
 
-        Dim print As String = msg
-        LogService.Write(level.ToString(), print)
+        LogService.Write(level.ToString(), msg)
 
     End Sub
 

@@ -55,8 +55,7 @@ Public NotInheritable Class ErrorLogger
     Private Shared Function GetLogFilePath() As String
         ' The file name comes from the local clock, so its format decides which failures share a
         ' file.
-        Dim filePath As String = Path.Combine(Application.StartupPath, LogFolderName, String.Format(StringResolver.GetString(-1407429635), Now.ToString(StringResolver.GetString(-1407429685))))
-        Return filePath
+        Return Path.Combine(Application.StartupPath, LogFolderName, String.Format(StringResolver.GetString(-1407429635), Now.ToString(StringResolver.GetString(-1407429685))))
     End Function
 
     Private Shared Function EnsureDirectory(filePath As String) As Boolean

@@ -75,13 +75,11 @@ Public NotInheritable Class EtcDevice
     ''' starts empty.
     ''' </summary>
     Public Function CreateBaseInfoMapping(maxAddress As Integer) As BasicInfoMapping Implements IDevice.CreateBaseInfoMapping
-        Dim mdBase As New BasicInfoMapping(maxAddress)
-        Return mdBase
+        Return New BasicInfoMapping(maxAddress)
     End Function
 
     Public Function CreateMessageValueMapping(maxAddress As Integer) As MessageValueMapping Implements IDevice.CreateMessageValueMapping
-        Dim mdValue As New MessageValueMapping
-        Return mdValue
+        Return New MessageValueMapping
     End Function
 #End Region
 

@@ -66,9 +66,7 @@ Public NotInheritable Class EtcDevicePanel
     End Function
 
     Public Function GetDevice() As IDevice Implements ILocatable.GetDevice
-        Dim info As IDevice = _device
-
-        Return info
+        Return _device
 
     End Function
 End Class

@@ -12,14 +12,14 @@ Public NotInheritable Class HttpExchange
     Private m_HttpResponseMessage As HttpResponseMessage
     Private m_Payload As MessageBuffer
     Private m_stopwatch As Stopwatch
-    Private m_IsReponseRecieved As Boolean
+    Private m_IsResponseReceived As Boolean
     Private m_TimeOut As Boolean
 
     Public Sub New(ByRef a_HttpRequestMessage As HttpRequestMessage, ByRef a_CallBackDelegate As ResultCallback)
         m_HttpRequestMessage = a_HttpRequestMessage
         m_CallBackDelegate = a_CallBackDelegate
         m_stopwatch = New Stopwatch()
-        m_IsReponseRecieved = False
+        m_IsResponseReceived = False
         m_TimeOut = False
     End Sub
 
@@ -33,7 +33,7 @@ Public NotInheritable Class HttpExchange
     ''' </summary>
     Public Sub Complete(ByRef a_HttpResponseMessage As HttpResponseMessage)
         m_stopwatch.Stop()
-        m_IsReponseRecieved = True
+        m_IsResponseReceived = True
         m_HttpResponseMessage = a_HttpResponseMessage
         m_CallBackDelegate.Invoke(Me)
     End Sub
@@ -53,8 +53,7 @@ Public NotInheritable Class HttpExchange
     End Sub
 
     Public Function HasResponse() As Boolean
-        Dim received As Boolean = m_IsReponseRecieved
-        Return received
+        Return m_IsResponseReceived
     End Function
 
     Public Function GetResultStatus() As ConnectionStatus
@@ -64,7 +63,7 @@ Public NotInheritable Class HttpExchange
         If m_TimeOut Then
             Return ConnectionStatus.SelfRequestTimeout
         End If
-        If Not m_IsReponseRecieved Then
+        If Not m_IsResponseReceived Then
             Return ConnectionStatus.NetworkError
         End If
         If m_HttpResponseMessage.StatusCode = HttpStatusCode.OK Then
@@ -80,7 +79,7 @@ Public NotInheritable Class HttpExchange
     ''' <summary>
     ''' Any read or JSON error returns False and leaves the stored payload unchanged.
     ''' </summary>
-    Public Async Function ReadPayloadAsync(ByVal a_result_rec_String As String) As Task(Of Boolean)
+    Public Async Function ReadPayloadAsync(ByVal a_bodyText As String) As Task(Of Boolean)
         Try
             Dim json As String = Await m_HttpResponseMessage.Content.ReadAsStringAsync()
             m_Payload = JsonConvert.DeserializeObject(Of MessageBuffer)(json)
@@ -91,20 +90,17 @@ Public NotInheritable Class HttpExchange
     End Function
 
     Public Function GetRequest() As HttpRequestMessage
-        Dim request As HttpRequestMessage = m_HttpRequestMessage
-        Return request
+        Return m_HttpRequestMessage
     End Function
 
     Public Function GetPayload() As MessageBuffer
-        Dim payload As MessageBuffer = m_Payload
-        Return payload
+        Return m_Payload
     End Function
 
     ''' <summary>
     ''' Milliseconds from Start to Complete, Timeout or Fail, returned as text.
     ''' </summary>
     Public Function GetElapsedMilliseconds() As String
-        Dim elapsed As String = m_stopwatch.ElapsedMilliseconds.ToString()
-        Return elapsed
+        Return m_stopwatch.ElapsedMilliseconds.ToString()
     End Function
 End Class

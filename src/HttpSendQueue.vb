@@ -12,7 +12,7 @@ Public NotInheritable Class HttpSendQueue
     ''' <summary>
     ''' Created eagerly when the class is first used; GetInstance always returns this one object.
     ''' </summary>
-    Private Shared _instance As Object = New HttpSendQueue()
+    Private Shared _instance As New HttpSendQueue()
 
     Private Sub New()
         _client = New HttpClient()
@@ -30,7 +30,7 @@ Public NotInheritable Class HttpSendQueue
     End Sub
 
     Public Shared Function GetInstance() As HttpSendQueue
-        Return DirectCast(_instance, HttpSendQueue)
+        Return _instance
     End Function
 
     Public Sub StartSending()

@@ -29,7 +29,7 @@ Public NotInheritable Class LogFileManager
     ''' An empty directory is accepted and closes every rolling file appender instead of redirecting
     ''' it.
     ''' </summary>
-    Public Function TrySetDirectory(directory As String) As Object
+    Public Function TrySetDirectory(directory As String) As Boolean
         Try
             m_directory = directory
             ApplyDirectoryToAppenders()

@@ -75,7 +75,7 @@ Public NotInheritable Class LogService
     End Function
 
     Public Function SetLogDirectory(ByVal directory As String) As Boolean
-        Return CBool(mLogFile.TrySetDirectory(directory))
+        Return mLogFile.TrySetDirectory(directory)
     End Function
 
     Public Shared Function Write(ByVal level As String, ByVal message As String) As Boolean

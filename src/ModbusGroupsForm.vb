@@ -29,7 +29,7 @@ Partial Public NotInheritable Class ModbusGroupsForm
     ''' モードフラグ
     ''' </summary>
     ''' <remarks></remarks>
-    Private _formMode As Boolean = False
+    Private _isReadOnly As Boolean = False
 #End Region
 
 #Region "コンストラクタ"
@@ -46,11 +46,11 @@ Partial Public NotInheritable Class ModbusGroupsForm
 #Region "パブリックメソッド"
 
     ''' <summary>
-    ''' Call this before the form loads; Load applies _formMode through controlItem, and later
+    ''' Call this before the form loads; Load applies _isReadOnly through controlItem, and later
     ''' checkLicense calls and every group dialog use it too.
     ''' </summary>
-    Public Sub SetReadOnly(ByVal fm As Boolean)
-        _formMode = fm
+    Public Sub SetReadOnly(ByVal isReadOnly As Boolean)
+        _isReadOnly = isReadOnly
     End Sub
 
     ''' <summary>
@@ -225,7 +225,7 @@ Partial Public NotInheritable Class ModbusGroupsForm
         Me.EditButton.Enabled = enable
 
         ' Modbusグループ
-        If _formMode Then
+        If _isReadOnly Then
             enable = False
             Me.IpTextBox.Enabled = enable
             Me.PortTextBox.Enabled = enable
@@ -254,7 +254,7 @@ Partial Public NotInheritable Class ModbusGroupsForm
 
         ' データグリッドビューから、１行追加
         Dim group As DeviceGroup = _config.CreateGroup()
-        ' The group is added to _config only in _deviceConfigForm_GroupControl when the dialog is
+        ' The group is added to _config only in _deviceConfigForm_SaveHandler when the dialog is
         ' not cancelled. With 3 groups the default name is "G4".
         group.Name = "G" & CStr((_config.GetGroupCount() + 1))
         showSigfoxAccountSetting(group, True)
@@ -422,7 +422,7 @@ Partial Public NotInheritable Class ModbusGroupsForm
         _deviceConfigForm.StartPosition = FormStartPosition.CenterParent
 
         ' フォーム上のデータをセット 
-        _deviceConfigForm.LoadConfig(group, isAdd, _formMode)
+        _deviceConfigForm.LoadConfig(group, isAdd, _isReadOnly)
 
         ' フォーム表示
         Call _deviceConfigForm.ShowDialog()
@@ -439,7 +439,7 @@ Partial Public NotInheritable Class ModbusGroupsForm
     ''' overwrites it in place. An add appends the group and reselects the previously selected row,
     ''' not the new one. A cancel only reruns checkLicense to reset the status and Save.
     ''' </summary>
-    Private Sub _deviceConfigForm_GroupControl(ByVal group As DeviceGroup, ByVal isAdd As Boolean, ByVal cancelled As Boolean) Handles _deviceConfigForm.SaveHandler
+    Private Sub _deviceConfigForm_SaveHandler(ByVal group As DeviceGroup, ByVal isAdd As Boolean, ByVal cancelled As Boolean) Handles _deviceConfigForm.SaveHandler
 
         If cancelled Then
             ' キャンセル
@@ -467,9 +467,7 @@ Partial Public NotInheritable Class ModbusGroupsForm
 
     Private Sub writeLog(ByVal level As LogLevel, ByVal message As String)
 
-        Dim text As String = String.Format("{0}", message)
-        Dim entry As New LogEntry(level, text)
-        LogService.Write(entry)
+        LogService.Write(New LogEntry(level, message))
 
     End Sub
 
@@ -486,7 +484,7 @@ Partial Public NotInheritable Class ModbusGroupsForm
 
         If canAdd Then
             clearStatus()
-            If Not _formMode Then
+            If Not _isReadOnly Then
                 Me.SaveButton.Enabled = True
             End If
         Else

@@ -1,9 +1,7 @@
 Public NotInheritable Class SafeConverter
     Public Shared Function ToTrimmedString(data As Object) As String
 
-        Dim checkNothing = IsNothing(data)
-
-        If checkNothing = True Then
+        If IsNothing(data) Then
             Return String.Empty
         End If
 
@@ -14,15 +12,12 @@ Public NotInheritable Class SafeConverter
     Public Shared Function ToUShort(data As Object) As UShort
 
         Dim temp As UShort = 0
-        Dim checkNothing = IsNothing(data)
 
-        If checkNothing = True Then
+        If IsNothing(data) Then
             Return 0
         End If
 
-        Dim checkConvert = UShort.TryParse(data, temp)
-
-        If checkConvert = False Then
+        If Not UShort.TryParse(data, temp) Then
             Return 0
         End If
 
@@ -36,21 +31,16 @@ Public NotInheritable Class SafeConverter
     Public Shared Function ToNonNegativeInt(data As Object) As Integer
 
         Dim temp As Integer = -1
-        Dim checkNothing = IsNothing(data)
 
-        If checkNothing = True Then
+        If IsNothing(data) Then
             Return -1
         End If
 
-        Dim checkConvert = Int32.TryParse(data, temp)
-
-        If checkConvert = False Then
+        If Not Int32.TryParse(data, temp) Then
             Return -1
         End If
 
-        Dim checkNegative = temp < 0
-
-        If checkNegative = True Then
+        If temp < 0 Then
             Return -1
         End If
 
@@ -95,10 +85,10 @@ Public NotInheritable Class SafeConverter
     End Function
 
     ''' <summary>
-    ''' On success strError receives the decoded UTF-8 text. On failure it is left unchanged and
+    ''' On success text receives the decoded UTF-8 text. On failure it is left unchanged and
     ''' False is returned.
     ''' </summary>
-    Public Shared Function TryHexToString(data As String, start As Integer, length As Integer, ByRef strError As String) As Boolean
+    Public Shared Function TryHexToString(data As String, start As Integer, length As Integer, ByRef text As String) As Boolean
 
         Try
             ' start is zero-based, while Mid counts from 1.
@@ -110,7 +100,7 @@ Public NotInheritable Class SafeConverter
                 Dim ch = Mid(split, (i * 2) + 1, 2)
                 arrOut(i) = Convert.ToByte(ch, 16)
             Next
-            strError = System.Text.Encoding.UTF8.GetString(arrOut)
+            text = System.Text.Encoding.UTF8.GetString(arrOut)
         Catch
             Return False
         End Try

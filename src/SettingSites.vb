@@ -83,9 +83,7 @@ Public NotInheritable Class DeviceGroup
     End Sub
 
     Public Sub AddDevice(ByVal cd As DeviceSelection)
-        Dim dev As DeviceRecord
-        dev = DeviceRecord.Create(cd)
-        _DeviceList.Add(dev)
+        _DeviceList.Add(DeviceRecord.Create(cd))
     End Sub
 
     Public Function RemoveDevice(ByVal index As Integer) As Boolean

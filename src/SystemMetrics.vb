@@ -189,11 +189,8 @@ Public NotInheritable Class SystemMetrics
         If IsNothing(_MemCounter) Then
             Return 0.0
         Else
-            Dim num As Single = _MemCounter.NextValue()
             ' Example: a reading of 30 returns 70.
-            Dim val As Single = 100.0F - num
-
-            Return val
+            Return 100.0F - _MemCounter.NextValue()
         End If
     End Function
 
@@ -228,8 +225,7 @@ Public NotInheritable Class SystemMetrics
         _currentProcess.Refresh()
 
         ' Bytes are divided twice by 1024, so 52,428,800 bytes gives 50.
-        Dim totalMem As Single = CSng(_currentProcess.PrivateMemorySize64 / 1024 / 1024)
-        Return totalMem
+        Return CSng(_currentProcess.PrivateMemorySize64 / 1024 / 1024)
 
     End Function
 

@@ -24,16 +24,9 @@ Public NotInheritable Class VersionInfo
     ''' Obtain file version of executing assembly
     ''' </summary>
     Private Shared Function GetEntryAssemblyVersion() As String
-        Dim version As String
-        Dim fileVersionInfo As FileVersionInfo
-
         ' Reads the version resource of the assembly holding this class, which is not always the
-        ' program that was started.
-        fileVersionInfo = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly().Location)
-        ' Nothing without a version resource, leaving "Version: " alone.
-        version = fileVersionInfo.FileVersion
-
-        Return version
+        ' program that was started. Nothing without a version resource, leaving "Version: " alone.
+        Return FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly().Location).FileVersion
     End Function
 
 #End Region
