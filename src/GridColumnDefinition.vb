@@ -3,21 +3,20 @@
 ''' which must be kept the same in each.
 ''' </summary>
 Public NotInheritable Class GridColumnDefinition
+    Private _name As String
     Private _headerText As String
-    Private _dataPropertyName As String
     Private _width As Integer
     Private _alignment As DataGridViewContentAlignment
-    Private _formatString As String
-    Private _notes As String
-    Private _visible As Boolean
+    Private _columnType As String
+    Private _buttonText As String
+    Private _readOnly As Boolean
 
     ''' <summary>
-    ''' Format string and notes stay Nothing here. Visible stays False, so this column is hidden
-    ''' unless SetVisible is called.
+    ''' Column type and button text stay Nothing here, and the read-only flag stays False.
     ''' </summary>
-    Public Sub New(ByVal headerText As String, ByVal dataPropertyName As String, ByVal width As Integer, ByVal alignment As String)
+    Public Sub New(ByVal name As String, ByVal headerText As String, ByVal width As Integer, ByVal alignment As String)
+        Me.SetName(name)
         Me.SetHeaderText(headerText)
-        Me.SetDataPropertyName(dataPropertyName)
         Me.SetWidth(width)
         ' Matched against three resource strings. Any other text falls back to MiddleLeft.
         Select Case alignment
@@ -33,11 +32,11 @@ Public NotInheritable Class GridColumnDefinition
     End Sub
 
     ''' <summary>
-    ''' Visible stays False here too, and only the seven-argument overload sets it.
+    ''' The read-only flag stays False here too, and only the seven-argument overload sets it.
     ''' </summary>
-    Public Sub New(ByVal headerText As String, ByVal dataPropertyName As String, ByVal width As Integer, ByVal alignment As String, ByVal formatString As String, ByVal notes As String)
+    Public Sub New(ByVal name As String, ByVal headerText As String, ByVal width As Integer, ByVal alignment As String, ByVal columnType As String, ByVal buttonText As String)
+        Me.SetName(name)
         Me.SetHeaderText(headerText)
-        Me.SetDataPropertyName(dataPropertyName)
         Me.SetWidth(width)
         Select Case alignment
             Case StringResolver.GetString(-1407430442)
@@ -49,16 +48,16 @@ Public NotInheritable Class GridColumnDefinition
             Case Else
                 Me.SetAlignment(DataGridViewContentAlignment.MiddleLeft)
         End Select
-        Me.SetFormatString(formatString)
-        Me.SetNotes(notes)
+        Me.SetColumnType(columnType)
+        Me.SetButtonText(buttonText)
     End Sub
 
     ''' <summary>
-    ''' The only constructor that takes visibility.
+    ''' The only constructor that takes the read-only flag.
     ''' </summary>
-    Public Sub New(ByVal headerText As String, ByVal dataPropertyName As String, ByVal width As Integer, ByVal alignment As String, ByVal formatString As String, ByVal notes As String, ByVal visible As Boolean)
+    Public Sub New(ByVal name As String, ByVal headerText As String, ByVal width As Integer, ByVal alignment As String, ByVal columnType As String, ByVal buttonText As String, ByVal isReadOnly As Boolean)
+        Me.SetName(name)
         Me.SetHeaderText(headerText)
-        Me.SetDataPropertyName(dataPropertyName)
         Me.SetWidth(width)
         Select Case alignment
             Case StringResolver.GetString(-1407430442)
@@ -70,9 +69,9 @@ Public NotInheritable Class GridColumnDefinition
             Case Else
                 Me.SetAlignment(DataGridViewContentAlignment.MiddleLeft)
         End Select
-        Me.SetFormatString(formatString)
-        Me.SetNotes(notes)
-        Me.SetVisible(visible)
+        Me.SetColumnType(columnType)
+        Me.SetButtonText(buttonText)
+        Me.SetReadOnly(isReadOnly)
     End Sub
 
     ''' <summary>
@@ -101,20 +100,20 @@ Public NotInheritable Class GridColumnDefinition
         Return "CheckBox"
     End Function
 
+    Public Function GetName() As String
+        Return Me._name
+    End Function
+
+    Public Sub SetName(ByVal value As String)
+        Me._name = value
+    End Sub
+
     Public Function GetHeaderText() As String
         Return Me._headerText
     End Function
 
     Public Sub SetHeaderText(ByVal value As String)
         Me._headerText = value
-    End Sub
-
-    Public Function GetDataPropertyName() As String
-        Return Me._dataPropertyName
-    End Function
-
-    Public Sub SetDataPropertyName(ByVal value As String)
-        Me._dataPropertyName = value
     End Sub
 
     Public Function GetWidth() As Integer
@@ -133,27 +132,27 @@ Public NotInheritable Class GridColumnDefinition
         Me._alignment = value
     End Sub
 
-    Public Function GetFormatString() As String
-        Return Me._formatString
+    Public Function GetColumnType() As String
+        Return Me._columnType
     End Function
 
-    Public Sub SetFormatString(ByVal value As String)
-        Me._formatString = value
+    Public Sub SetColumnType(ByVal value As String)
+        Me._columnType = value
     End Sub
 
-    Public Function GetNotes() As String
-        Return Me._notes
+    Public Function GetButtonText() As String
+        Return Me._buttonText
     End Function
 
-    Public Sub SetNotes(ByVal value As String)
-        Me._notes = value
+    Public Sub SetButtonText(ByVal value As String)
+        Me._buttonText = value
     End Sub
 
-    Public Function GetVisible() As Boolean
-        Return Me._visible
+    Public Function GetReadOnly() As Boolean
+        Return Me._readOnly
     End Function
 
-    Public Sub SetVisible(ByVal value As Boolean)
-        Me._visible = value
+    Public Sub SetReadOnly(ByVal value As Boolean)
+        Me._readOnly = value
     End Sub
 End Class

@@ -464,62 +464,61 @@ Public NotInheritable Class GridManager
         ' Adds columns from added columns
         For Each oMgdCol As GridColumnDefinition In mlstColumns
             ' Only rows were cleared, so columns already in the grid stay and these are appended
-            ' after them. A format string matching none of the branches adds no column, so later
+            ' after them. A column type matching none of the branches adds no column, so later
             ' column indexes shift down.
-            If oMgdCol.GetFormatString() = GridColumnDefinition.GetIdTextBox() Then
-                ' Columns.Add takes name, then header text. GetHeaderText becomes the name the
-                ' lines below look the column up by, and GetDataPropertyName becomes the visible
-                ' header. Each definition needs its own name.
-                Dgv.Columns.Add(oMgdCol.GetHeaderText(), oMgdCol.GetDataPropertyName())
+            If oMgdCol.GetColumnType() = GridColumnDefinition.GetIdTextBox() Then
+                ' Columns.Add takes name, then header text. The lines below look the column up by
+                ' its name, so each definition needs its own name.
+                Dgv.Columns.Add(oMgdCol.GetName(), oMgdCol.GetHeaderText())
 
                 ' Set width and alignment
-                Dgv.Columns(oMgdCol.GetHeaderText()).Width = oMgdCol.GetWidth()
-                Dgv.Columns(oMgdCol.GetHeaderText()).DefaultCellStyle.Alignment = oMgdCol.GetAlignment()
+                Dgv.Columns(oMgdCol.GetName()).Width = oMgdCol.GetWidth()
+                Dgv.Columns(oMgdCol.GetName()).DefaultCellStyle.Alignment = oMgdCol.GetAlignment()
                 ' This column stays read-only even when the grid itself is editable.
-                Dgv.Columns(oMgdCol.GetHeaderText()).ReadOnly = True
-            ElseIf oMgdCol.GetFormatString() = GridColumnDefinition.GetIdTextBoxRw() Then
-                Dgv.Columns.Add(oMgdCol.GetHeaderText(), oMgdCol.GetDataPropertyName())
+                Dgv.Columns(oMgdCol.GetName()).ReadOnly = True
+            ElseIf oMgdCol.GetColumnType() = GridColumnDefinition.GetIdTextBoxRw() Then
+                Dgv.Columns.Add(oMgdCol.GetName(), oMgdCol.GetHeaderText())
 
                 ' Set width and alignment
-                Dgv.Columns(oMgdCol.GetHeaderText()).Width = oMgdCol.GetWidth()
-                Dgv.Columns(oMgdCol.GetHeaderText()).DefaultCellStyle.Alignment = oMgdCol.GetAlignment()
+                Dgv.Columns(oMgdCol.GetName()).Width = oMgdCol.GetWidth()
+                Dgv.Columns(oMgdCol.GetName()).DefaultCellStyle.Alignment = oMgdCol.GetAlignment()
                 ' This column is editable only while IsReadOnly is False, since a read-only grid
                 ' overrides column settings.
-                Dgv.Columns(oMgdCol.GetHeaderText()).ReadOnly = False
-            ElseIf oMgdCol.GetFormatString() = GridColumnDefinition.GetIdButton() Then
+                Dgv.Columns(oMgdCol.GetName()).ReadOnly = False
+            ElseIf oMgdCol.GetColumnType() = GridColumnDefinition.GetIdButton() Then
                 Dim oBtnCol As New DataGridViewButtonColumn
 
-                oBtnCol.Name = oMgdCol.GetHeaderText()
-                oBtnCol.HeaderText = oMgdCol.GetDataPropertyName()
-                ' Every button shows the same text, taken from GetNotes, instead of the cell
+                oBtnCol.Name = oMgdCol.GetName()
+                oBtnCol.HeaderText = oMgdCol.GetHeaderText()
+                ' Every button shows the same text, taken from GetButtonText, instead of the cell
                 ' value.
                 oBtnCol.UseColumnTextForButtonValue = True
-                oBtnCol.Text = oMgdCol.GetNotes()
+                oBtnCol.Text = oMgdCol.GetButtonText()
                 Dgv.Columns.Add(oBtnCol)
 
                 ' Sets column width
-                Dgv.Columns(oMgdCol.GetHeaderText()).Width = oMgdCol.GetWidth()
-            ElseIf oMgdCol.GetFormatString() = GridColumnDefinition.GetIdComboBox() Then
+                Dgv.Columns(oMgdCol.GetName()).Width = oMgdCol.GetWidth()
+            ElseIf oMgdCol.GetColumnType() = GridColumnDefinition.GetIdComboBox() Then
                 Dim oCboCol As New DataGridViewComboBoxColumn
 
-                oCboCol.Name = oMgdCol.GetHeaderText()
-                ' The header comes from GridTexts.GetFormatHeader rather than the definition, and no width
-                ' is set for this column.
+                oCboCol.Name = oMgdCol.GetName()
+                ' The header comes from GridTexts.GetFormatHeader rather than the definition, and
+                ' no width is set for this column.
                 oCboCol.HeaderText = GridTexts.GetFormatHeader()
                 ' A cell value outside these two items raises the grid's DataError event.
                 oCboCol.Items.Add(My.Resources.sDecimal)
                 oCboCol.Items.Add(My.Resources.sHexa)
                 Dgv.Columns.Add(oCboCol)
-                Dgv.Columns(oMgdCol.GetHeaderText()).ReadOnly = False
-            ElseIf oMgdCol.GetFormatString() = GridColumnDefinition.GetIdCheckBox() Then
+                Dgv.Columns(oMgdCol.GetName()).ReadOnly = False
+            ElseIf oMgdCol.GetColumnType() = GridColumnDefinition.GetIdCheckBox() Then
                 Dim oCbCol As New DataGridViewCheckBoxColumn
 
-                oCbCol.Name = oMgdCol.GetHeaderText()
-                oCbCol.HeaderText = oMgdCol.GetDataPropertyName()
+                oCbCol.Name = oMgdCol.GetName()
+                oCbCol.HeaderText = oMgdCol.GetHeaderText()
                 Dgv.Columns.Add(oCbCol)
 
                 ' Sets column width
-                Dgv.Columns(oMgdCol.GetHeaderText()).Width = oMgdCol.GetWidth()
+                Dgv.Columns(oMgdCol.GetName()).Width = oMgdCol.GetWidth()
             End If
         Next
 
