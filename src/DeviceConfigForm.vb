@@ -239,7 +239,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub DeviceControl_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles DeviceGrid.SelectionChanged
+    Private Sub DeviceGrid_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DeviceGrid.SelectionChanged
 
         clearMsg()
 
@@ -311,14 +311,14 @@ Partial Public NotInheritable Class DeviceConfigForm
         Dim mapping As SigfoxModbusGW.BasicInfoMapping = New SigfoxModbusGW.BasicInfoMapping()
         ' Row indexes must follow the order setDeviceMapping writes them in, which comes from
         ' BasicInfoGridRowIndex.
-        mapping.SeqNo = getValueFromGrid(0)
-        mapping.ReceiveYear = getValueFromGrid(1)
-        mapping.ReceiveMonth = getValueFromGrid(2)
-        mapping.ReceiveDay = getValueFromGrid(3)
-        mapping.ReceiveHour = getValueFromGrid(4)
-        mapping.ReceiveMin = getValueFromGrid(5)
-        mapping.ReceiveSec = getValueFromGrid(6)
-        mapping.CommStatus = getValueFromGrid(7)
+        mapping.SeqNo = getValueFromGrid(BasicInfoGridRowIndex.SeqNo)
+        mapping.ReceiveYear = getValueFromGrid(BasicInfoGridRowIndex.ReceiveYear)
+        mapping.ReceiveMonth = getValueFromGrid(BasicInfoGridRowIndex.ReceiveMonth)
+        mapping.ReceiveDay = getValueFromGrid(BasicInfoGridRowIndex.ReceiveDay)
+        mapping.ReceiveHour = getValueFromGrid(BasicInfoGridRowIndex.ReceiveHour)
+        mapping.ReceiveMin = getValueFromGrid(BasicInfoGridRowIndex.ReceiveMin)
+        mapping.ReceiveSec = getValueFromGrid(BasicInfoGridRowIndex.ReceiveSec)
+        mapping.CommStatus = getValueFromGrid(BasicInfoGridRowIndex.CommStatus)
         selectedDevice.BasicInfoMapping = mapping
     End Sub
     ''' <summary>
@@ -679,10 +679,10 @@ Partial Public NotInheritable Class DeviceConfigForm
 
     End Sub
 
-    Private Sub grid_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles BasicInfoGrid.CellEndEdit
+    Private Sub BasicInfoGrid_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles BasicInfoGrid.CellEndEdit
         isDeviceChanged = True
     End Sub
-    Private Sub grid_CellEndEdit2(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles MessageValueGrid.CellEndEdit
+    Private Sub MessageValueGrid_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles MessageValueGrid.CellEndEdit
         isDeviceChanged = True
     End Sub
 
@@ -852,7 +852,7 @@ Partial Public NotInheritable Class DeviceConfigForm
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub dgvDevice_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DeviceGrid.CellDoubleClick
+    Private Sub DeviceGrid_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DeviceGrid.CellDoubleClick
         openDeviceDetail()
     End Sub
 
