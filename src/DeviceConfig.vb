@@ -78,8 +78,7 @@ Public NotInheritable Class DeviceGroup
     End Property
 
     Public Sub AddDevice()
-        Dim dev As New DeviceRecord()
-        _DeviceList.Add(dev)
+        _DeviceList.Add(New DeviceRecord())
     End Sub
 
     Public Sub AddDevice(ByVal cd As DeviceSelection)
@@ -161,9 +160,7 @@ Public NotInheritable Class DeviceGroup
     End Function
 
     Public Function GetDeviceCount() As Integer
-        Dim dcnt As Integer
-        dcnt = _DeviceList.Count
-        Return dcnt
+        Return _DeviceList.Count
     End Function
 
     Private _Name As String = String.Empty
@@ -228,8 +225,7 @@ Public NotInheritable Class DeviceConfig
     End Property
 
     Public Sub AddGroup()
-        Dim sg As New DeviceGroup
-        _GroupList.Add(sg)
+        _GroupList.Add(New DeviceGroup)
     End Sub
 
     Public Sub AddGroup(ByVal group As DeviceGroup)
@@ -237,8 +233,7 @@ Public NotInheritable Class DeviceConfig
     End Sub
 
     Public Function CreateGroup() As DeviceGroup
-        Dim sg As New DeviceGroup
-        Return sg
+        Return New DeviceGroup
     End Function
 
     Public Function RemoveGroup(ByVal index As Integer) As Boolean
@@ -368,9 +363,7 @@ Public NotInheritable Class DeviceConfig
     End Function
 
     Public Function GetGroupCount() As Integer
-        Dim gcnt As Integer
-        gcnt = _GroupList.Count
-        Return gcnt
+        Return _GroupList.Count
     End Function
 
     Private _GroupList As List(Of DeviceGroup)

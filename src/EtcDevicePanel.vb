@@ -52,7 +52,7 @@ Public NotInheritable Class EtcDevicePanel
     End Sub
 
     ''' <summary>
-    ''' Nothing is replaced by the factory device. Any other IDevice must be a EtcDevice, or
+    ''' Nothing is replaced by the factory device. Any other IDevice must be an EtcDevice, or
     ''' DirectCast throws an uncaught InvalidCastException.
     ''' </summary>
     Public Function SetDevice(ByVal device As IDevice) As Boolean Implements ILocatable.SetDevice
