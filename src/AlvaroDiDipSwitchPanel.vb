@@ -3,7 +3,7 @@ Public NotInheritable Class AlvaroDiDipSwitchPanel
     Implements ILocatable
 
 
-#Region "Memberes"
+#Region "Members"
     Private AlvaroDIDev As AlvaroDiDevice
     Private TextBuilder As AlvaroDiTextInfoBuilder
     Private isLocked As Boolean = False
